@@ -99,6 +99,21 @@ Module Module1
     Public Const CPU_KIND_PAC As Integer = 120
     Public Const CPU_KIND_MSPM0 As Integer = 130
 
+    ''' <summary>
+    ''' CPU types of an earlier table that DatToVerifyCommand still lists. None is a CPU_SERIES_*
+    ''' value, so for this table the kind decides there.
+    ''' </summary>
+    Public Enum CPU_TYPE
+        CPU_TYPE_OKI8 = 101
+        CPU_TYPE_ML610Q4XX = 102
+        CPU_TYPE_OKI412 = 103
+        CPU_TIPE_NXP_XA = 104
+    End Enum
+    Public Const ISPKIND_ML610332 As Integer = CPU_KIND_Lps_ML610Q
+    Public Const ISPKIND_ML62Q1400 As Integer = CPU_KIND_Lps_ML62Q1000
+    Public Const ISPKIND_ML62Q1000 As Integer = CPU_KIND_Lps_ML62Q1000
+    Public Const ISPKIND_ML62Q2000 As Integer = CPU_KIND_Lps_ML62Q2000
+
     Public Const FFORMAT As String = "###0.0000"
 
     Public Const FILE_SHARE_READ As Short = 1

@@ -1,5 +1,6 @@
 Public Class frmM1
     Dim Mpage As Short ''massage no
+    Const bufsize As Integer = 63 ' one USB packet
 
     Private Sub frmM1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call GetNowSerialNoList()

@@ -1,0 +1,6 @@
+Option Explicit On
+
+<Serializable()> _
+Public Class SHClass : Inherits ConfigBase
+
+End Class
