@@ -141,4 +141,49 @@ namespace OptionBytesGUI
             gd.Children.Add(enumgd);
         }
     }
+
+    /// <summary>
+    /// A hex value field; with an Equation, the label beside it shows value * multiplier + offset.
+    /// </summary>
+    public class TypeValue : NVParam
+    {
+        [System.Xml.Serialization.XmlElement]
+        public Equation Equation { get; set; }
+
+        public override void CreateNVParam(int row, int column, ref Grid gd)
+        {
+            base.CreateNVParam(row, column, ref gd);
+
+            //TextBox作成
+            StackPanel sp = new StackPanel() { Orientation = Orientation.Horizontal };
+            TextBoxEquation tb = new TextBoxEquation();
+            tb.IsEnabled = ChkAccess();
+            tb.MinWidth = 80;
+            tb.Margin = new Thickness(1, 3, 1, 3);
+            sp.Children.Add(tb);
+            if (Equation != null)
+            {
+                tb.multiplier = Common.CnvHexStr2Uint(Equation.multiplier);
+                tb.offset = Common.CnvHexStr2Uint(Equation.offset);
+                tb.Label = new Label();
+                sp.Children.Add(tb.Label);
+            }
+
+            Binding bindText = new Binding
+            {
+                Path = new PropertyPath("BindingData[" + Value.Bind + "].Value"),
+            };
+            Binding bindVisibility = new Binding
+            {
+                Path = new PropertyPath("BindingData[" + Value.Bind + "].Visibility"),
+                UpdateSourceTrigger = UpdateSourceTrigger.PropertyChanged,
+            };
+            tb.SetBinding(TextBox.TextProperty, bindText);
+            sp.SetBinding(StackPanel.VisibilityProperty, bindVisibility);
+
+            Grid.SetColumn(sp, column + 1);
+            Grid.SetRow(sp, row + 1);
+            gd.Children.Add(sp);
+        }
+    }
 }

@@ -16,6 +16,17 @@ namespace OptionBytesGUI
             this.SelectAll();
         }
 
+        //入力値（Hex）に式を当てはめてLabelに表示する
+        protected override void OnTextChanged(TextChangedEventArgs e)
+        {
+            base.OnTextChanged(e);
+            uint val;
+            if (Label != null && uint.TryParse(Text, System.Globalization.NumberStyles.HexNumber, null, out val))
+            {
+                Label.Content = "0x" + (val * multiplier + offset).ToString("X8");
+            }
+        }
+
         public Label Label { get; set; }
         public uint multiplier { get; set; }
         public uint offset { get; set; }
