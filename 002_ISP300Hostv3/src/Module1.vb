@@ -458,15 +458,15 @@ Module Module1
                 str_msg = "Already Opened             "
             Case CInt(My.Resources.Message_AlreadyProgramRunning)
                 str_msg = "Already Program Running    "
-            Case CInt(My.Resources.Message_AlreadyProgramRunning)
-                str_msg = "Cannot erase on THRU       "
             Case CInt(My.Resources.Message_CannotEraseOnThrough)
-                str_msg = "Cannot erase Page          "
+                str_msg = "Cannot erase on THRU       "
             Case CInt(My.Resources.Message_CannotErasePage)
+                str_msg = "Cannot erase Page          "
+            Case CInt(My.Resources.Message_CannotRead)
                 str_msg = "Cannot Read                "
             Case CInt(My.Resources.Message_CannotVerifyOnThrough)
                 str_msg = "Cannot verify on THRU      "
-            Case CInt(My.Resources.Message_CannotErasePage)
+            Case CInt(My.Resources.Message_CannotVerifyPage)
                 str_msg = "Cannot verify Page         "
             Case CInt(My.Resources.Message_CannotWrite)
                 str_msg = "Cannot Write               "
@@ -527,7 +527,7 @@ Module Module1
             Case CInt(My.Resources.Message_UserFileNotFound)
                 str_msg = "File not found     [" & currentBasic.FileName & "]"
 
-            Case CInt(My.Resources.Message_ProcessError)
+            Case CInt(My.Resources.Message_PClockIsZero)
                 str_msg = "P-Clock is Zero            "
 
             Case CInt(My.Resources.Message_FlashMemoryFull)
