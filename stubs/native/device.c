@@ -1,8 +1,8 @@
 /* Stand-in for the programmer unit and the Windows parts that reach it: setupapi.dll (SetupDi*),
    winusb.dll (WinUsb_*) and kernel32's CreateFile/CreateFileA, ReadFile, WriteFile, CloseHandle
    and GetLastError, as 001 and 002 call them. No unit exists here: up to four stand-in units
-   answer the commands of ../../../shared/PROTOCOL.md as the programs expect them. A unit returns
-   what was written to it and holds no firmware. Settings (ISPSTUB_*) are in the README. */
+   answer the commands that 001 and 002 send, as their code expects. A unit returns what was
+   written to it and holds no firmware. Settings (ISPSTUB_*) are in the README. */
 #include <errno.h>
 #include <pthread.h>
 #include <stdint.h>
