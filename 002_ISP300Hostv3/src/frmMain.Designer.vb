@@ -64,6 +64,18 @@ Partial Class frmMain
     Friend WithEvents RH850ConfigTextBox As System.Windows.Forms.TextBox
     Friend WithEvents txtRA_M33Config As System.Windows.Forms.TextBox
     Friend WithEvents TextBoxConfigM4xx As System.Windows.Forms.TextBox
+    Friend WithEvents mnuSetting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSetup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSecurity As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileNo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGeneric As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuConfig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTools As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSDAnalyzer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDivider As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMaintenance As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chkConfEnable As System.Windows.Forms.CheckBox
+    Friend WithEvents txtRL78ProtCConfig As System.Windows.Forms.TextBox
     '注意: 以下のプロシージャは Windows フォーム デザイナで必要です。
     'Windows フォーム デザイナを使用して変更できます。  
     'コード エディタを使って変更しないでください。
@@ -121,6 +133,18 @@ Partial Class frmMain
         Me.RH850ConfigTextBox = New System.Windows.Forms.TextBox()
         Me.txtRA_M33Config = New System.Windows.Forms.TextBox()
         Me.TextBoxConfigM4xx = New System.Windows.Forms.TextBox()
+        Me.mnuSetting = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSetup = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSecurity = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuFileNo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuGeneric = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuConfig = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuTools = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSDAnalyzer = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuDivider = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuMaintenance = New System.Windows.Forms.ToolStripMenuItem()
+        Me.chkConfEnable = New System.Windows.Forms.CheckBox()
+        Me.txtRL78ProtCConfig = New System.Windows.Forms.TextBox()
         Me.MenuStrip1.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.Config_ST.SuspendLayout()
@@ -130,7 +154,7 @@ Partial Class frmMain
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuUnit})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuSetting, Me.mnuTools, Me.mnuUnit})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(560, 24)
@@ -484,40 +508,110 @@ Partial Class frmMain
         '
         'txtRAConfigFileName
         '
-        Me.txtRAConfigFileName.Location = New System.Drawing.Point(12, 220)
+        Me.txtRAConfigFileName.Location = New System.Drawing.Point(100, 218)
         Me.txtRAConfigFileName.Name = "txtRAConfigFileName"
-        Me.txtRAConfigFileName.Size = New System.Drawing.Size(538, 20)
+        Me.txtRAConfigFileName.Size = New System.Drawing.Size(450, 20)
         Me.txtRAConfigFileName.Visible = False
         '
         'RH850ConfigTextBox
         '
-        Me.RH850ConfigTextBox.Location = New System.Drawing.Point(12, 220)
+        Me.RH850ConfigTextBox.Location = New System.Drawing.Point(12, 244)
         Me.RH850ConfigTextBox.Multiline = True
         Me.RH850ConfigTextBox.Name = "RH850ConfigTextBox"
         Me.RH850ConfigTextBox.ReadOnly = True
         Me.RH850ConfigTextBox.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.RH850ConfigTextBox.Size = New System.Drawing.Size(538, 120)
+        Me.RH850ConfigTextBox.Size = New System.Drawing.Size(538, 100)
         Me.RH850ConfigTextBox.Visible = False
         '
         'txtRA_M33Config
         '
-        Me.txtRA_M33Config.Location = New System.Drawing.Point(12, 220)
+        Me.txtRA_M33Config.Location = New System.Drawing.Point(12, 244)
         Me.txtRA_M33Config.Multiline = True
         Me.txtRA_M33Config.Name = "txtRA_M33Config"
         Me.txtRA_M33Config.ReadOnly = True
         Me.txtRA_M33Config.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.txtRA_M33Config.Size = New System.Drawing.Size(538, 120)
+        Me.txtRA_M33Config.Size = New System.Drawing.Size(538, 100)
         Me.txtRA_M33Config.Visible = False
         '
         'TextBoxConfigM4xx
         '
-        Me.TextBoxConfigM4xx.Location = New System.Drawing.Point(12, 220)
+        Me.TextBoxConfigM4xx.Location = New System.Drawing.Point(12, 244)
         Me.TextBoxConfigM4xx.Multiline = True
         Me.TextBoxConfigM4xx.Name = "TextBoxConfigM4xx"
         Me.TextBoxConfigM4xx.ReadOnly = True
         Me.TextBoxConfigM4xx.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.TextBoxConfigM4xx.Size = New System.Drawing.Size(538, 120)
+        Me.TextBoxConfigM4xx.Size = New System.Drawing.Size(538, 100)
         Me.TextBoxConfigM4xx.Visible = False
+        '
+        'mnuSetting
+        '
+        Me.mnuSetting.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSetup, Me.mnuSecurity, Me.mnuFileNo, Me.mnuGeneric, Me.mnuConfig})
+        Me.mnuSetting.Name = "mnuSetting"
+        Me.mnuSetting.Text = "Setting"
+        '
+        'mnuSetup
+        '
+        Me.mnuSetup.Name = "mnuSetup"
+        Me.mnuSetup.Text = "Setup..."
+        '
+        'mnuSecurity
+        '
+        Me.mnuSecurity.Name = "mnuSecurity"
+        Me.mnuSecurity.Text = "Security && Protect..."
+        '
+        'mnuFileNo
+        '
+        Me.mnuFileNo.Name = "mnuFileNo"
+        Me.mnuFileNo.Text = "File No..."
+        '
+        'mnuGeneric
+        '
+        Me.mnuGeneric.Name = "mnuGeneric"
+        Me.mnuGeneric.Text = "Generic Boot..."
+        '
+        'mnuConfig
+        '
+        Me.mnuConfig.Name = "mnuConfig"
+        Me.mnuConfig.Text = "CPU Config..."
+        '
+        'mnuTools
+        '
+        Me.mnuTools.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSDAnalyzer, Me.mnuDivider, Me.mnuMaintenance})
+        Me.mnuTools.Name = "mnuTools"
+        Me.mnuTools.Text = "Tools"
+        '
+        'mnuSDAnalyzer
+        '
+        Me.mnuSDAnalyzer.Name = "mnuSDAnalyzer"
+        Me.mnuSDAnalyzer.Text = "SD File Analyzer..."
+        '
+        'mnuDivider
+        '
+        Me.mnuDivider.Name = "mnuDivider"
+        Me.mnuDivider.Text = "File Divider..."
+        '
+        'mnuMaintenance
+        '
+        Me.mnuMaintenance.Name = "mnuMaintenance"
+        Me.mnuMaintenance.Text = "Maintenance..."
+        '
+        'chkConfEnable
+        '
+        Me.chkConfEnable.Location = New System.Drawing.Point(12, 218)
+        Me.chkConfEnable.Name = "chkConfEnable"
+        Me.chkConfEnable.Size = New System.Drawing.Size(80, 20)
+        Me.chkConfEnable.Text = "Config"
+        Me.chkConfEnable.Visible = False
+        '
+        'txtRL78ProtCConfig
+        '
+        Me.txtRL78ProtCConfig.Location = New System.Drawing.Point(12, 244)
+        Me.txtRL78ProtCConfig.Multiline = True
+        Me.txtRL78ProtCConfig.Name = "txtRL78ProtCConfig"
+        Me.txtRL78ProtCConfig.ReadOnly = True
+        Me.txtRL78ProtCConfig.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.txtRL78ProtCConfig.Size = New System.Drawing.Size(538, 100)
+        Me.txtRL78ProtCConfig.Visible = False
         '
         'frmMain
         '
@@ -555,6 +649,8 @@ Partial Class frmMain
         Me.Controls.Add(Me.RH850ConfigTextBox)
         Me.Controls.Add(Me.txtRA_M33Config)
         Me.Controls.Add(Me.TextBoxConfigM4xx)
+        Me.Controls.Add(Me.chkConfEnable)
+        Me.Controls.Add(Me.txtRL78ProtCConfig)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MainMenuStrip = Me.MenuStrip1
