@@ -209,7 +209,10 @@ Public Class UpdateTests
     <Fact>
     Public Sub ClearedCount_SurvivesRestart()
         Dim label As String = Nothing
-        Run(6, Sub(f) f.btnClrCnt.PerformClick(), label)
+        Run(6, Sub(f)
+                   ISPUPDT_v3.My.MySettings.Default.Save()
+                   f.btnClrCnt.PerformClick()
+               End Sub, label)
         Assert.Equal("PGM Count:    0", label)
 
         Dim shown As String = Nothing
