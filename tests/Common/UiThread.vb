@@ -73,9 +73,14 @@ Public Module UiThread
         Return seen
     End Function
 
-    ''' <summary>The title and every text of a dialog's controls, joined by " | ".</summary>
+    ''' <summary>
+    ''' The title, the message (Mono's message box draws it and keeps it in UIAMessage) and every
+    ''' text of a dialog's controls, joined by " | ".
+    ''' </summary>
     Public Function DialogText(ByVal f As Form) As String
         Dim parts As New List(Of String) From {f.Text}
+        Dim message = f.GetType().GetProperty("UIAMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If message IsNot Nothing Then parts.Add(CStr(message.GetValue(f)))
         Dim walk As Action(Of Control) = Nothing
         walk = Sub(c As Control)
                    For Each child As Control In c.Controls
