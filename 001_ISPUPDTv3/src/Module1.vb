@@ -615,7 +615,7 @@ Dev_cont4:
     ''' Clears the first &amp;H100000 bytes of MOTdat to &amp;HFF, so MOTdat must hold at least that
     ''' many. Then fills it from FileNameMOT with MakeBuf and returns MakeBuf's code.
     ''' </summary>
-    Public Function FILEread(ByRef endadrROM As Object, ByVal linenoROM As Object) As Int16
+    Public Function FILEread(ByRef endadrROM As Object, ByRef linenoROM As Object) As Int16
         Dim rtn1 As Int16
         Dim strdata As String
         Dim startadr As Int64
@@ -638,7 +638,7 @@ Dev_cont4:
     ''' Clears all of buf to &amp;HFF and passes OffSet through to MakeBuf, so buf needs at least
     ''' one element.
     ''' </summary>
-    Public Function FILEread2(ByVal fileName As String, ByRef buf() As Byte, ByRef endadrROM As Object, ByVal linenoROM As Object, ByVal OffSet As Int32) As Int16
+    Public Function FILEread2(ByVal fileName As String, ByRef buf() As Byte, ByRef endadrROM As Object, ByRef linenoROM As Object, ByVal OffSet As Int32) As Int16
         Dim rtn1 As Int16
         Dim strdata As String
         Dim startadr As Int64

@@ -13,11 +13,11 @@ Public Class VispTests
         Return p
     End Function
 
-    Private Shared Function Read(ByVal file As String, ByVal size As Integer, ByVal offset As Integer, ByRef buf() As Byte, ByRef endadr As Object) As Short
+    Private Shared Function Read(ByVal file As String, ByVal size As Integer, ByVal offset As Integer, ByRef buf() As Byte, ByRef endadr As Object, Optional ByRef line As Object = 0) As Short
         ReDim buf(size - 1)
         Module1.lSize = size
         endadr = 0
-        Return FILEread2(file, buf, endadr, 0, offset)
+        Return FILEread2(file, buf, endadr, line, offset)
     End Function
 
     Private Shared Sub SetArea(ByVal divnum As Integer, ByVal adr0 As Long, ByVal siz0 As Long, ByVal adr1 As Long, ByVal siz1 As Long)
@@ -51,13 +51,15 @@ Public Class VispTests
         Assert.Equal(&H12, CInt(endadr))
     End Sub
 
-    ' Both calls report the checksum error (1); fileDivide2 hands the line on in giLineNo.
+    ' Both calls report the checksum error (1) with its line; fileDivide2 hands it on in giLineNo.
     <Fact>
     Public Sub ChecksumError_ReportedWithLine()
         Dim buf() As Byte = Nothing, endadr As Object = Nothing
         Dim f As String = WriteFile("bad.mot", "S0030000FC", "S10510000102E7", "S10510020304E0", "S9030000FC")
 
-        Assert.Equal(1S, Read(f, &H100, &H1000, buf, endadr))
+        Dim line As Object = 0
+        Assert.Equal(1S, Read(f, &H100, &H1000, buf, endadr, line))
+        Assert.Equal(3, CInt(line))
 
         FileNameMOT = f
         SetArea(1, &H1000, &H100, 0, 0)
