@@ -8,7 +8,9 @@ Public Class StartTests
     Public Sub Start_ShowsSplashThenMainWindow()
         Dim seen As New List(Of String)
         Dim mainIsShown As Boolean = False
-        UiThread.Run(Sub()
+        ' The framework ends its thread's message loop when frmMain closes, so it runs on a thread
+        ' of its own, not on UiThread's.
+        Dim ui As New Threading.Thread(Sub()
                          Dim timer As New Windows.Forms.Timer()
                          timer.Interval = 50
                          AddHandler timer.Tick, Sub()
@@ -30,6 +32,9 @@ Public Class StartTests
                          ISP300Host_v3.My.MyProject.Application.Run(New String() {})
                          timer.Dispose()
                      End Sub)
+        ui.SetApartmentState(Threading.ApartmentState.STA)
+        ui.Start()
+        Assert.True(ui.Join(60000))
         Assert.Equal("SplashScreen1", seen.First())
         Assert.Contains("frmMain", seen)
         Assert.True(mainIsShown)
