@@ -1,0 +1,164 @@
+Imports System.IO
+Imports ISP300Host_v3
+
+''' <summary>
+''' Jobs H6-H13: the dialogs opened from the main window's Setting and Tools menus, with two units
+''' of the device stand-in that keep what they store under ISPSTUB_DIR.
+''' </summary>
+Public Class DialogTests
+    Implements IDisposable
+
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "isp300dlg" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly units As String = Path.Combine(dir, "units")
+    Private main As frmMain
+
+    Public Sub New()
+        Directory.CreateDirectory(dir)
+        Environment.SetEnvironmentVariable("ISPSTUB_DIR", units)
+        Environment.SetEnvironmentVariable("ISPSTUB_LOG", Path.Combine(dir, "unit.log"))
+        Environment.SetEnvironmentVariable("ISPSTUB_UNITS", "2")
+        Module1.currentBasic = New clsBasic()
+        ISP300Host_v3.My.MySettings.Default.AppClose = Nothing
+        UiThread.AnswerDialogs(Sub()
+                                   main = ISP300Host_v3.My.MyProject.Forms.frmMain
+                                   main.Show()
+                               End Sub, Function(f) DialogResult.OK)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        UiThread.Run(Sub() main.Close())
+        Environment.SetEnvironmentVariable("ISPSTUB_DIR", Nothing)
+        Environment.SetEnvironmentVariable("ISPSTUB_LOG", Nothing)
+        Environment.SetEnvironmentVariable("ISPSTUB_UNITS", Nothing)
+        Directory.Delete(dir, True)
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a menu item; the dialog of type T that it opens is handed to use, whose answer
+    ''' closes it (None: it closes itself); every other dialog gets OK. The texts seen return.
+    ''' </summary>
+    Private Function Open(Of T As Form)(ByVal item As ToolStripMenuItem, ByVal use As Func(Of T, DialogResult)) As String
+        Return String.Join(" || ", UiThread.AnswerDialogs(Sub() item.PerformClick(),
+                                                          Function(f) If(TypeOf f Is T, use(DirectCast(f, T)), DialogResult.OK)))
+    End Function
+
+    Private Sub ChooseCpu(ByVal cpu As String)
+        UiThread.Run(Sub()
+                         For f As Integer = 0 To main.cmbFam.Items.Count - 1
+                             main.cmbFam.SelectedIndex = f
+                             If main.cmbCPU.Items.Contains(cpu) Then Exit For
+                         Next
+                         main.cmbCPU.SelectedItem = cpu
+                     End Sub)
+    End Sub
+
+    ' H6: with "All units" the setup goes to both units; the Setup dialog reads it back.
+    <Fact>
+    Public Sub Setup_WrittenToAllUnits_ReadBack()
+        UiThread.Run(Sub() main.chkAll.Checked = True)
+        Open(Of Form_SETUP)(main.mnuSetup, Function(s)
+                                               s.ComboBox4.SelectedIndex = 4
+                                               s.ComboBox5.SelectedIndex = 1
+                                               s.Button_Write.PerformClick()
+                                               Return DialogResult.Cancel
+                                           End Function)
+        For Each u In {"unit1", "unit2"}
+            Assert.Equal(New Byte() {0, 0, 0, 4, 1}, File.ReadAllBytes(Path.Combine(units, u, "setup")).Take(5).ToArray())
+        Next
+
+        UiThread.Run(Sub() main.chkAll.Checked = False)
+        Dim display As Integer = -1, eraseOn As Integer = -1
+        Open(Of Form_SETUP)(main.mnuSetup, Function(s)
+                                               display = s.ComboBox4.SelectedIndex
+                                               eraseOn = s.ComboBox5.SelectedIndex
+                                               Return DialogResult.Cancel
+                                           End Function)
+        Assert.Equal(4, display)
+        Assert.Equal(1, eraseOn)
+    End Sub
+
+    ' H8: the second entry of ISP300div.dat splits a file into its three areas.
+    <Fact>
+    Public Sub Divider_SplitsFileIntoTheEntrysAreas()
+        Dim input = Path.Combine(dir, "all.mot")
+        Dim output = Path.Combine(dir, "out")
+        Directory.CreateDirectory(output)
+        File.WriteAllText(input, "S1132000A0A1A2A3A4A5A6A7A8A9AAABACADAEAF54" & vbCrLf &
+                                 "S1133000B0B1B2B3B4B5B6B7B8B9BABBBCBDBEBF44" & vbCrLf &
+                                 "S1134000000102030405060708090A0B0C0D0E0F34" & vbCrLf & "S9030000FC" & vbCrLf)
+        Dim seen = Open(Of frmDivider)(main.mnuDivider, Function(d)
+                                                            d.CPU_Combo.SelectedIndex = 1
+                                                            d.FileNameText.Text = input
+                                                            d.TextBox11.Text = output
+                                                            ' Divide shows its result in a message box, answered by a later tick.
+                                                            Dim later As New Timer With {.Interval = 10}
+                                                            AddHandler later.Tick, Sub()
+                                                                                       later.Stop()
+                                                                                       d.Divide.PerformClick()
+                                                                                   End Sub
+                                                            later.Start()
+                                                            Return DialogResult.None
+                                                        End Function)
+        Assert.Contains("3 Files Created", seen)
+        Assert.Contains("S1134000000102030405060708090A0B0C0D0E0F34", File.ReadAllText(Path.Combine(output, "MainProg.mot")))
+        Assert.Contains("S1132000A0A1A2A3A4A5A6A7A8A9AAABACADAEAF54", File.ReadAllText(Path.Combine(output, "DataBlkA.mot")))
+        Assert.Contains("S1133000B0B1B2B3B4B5B6B7B8B9BABBBCBDBEBF44", File.ReadAllText(Path.Combine(output, "DataBlkB.mot")))
+    End Sub
+
+    ' H7: an SD file of the v5 page format shows its file name, CPU, clock and interface; a
+    ' file that does not start with 0Ah is refused.
+    <Fact>
+    Public Sub SDAnalyser_ShowsPageParameters()
+        Dim sd = Path.Combine(dir, "page.bin")
+        Dim b(255) As Byte
+        b(0) = &HA : b(1) = 21 : b(3) = &H40 : b(63) = 5
+        BitConverter.GetBytes(12500000).Reverse().ToArray().CopyTo(b, 4)
+        Text.Encoding.ASCII.GetBytes("prog.mot        ").CopyTo(b, 8)
+        Text.Encoding.ASCII.GetBytes("RA M33        ").CopyTo(b, 47)
+        File.WriteAllBytes(sd, b)
+        Dim shown As String = ""
+        Dim seen = UiThread.AnswerDialogs(Sub()
+                                              main.mnuSDAnalyzer.PerformClick()
+                                              Dim d = Application.OpenForms.OfType(Of Dialog3).Single()
+                                              d.Text2.Text = sd
+                                              d.Button1.PerformClick()
+                                              shown = String.Join("|", d.attend_version.Text, d.filename_is.Text, d.cpuname_is.Text, d.clock_is.Text, d.interface_is.Text)
+                                              b(0) = 0
+                                              File.WriteAllBytes(sd, b)
+                                              d.Button1.PerformClick()
+                                              d.Close()
+                                          End Sub, Function(f) DialogResult.OK)
+        For Each part In {"This file is v5.00", "File name : prog.mot", "CPU : RA M33", "Target clock : 12.5000", "Interface : SWD"}
+            Assert.Contains(part, shown)
+        Next
+        Assert.Contains("This file is not SD data.", String.Join("|", seen))
+    End Sub
+
+    ' H9: a serial number written to the selected unit is listed and kept by it.
+    <Fact>
+    Public Sub Maintenance_SerialNumberWrittenAndListed()
+        Dim listed As String = ""
+        Open(Of frmM1)(main.mnuMaintenance, Function(m)
+                                                m.TextBox1.Text = "NEW000123"
+                                                m.Button1.PerformClick()
+                                                listed = CStr(m.ListBox1.Items(0))
+                                                Return DialogResult.Cancel
+                                            End Function)
+        Assert.Equal("NEW000123", listed.Replace(ChrW(0), "").Trim())
+        Assert.Equal("NEW000123", File.ReadAllText(Path.Combine(units, "unit2", "serial")))
+    End Sub
+
+    ' H11: the slot chosen in File No. becomes the page.
+    <Fact>
+    Public Sub FileNo_ChosenSlotBecomesPage()
+        Open(Of FormFileNo)(main.mnuFileNo, Function(f)
+                                                f.TabControl1.SelectedIndex = 1
+                                                f.RadioButton14.Checked = True
+                                                f.Button2.PerformClick()
+                                                Return DialogResult.None
+                                            End Function)
+        Assert.Equal(13, Module1.currentBasic.Page)
+        Assert.Equal("14", main.cmbPage.Text)
+    End Sub
+
+End Class
