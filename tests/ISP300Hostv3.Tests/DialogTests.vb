@@ -52,6 +52,33 @@ Public Class DialogTests
                      End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Writes an S-record file of 16 bytes at address 0 to page 1 through frmTx (activated as a
+    ''' window manager would) and returns what the unit was sent: the two parameter blocks (30h,
+    ''' 31h) and the first two 128-byte data packets.
+    ''' </summary>
+    Private Function Write() As List(Of Byte())
+        Dim prog = Path.Combine(dir, "prog.mot")
+        File.WriteAllText(prog, "S1130000000102030405060708090A0B0C0D0E0F74" & vbCrLf & "S9030000FC" & vbCrLf)
+        File.Delete(Path.Combine(dir, "unit.log"))
+        UiThread.Run(Sub()
+                         main.txtFile.Text = prog
+                         main.cmbPage.SelectedIndex = 0
+                     End Sub)
+        Dim seen = UiThread.AnswerDialogs(Sub() main.btnWrite.PerformClick(),
+            Function(f)
+                If TypeOf f IsNot frmTx Then Return DialogResult.OK
+                Dim onActivated = GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                f.BeginInvoke(New Action(Sub() onActivated.Invoke(f, {EventArgs.Empty})))
+                Return DialogResult.None
+            End Function)
+        Assert.Contains("Verify OK", String.Join("|", seen))
+        Dim sent = File.ReadAllLines(Path.Combine(dir, "unit.log")).
+            Where(Function(l) l.Contains(" OUT 64: 30") OrElse l.Contains(" OUT 43: 31") OrElse l.Contains(" OUT 128: ")).
+            Select(Function(l) l.Substring(l.IndexOf(": ") + 2).Split(" "c).Select(Function(h) Convert.ToByte(h, 16)).ToArray())
+        Return sent.Take(4).ToList()
+    End Function
+
     ' H6: with "All units" the setup goes to both units; the Setup dialog reads it back.
     <Fact>
     Public Sub Setup_WrittenToAllUnits_ReadBack()
@@ -159,6 +186,71 @@ Public Class DialogTests
                                             End Function)
         Assert.Equal(13, Module1.currentBasic.Page)
         Assert.Equal("14", main.cmbPage.Text)
+    End Sub
+
+    ' H10: the key and the protect bits set in Security & Protect go with the next write: the key
+    ' in bytes 24-39 of the first block, the bits (here sectors 0 and 2) in bytes 26-29 of the
+    ' second for the DW32 part.
+    <Fact>
+    Public Sub SecurityProtect_KeyAndBitsInNextWrite()
+        ChooseCpu("PANA-DW32-128K")
+        Open(Of Form4)(main.mnuSecurity, Function(s)
+                                             Dim boxes = {s._Text_ID01, s._Text_ID02, s._Text_ID03, s._Text_ID04, s._Text_ID05, s._Text_ID06, s._Text_ID07, s._Text_ID08,
+                                                          s._Text_ID09, s._Text_ID10, s._Text_ID11, s._Text_ID12, s._Text_ID13, s._Text_ID14, s._Text_ID15, s._Text_ID16}
+                                             ' A full box moves on to the next, and leaving a box takes its value.
+                                             boxes(0).Focus()
+                                             For i As Integer = 0 To 15
+                                                 boxes(i).Text = (&HA0 + i).ToString("X2")
+                                             Next
+                                             s.Button3.Focus()
+                                             s.Sector0.Checked = True
+                                             s.Sector2.Checked = True
+                                             s.Button3.PerformClick()
+                                             Return DialogResult.None
+                                         End Function)
+        Dim sent = Write()
+        Assert.Equal(Enumerable.Range(&HA0, 16).Select(Function(i) CByte(i)), sent(0).Skip(24).Take(16))
+        Assert.Equal(New Byte() {5, 0, 0, 5}, sent(1).Skip(26).Take(4))
+    End Sub
+
+    ' H13: the settings of the RL78 protocol C dialog (with the Config box) are the first bytes of
+    ' the data sent; its hex box takes hex digits only. For RA M33 the dialog's flags go in byte
+    ' 16 of the second block and its DLM destination in byte 170 of the data.
+    <Fact>
+    Public Sub ConfigDialogs_BytesInWhatTheWriteSends()
+        ChooseCpu("RL78C-32K")
+        Dim keys As New List(Of Boolean)
+        Dim summary As String = ""
+        UiThread.Run(Sub() main.chkConfEnable.Checked = True)
+        Open(Of frmRL78ProtocolC_Config)(main.mnuConfig, Function(d)
+                                                             d.chkAllErase.Checked = True
+                                                             d.chkSecurity.Checked = True
+                                                             d.chkWRPR.Checked = True
+                                                             Dim onKeyPress = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                                             For Each c In "xA"
+                                                                 Dim e As New KeyPressEventArgs(c)
+                                                                 onKeyPress.Invoke(d.txtEXOP, {e})
+                                                                 keys.Add(e.Handled)
+                                                             Next
+                                                             Return DialogResult.OK
+                                                         End Function)
+        Assert.Equal({True, False}, keys)
+        UiThread.Run(Sub() summary = main.txtRL78ProtCConfig.Text)
+        Assert.Contains("All Erase : set", summary)
+        Dim data = Write()(2)
+        Assert.Equal(New Byte() {1, 1, 0}, data.Take(3))
+        Assert.Equal(New Byte() {1, 0, 1, 0}, data.Skip(15).Take(1).Concat(data.Skip(27).Take(3)))
+
+        ChooseCpu("RA-M33-512K")
+        UiThread.Run(Sub() main.chkConfEnable.Checked = True)
+        Open(Of frmRA_M33Config)(main.mnuConfig, Function(d)
+                                                     d.chkDLMEnable.Checked = True
+                                                     d.chkSecurityEnable.Checked = True
+                                                     Return DialogResult.OK
+                                                 End Function)
+        Dim sent = Write()
+        Assert.Equal(&H83, sent(1)(16))
+        Assert.Equal(New Byte() {2, 7}, sent(3).Skip(42).Take(2))
     End Sub
 
 End Class
