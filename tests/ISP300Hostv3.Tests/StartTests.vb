@@ -14,7 +14,7 @@ Public Class StartTests
                          Dim timer As New Windows.Forms.Timer()
                          timer.Interval = 50
                          AddHandler timer.Tick, Sub()
-                                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is SplashScreen1 OrElse Not x.InvokeRequired).ToList()
                                                         If f.Modal Then
                                                             f.DialogResult = DialogResult.OK
                                                         ElseIf f.Visible AndAlso (seen.Count = 0 OrElse seen.Last() <> f.Name) Then
