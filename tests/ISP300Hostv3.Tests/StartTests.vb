@@ -9,31 +9,25 @@ Public Class StartTests
         Dim seen As New List(Of String)
         Dim mainIsShown As Boolean = False
         ' The framework ends its thread's message loop when frmMain closes, so it runs on a thread
-        ' of its own, not on UiThread's.
-        Dim ui As New Threading.Thread(Sub()
-                         Dim timer As New Windows.Forms.Timer()
-                         timer.Interval = 50
-                         AddHandler timer.Tick, Sub()
-                                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is SplashScreen1 OrElse Not x.InvokeRequired).ToList()
-                                                        If f.Modal Then
-                                                            f.DialogResult = DialogResult.OK
-                                                        ElseIf f.Visible AndAlso (seen.Count = 0 OrElse seen.Last() <> f.Name) Then
-                                                            seen.Add(f.Name)
-                                                        End If
-                                                    Next
-                                                    Dim main As frmMain = frmMain.MainForm
-                                                    If main IsNot Nothing AndAlso main.Visible AndAlso Not Application.OpenForms.OfType(Of SplashScreen1).Any(Function(s) s.Visible) Then
-                                                        mainIsShown = Application.OpenForms.Cast(Of Form).Contains(main) AndAlso main.Text.StartsWith("I.S.P-300 Series Host Program")
-                                                        timer.Stop()
-                                                        main.Close()
-                                                    End If
-                                                End Sub
-                         timer.Start()
-                         ISP300Host_v3.My.MyProject.Application.Run(New String() {})
-                         timer.Dispose()
-                     End Sub)
+        ' of its own, not on UiThread's. The windows shown are watched from another thread, since
+        ' the framework's thread is busy loading frmMain while the splash shows.
+        Dim before As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
+        Dim ui As New Threading.Thread(Sub() ISP300Host_v3.My.MyProject.Application.Run(New String() {}))
         ui.SetApartmentState(Threading.ApartmentState.STA)
         ui.Start()
+        Dim until As Date = Now.AddSeconds(60)
+        Do While Now < until
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If f.Visible AndAlso Not before.Contains(f) AndAlso Not seen.Contains(f.Name) Then seen.Add(f.Name)
+            Next
+            Dim main As frmMain = frmMain.MainForm
+            If main IsNot Nothing AndAlso Not before.Contains(main) AndAlso main.Visible AndAlso Not Application.OpenForms.OfType(Of SplashScreen1).Any(Function(s) s.Visible) Then
+                mainIsShown = main.Text.StartsWith("I.S.P-300 Series Host Program")
+                main.Invoke(New Action(AddressOf main.Close))
+                Exit Do
+            End If
+            Threading.Thread.Sleep(10)
+        Loop
         Assert.True(ui.Join(60000))
         Assert.Equal("SplashScreen1", seen.First())
         Assert.Contains("frmMain", seen)
