@@ -75,6 +75,10 @@ Partial Class frmMain
     Friend WithEvents mnuDivider As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuMaintenance As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents chkConfEnable As System.Windows.Forms.CheckBox
+    Friend WithEvents grpIIC As System.Windows.Forms.GroupBox
+    Friend WithEvents chkA2 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkA1 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkA0 As System.Windows.Forms.CheckBox
     Friend WithEvents txtRL78ProtCConfig As System.Windows.Forms.TextBox
     '注意: 以下のプロシージャは Windows フォーム デザイナで必要です。
     'Windows フォーム デザイナを使用して変更できます。  
@@ -144,6 +148,10 @@ Partial Class frmMain
         Me.mnuDivider = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuMaintenance = New System.Windows.Forms.ToolStripMenuItem()
         Me.chkConfEnable = New System.Windows.Forms.CheckBox()
+        Me.grpIIC = New System.Windows.Forms.GroupBox()
+        Me.chkA2 = New System.Windows.Forms.CheckBox()
+        Me.chkA1 = New System.Windows.Forms.CheckBox()
+        Me.chkA0 = New System.Windows.Forms.CheckBox()
         Me.txtRL78ProtCConfig = New System.Windows.Forms.TextBox()
         Me.MenuStrip1.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
@@ -595,6 +603,39 @@ Partial Class frmMain
         Me.mnuMaintenance.Name = "mnuMaintenance"
         Me.mnuMaintenance.Text = "Maintenance..."
         '
+        'grpIIC
+        '
+        Me.grpIIC.Controls.Add(Me.chkA2)
+        Me.grpIIC.Controls.Add(Me.chkA1)
+        Me.grpIIC.Controls.Add(Me.chkA0)
+        Me.grpIIC.Location = New System.Drawing.Point(12, 216)
+        Me.grpIIC.Name = "grpIIC"
+        Me.grpIIC.Size = New System.Drawing.Size(538, 48)
+        Me.grpIIC.TabStop = False
+        Me.grpIIC.Text = "Slave address pins"
+        Me.grpIIC.Visible = False
+        '
+        'chkA2
+        '
+        Me.chkA2.Location = New System.Drawing.Point(8, 20)
+        Me.chkA2.Name = "chkA2"
+        Me.chkA2.Size = New System.Drawing.Size(60, 20)
+        Me.chkA2.Text = "A2"
+        '
+        'chkA1
+        '
+        Me.chkA1.Location = New System.Drawing.Point(80, 20)
+        Me.chkA1.Name = "chkA1"
+        Me.chkA1.Size = New System.Drawing.Size(60, 20)
+        Me.chkA1.Text = "A1"
+        '
+        'chkA0
+        '
+        Me.chkA0.Location = New System.Drawing.Point(152, 20)
+        Me.chkA0.Name = "chkA0"
+        Me.chkA0.Size = New System.Drawing.Size(60, 20)
+        Me.chkA0.Text = "A0"
+        '
         'chkConfEnable
         '
         Me.chkConfEnable.Location = New System.Drawing.Point(12, 218)
@@ -650,6 +691,7 @@ Partial Class frmMain
         Me.Controls.Add(Me.txtRA_M33Config)
         Me.Controls.Add(Me.TextBoxConfigM4xx)
         Me.Controls.Add(Me.chkConfEnable)
+        Me.Controls.Add(Me.grpIIC)
         Me.Controls.Add(Me.txtRL78ProtCConfig)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
