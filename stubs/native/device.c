@@ -394,9 +394,9 @@ static void unit_write(int i, const uint8_t *d, size_t n)
         get_fixed(i, "setup", s, 16);
         reply(u, s, 16);
         return;
-    case 0xF4:
+    case 0xF4: /* packet bytes 1-6 are setup bytes 0-5, bytes 7-15 stay at 7-15: Form_SETUP reads them so */
         get_fixed(i, "setup", s, 16);
-        memcpy(s, d + 1, n - 1 < 16 ? n - 1 : 16);
+        for (int k = 1; k < n && k < 16; k++) s[k < 7 ? k - 1 : k] = d[k];
         status(u, put(i, "setup", s, 16) ? 0 : 2);
         return;
     case 0xFA:
