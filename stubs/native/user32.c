@@ -1,5 +1,5 @@
 /* Stand-in for user32.dll's window enumeration (Windows only, not here): the top-level windows
-   are the X server's (the root window's children; Xvfb runs no window manager) and a window's
+   are the X server's (the root window's children, and their children under a window manager) and a window's
    text is its title (_NET_WM_NAME, else WM_NAME). libX11 is opened at run time, so building
    this needs no X headers; with no X display there are no windows. */
 #include <dlfcn.h>
@@ -30,18 +30,31 @@ static void *display(void)
     return dpy;
 }
 
-/* Calls lpEnumFunc for each top-level window, topmost first, until it answers 0. */
-int EnumWindows(WNDENUMPROC lpEnumFunc, void *lParam)
+/* Calls lpEnumFunc for each top-level window, topmost first, until it answers 0. Under a window
+   manager that reparents, a program's window is a child of the manager's frame: the frames'
+   children are listed after each frame. */
+static int enum_children(XID w, int depth, WNDENUMPROC lpEnumFunc, void *lParam)
 {
     XID root, parent, *children = NULL;
     unsigned int n, i;
     int go = 1;
-    if (display() == NULL || !pXQueryTree(dpy, pXDefaultRootWindow(dpy), &root, &parent, &children, &n))
-        return 0;
-    for (i = n; go && i > 0; i--)
+    if (!pXQueryTree(dpy, w, &root, &parent, &children, &n))
+        return 1;
+    for (i = n; go && i > 0; i--) {
         go = lpEnumFunc((void *)children[i - 1], lParam);
+        if (go && depth > 0)
+            go = enum_children(children[i - 1], depth - 1, lpEnumFunc, lParam);
+    }
     if (children != NULL)
         pXFree(children);
+    return go;
+}
+
+int EnumWindows(WNDENUMPROC lpEnumFunc, void *lParam)
+{
+    if (display() == NULL)
+        return 0;
+    enum_children(pXDefaultRootWindow(dpy), 1, lpEnumFunc, lParam);
     return 1;
 }
 
