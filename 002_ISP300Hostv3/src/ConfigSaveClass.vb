@@ -25,7 +25,7 @@ Public Class ConfigSaveClass : Implements IConfig
     Public NuvotonM4xxConfigData As New NuvotonM4xxClass
     Public N8051Config As New N8051Class
     Public PACConfig As New PACClass
-    Public MSPConfig As MSPClass
+    Public MSPConfig As New MSPClass
 
     '一応ここ
     Public Sub Reload() Implements IConfig.Reload

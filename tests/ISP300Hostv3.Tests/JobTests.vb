@@ -158,4 +158,23 @@ Public Class JobTests
         Assert.True(main._Option2_1.Checked)
     End Sub
 
+    ' H15: a CPU-series dialog's settings are restored too, when its CPU is chosen at the start.
+    <Fact>
+    Public Sub ConfigDialog_RestoredAfterRestart()
+        Choose("RL78C-32K", Pattern(16), 0)
+        UiThread.Run(Sub() main.chkConfEnable.Checked = True)
+        UiThread.AnswerDialogs(Sub() main.mnuConfig.PerformClick(),
+                               Function(f)
+                                   If TypeOf f Is frmRL78ProtocolC_Config Then DirectCast(f, frmRL78ProtocolC_Config).chkAllErase.Checked = True
+                                   Return DialogResult.OK
+                               End Function)
+        UiThread.Run(Sub() main.Close())
+        Module1.currentBasic = New clsBasic()
+        ISP300Host_v3.My.MySettings.Default.Reload()
+        Open()
+        Dim summary As String = ""
+        UiThread.Run(Sub() summary = main.txtRL78ProtCConfig.Text)
+        Assert.Contains("All Erase : set", summary)
+    End Sub
+
 End Class
