@@ -48,7 +48,6 @@ Public Module UiThread
     Public Function AnswerDialogs(ByVal action As Action, ByVal answer As Func(Of Form, DialogResult)) As List(Of String)
         EnsureStarted()
         Dim seen As New List(Of String)
-        Dim done As Boolean = False
         Dim timer As Windows.Forms.Timer = Nothing
         Run(Sub()
                 timer = New Windows.Forms.Timer()

@@ -3,6 +3,7 @@ using System.IO;
 using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
+using TestCommon;
 using Xunit;
 
 namespace OptionBytesGUILauncher.Tests
@@ -29,7 +30,7 @@ namespace OptionBytesGUILauncher.Tests
             UiThread.Run(() => { launcher = new Launcher(); launcher.Show(); });
             try
             {
-                return UiThread.AnswerDialogs(() => test(launcher, Find<ComboBox>(launcher, "ComboBoxCPU")));
+                return UiThread.AnswerDialogs(() => test(launcher, Find<ComboBox>(launcher, "ComboBoxCPU")), f => DialogResult.OK);
             }
             finally
             {
