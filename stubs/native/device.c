@@ -43,6 +43,7 @@ typedef struct {
     unsigned sum;
     uint8_t *buf;         /* bytes received, or the stored bytes being sent back */
     size_t len, cap, pos, size;
+    size_t skip;          /* THRU: the header before what the target's flash holds */
     uint32_t start;
     uint32_t pol[3][8];   /* pipe policies of pipes 0, OUT, IN */
 } unit;
@@ -426,14 +427,19 @@ static void unit_write(int i, const uint8_t *d, size_t n)
         u->len = 0;
         status(u, 0);
         return;
-    case 0x31: case 0x81:
+    case 0x31: case 0x81: /* parameters 2: byte 24 the CPU kind, byte 14 its type */
+        if (n < 25) break;
+        /* frmTx's THRU verify starts past a header of &H100 for ST (71, 72), uPD FlowE (45),
+           Nuvoton M4xx (112), RA (36, 37) and RV40F type 194 (34, 35) */
+        u->skip = (d[24] == 71 || d[24] == 72 || d[24] == 45 || d[24] == 112 || d[24] == 36 || d[24] == 37 ||
+                   ((d[24] == 34 || d[24] == 35) && d[14] == 194)) ? 0x100 : 0;
         status(u, 0);
         return;
     case 0x40: case 0x42:
         if (n < 5) break;
         if (d[4] == 1) { /* THRU: the unit sends rounds, or the host sends the data again */
             load(u, i, "thru");
-            u->pos = 0;
+            u->pos = u->skip;
             u->state = THRU_VERIFY;
             status(u, 0);
         } else {

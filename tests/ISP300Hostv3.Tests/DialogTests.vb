@@ -161,10 +161,12 @@ Public Class DialogTests
         Assert.Contains("This file is not SD data.", String.Join("|", seen))
     End Sub
 
-    ' H9: a serial number written to the selected unit is listed and kept by it.
+    ' H9: a serial number written to the selected unit is listed and kept by it; the main window
+    ' then lists it and selects the unit the next job uses.
     <Fact>
     Public Sub Maintenance_SerialNumberWrittenAndListed()
         Dim listed As String = ""
+        UiThread.Run(Sub() main.cmbSN.SelectedIndex = 1)
         Open(Of frmM1)(main.mnuMaintenance, Function(m)
                                                 m.TextBox1.Text = "NEW000123"
                                                 m.Button1.PerformClick()
@@ -173,6 +175,8 @@ Public Class DialogTests
                                             End Function)
         Assert.Equal("NEW000123", listed.Replace(ChrW(0), "").Trim())
         Assert.Equal("NEW000123", File.ReadAllText(Path.Combine(units, "unit2", "serial")))
+        Assert.Equal("NEW000123", main.cmbSN.Text)
+        Assert.Equal(main.cmbSN.SelectedIndex, Module1.currentDevIndex)
     End Sub
 
     ' H11: the slot chosen in File No. becomes the page.

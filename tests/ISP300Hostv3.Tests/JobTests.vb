@@ -158,9 +158,18 @@ Public Class JobTests
         Assert.True(main._Option2_1.Checked)
     End Sub
 
-    ' H15: a CPU-series dialog's settings are restored too, when its CPU is chosen at the start.
+    ' H15: a CPU-series dialog's settings are restored too, when its CPU is chosen at the start,
+    ' and so is the configuration file that the last RXv2 write read.
     <Fact>
     Public Sub ConfigDialog_RestoredAfterRestart()
+        Dim cfg = Path.Combine(dir, "rxcfg.mot")
+        IO.File.WriteAllText(cfg, "S30D0012000011223344556677887C" & vbCrLf & "S70500000000FA" & vbCrLf)
+        Choose("RXV2-512K", Pattern(16), 1)
+        UiThread.Run(Sub()
+                         main.RXv2ConfigFileNameTextBox.Text = cfg
+                         main.chkRXv2Cfg.Checked = True
+                     End Sub)
+        Assert.Contains("Verify OK", Click(main.btnWrite))
         Choose("RL78C-32K", Pattern(16), 0)
         UiThread.Run(Sub() main.chkConfEnable.Checked = True)
         UiThread.AnswerDialogs(Sub() main.mnuConfig.PerformClick(),
@@ -175,6 +184,7 @@ Public Class JobTests
         Dim summary As String = ""
         UiThread.Run(Sub() summary = main.txtRL78ProtCConfig.Text)
         Assert.Contains("All Erase : set", summary)
+        Assert.Equal(cfg, main.RXv2ConfigFileNameTextBox.Text)
     End Sub
 
 End Class

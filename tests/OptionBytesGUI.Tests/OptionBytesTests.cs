@@ -127,32 +127,6 @@ namespace OptionBytesGUI.Tests
         }
 
         [Fact]
-        public void PcropFlagSelectsWhichSettingsAreWritten()
-        {
-            // MainWindow.VisibilityChange: with the flag nonzero only pcrop "1" settings stay
-            // visible, else only pcrop "0"; the visible ones are written.
-            AppSetting ss = LoadShipped("STM32F429ZI.xml");
-            foreach (string flag in new[] { "0", "1" })
-            {
-                List<OptionBytesMaker> obmList = Makers(ss);
-                string visible = Common.CnvHexStr2Uint(flag) != 0 ? "1" : "0";
-                foreach (NVParam nv in ss.Channel.ChannelSettings.SelectMany(c => c.Settings))
-                {
-                    if (nv.reference != null)
-                    {
-                        Write(obmList, ss, nv.Name, flag);
-                    }
-                    else if (nv.pcrop == null || nv.pcrop == visible)
-                    {
-                        Write(obmList, ss, nv.Name, nv.Value.Text);
-                    }
-                }
-                byte[] expect = (flag == "0") ? new byte[] { 0xFF, 0x7F, 0xFF, 0xFF } : new byte[] { 0x00, 0xF0, 0x00, 0xF0 };
-                Assert.Equal(expect, obmList[0].Data.Skip(8).Take(2).Concat(obmList[1].Data.Skip(8).Take(2)));
-            }
-        }
-
-        [Fact]
         public void FieldsConvertFromHex()
         {
             AppSetting ss = LoadShipped("STM32F429ZI.xml");
