@@ -43,13 +43,7 @@ Public Class DialogTests
     End Function
 
     Private Sub ChooseCpu(ByVal cpu As String)
-        UiThread.Run(Sub()
-                         For f As Integer = 0 To main.cmbFam.Items.Count - 1
-                             main.cmbFam.SelectedIndex = f
-                             If main.cmbCPU.Items.Contains(cpu) Then Exit For
-                         Next
-                         main.cmbCPU.SelectedItem = cpu
-                     End Sub)
+        UiThread.Run(Sub() HostSteps.ChooseCpu(main, cpu))
     End Sub
 
     ''' <summary>
@@ -65,13 +59,7 @@ Public Class DialogTests
                          main.txtFile.Text = prog
                          main.cmbPage.SelectedIndex = 0
                      End Sub)
-        Dim seen = UiThread.AnswerDialogs(Sub() main.btnWrite.PerformClick(),
-            Function(f)
-                If TypeOf f IsNot frmTx Then Return DialogResult.OK
-                Dim onActivated = GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                f.BeginInvoke(New Action(Sub() onActivated.Invoke(f, {EventArgs.Empty})))
-                Return DialogResult.None
-            End Function)
+        Dim seen = UiThread.AnswerDialogs(Sub() main.btnWrite.PerformClick(), AddressOf AnswerJob)
         Assert.Contains("Verify OK", String.Join("|", seen))
         Dim sent = File.ReadAllLines(Path.Combine(dir, "unit.log")).
             Where(Function(l) l.Contains(" OUT 64: 30") OrElse l.Contains(" OUT 43: 31") OrElse l.Contains(" OUT 128: ")).

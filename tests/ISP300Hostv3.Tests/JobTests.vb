@@ -57,26 +57,14 @@ Public Class JobTests
     Private Sub Choose(ByVal cpu As String, ByVal data() As Byte, ByVal page As Integer)
         IO.File.WriteAllText(file, SRec(data))
         UiThread.Run(Sub()
-                         For f As Integer = 0 To main.cmbFam.Items.Count - 1
-                             main.cmbFam.SelectedIndex = f
-                             If main.cmbCPU.Items.Contains(cpu) Then Exit For
-                         Next
-                         main.cmbCPU.SelectedItem = cpu
+                         ChooseCpu(main, cpu)
                          main.txtFile.Text = file
                          main.cmbPage.SelectedIndex = page
                      End Sub)
     End Sub
 
     Private Function Click(ByVal button As Button) As String
-        ' frmTx runs the job when activated, as a window manager activates it, and closes itself;
-        ' each message box gets OK.
-        Return String.Join(" || ", UiThread.AnswerDialogs(Sub() button.PerformClick(),
-            Function(f)
-                If TypeOf f IsNot frmTx Then Return DialogResult.OK
-                Dim onActivated = GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                f.BeginInvoke(New Action(Sub() onActivated.Invoke(f, {EventArgs.Empty})))
-                Return DialogResult.None
-            End Function))
+        Return String.Join(" || ", UiThread.AnswerDialogs(Sub() button.PerformClick(), AddressOf AnswerJob))
     End Function
 
     ' H2: erase, write and verify of an S-record file into a page; the unit holds the bytes.
