@@ -457,7 +457,7 @@ Public Class Form4
         ' below.
         Dim id As Short
         If _Text_ID01.Text = "" Then
-            gbID(0) = 0
+            Me.id(0) = 0
         Else
             ' Val reads only the leading hex digits after "&h". So "A" gives 10, "1G" gives 1 and
             ' "G" gives 0. With MaxLength 2 the largest result is FF = 255.
@@ -511,7 +511,7 @@ Public Class Form4
     Private Sub _Text_ID02_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID02.Leave
         Dim id As Short
         If _Text_ID02.Text = "" Then
-            gbID(1) = 0
+            Me.id(1) = 0
         Else
             id = CShort(Val("&h" & _Text_ID02.Text))
             If id > &HFFS Then
@@ -558,7 +558,7 @@ Public Class Form4
     Private Sub _Text_ID03_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID03.Leave
         Dim id As Short
         If _Text_ID03.Text = "" Then
-            gbID(2) = 0
+            Me.id(2) = 0
         Else
             id = CShort(Val("&h" & _Text_ID03.Text))
             If id > &HFFS Then
@@ -605,7 +605,7 @@ Public Class Form4
     Private Sub _Text_ID04_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID04.Leave
         Dim id As Short
         If _Text_ID04.Text = "" Then
-            gbID(3) = 0
+            Me.id(3) = 0
         Else
             id = CShort(Val("&h" & _Text_ID04.Text))
             If id > &HFFS Then
@@ -652,7 +652,7 @@ Public Class Form4
     Private Sub _Text_ID05_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID05.Leave
         Dim id As Short
         If _Text_ID05.Text = "" Then
-            gbID(4) = 0
+            Me.id(4) = 0
         Else
             id = CShort(Val("&h" & _Text_ID05.Text))
             If id > &HFFS Then
@@ -699,7 +699,7 @@ Public Class Form4
     Private Sub _Text_ID06_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID06.Leave
         Dim id As Short
         If _Text_ID06.Text = "" Then
-            gbID(5) = 0
+            Me.id(5) = 0
         Else
             id = CShort(Val("&h" & _Text_ID06.Text))
             If id > &HFFS Then
@@ -750,7 +750,7 @@ Public Class Form4
     Private Sub _Text_ID07_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID07.Leave
         Dim id As Short
         If _Text_ID07.Text = "" Then
-            gbID(6) = 0
+            Me.id(6) = 0
         Else
             id = CShort(Val("&h" & _Text_ID07.Text))
             If id > &HFFS Then
@@ -797,7 +797,7 @@ Public Class Form4
     Private Sub _Text_ID08_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID08.Leave
         Dim id As Short
         If _Text_ID08.Text = "" Then
-            gbID(7) = 0
+            Me.id(7) = 0
         Else
             id = CShort(Val("&h" & _Text_ID08.Text))
             If id > &HFFS Then
@@ -844,7 +844,7 @@ Public Class Form4
     Private Sub _Text_ID09_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID09.Leave
         Dim id As Short
         If _Text_ID09.Text = "" Then
-            gbID(8) = 0
+            Me.id(8) = 0
         Else
             id = CShort(Val("&h" & _Text_ID09.Text))
             If id > &HFFS Then
@@ -891,7 +891,7 @@ Public Class Form4
     Private Sub _Text_ID10_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID10.Leave
         Dim id As Short
         If _Text_ID10.Text = "" Then
-            gbID(9) = 0
+            Me.id(9) = 0
         Else
             id = CShort(Val("&h" & _Text_ID10.Text))
             If id > &HFFS Then
@@ -938,7 +938,7 @@ Public Class Form4
     Private Sub _Text_ID11_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID11.Leave
         Dim id As Short
         If _Text_ID11.Text = "" Then
-            gbID(10) = 0
+            Me.id(10) = 0
         Else
             id = CShort(Val("&h" & _Text_ID11.Text))
             If id > &HFFS Then
@@ -985,7 +985,7 @@ Public Class Form4
     Private Sub _Text_ID12_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID12.Leave
         Dim id As Short
         If _Text_ID12.Text = "" Then
-            gbID(11) = 0
+            Me.id(11) = 0
         Else
             id = CShort(Val("&h" & _Text_ID12.Text))
             If id > &HFFS Then
@@ -1032,7 +1032,7 @@ Public Class Form4
     Private Sub _Text_ID13_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID13.Leave
         Dim id As Short
         If _Text_ID13.Text = "" Then
-            gbID(12) = 0
+            Me.id(12) = 0
         Else
             id = CShort(Val("&h" & _Text_ID13.Text))
             If id > &HFFS Then
@@ -1079,7 +1079,7 @@ Public Class Form4
     Private Sub _Text_ID14_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID14.Leave
         Dim id As Short
         If _Text_ID14.Text = "" Then
-            gbID(13) = 0
+            Me.id(13) = 0
         Else
             id = CShort(Val("&h" & _Text_ID14.Text))
             If id > &HFFS Then
@@ -1126,7 +1126,7 @@ Public Class Form4
     Private Sub _Text_ID15_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID15.Leave
         Dim id As Short
         If _Text_ID15.Text = "" Then
-            gbID(14) = 0
+            Me.id(14) = 0
         Else
             id = CShort(Val("&h" & _Text_ID15.Text))
             If id > &HFFS Then
@@ -1176,7 +1176,7 @@ Public Class Form4
     Private Sub _Text_ID16_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Text_ID16.Leave
         Dim id As Short
         If _Text_ID16.Text = "" Then
-            gbID(15) = 0
+            Me.id(15) = 0
         Else
             id = CShort(Val("&h" & _Text_ID16.Text))
             If id > &HFFS Then

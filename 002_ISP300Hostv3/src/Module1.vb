@@ -614,6 +614,7 @@ Module Module1
             GetISPVER_REV = 99
             ISP_nowVer = ""
             ISP_nowRev = ""
+            giHandleNum = giTempHandleNum
             Exit Function
         End If
 
@@ -629,7 +630,7 @@ Module Module1
             j += 1
         Next
         ISPstr(8) = 0
-        ISP_nowRev = System.Text.Encoding.GetEncoding(932).GetString(ISPstr)
+        ISP_nowRev = System.Text.Encoding.GetEncoding(932).GetString(ISPstr, 0, 8)
         GetISPVER_REV = 0
         giHandleNum = giTempHandleNum
 
@@ -1393,7 +1394,7 @@ ErrOut:
                         MsgBox("USB rx Err")
                         USB_cmd_WinUSB = 2
                         Exit Function
-                    Case 2
+                    Case Else
                         MsgBox("USB rx Err")
                         USB_cmd_WinUSB = 2
                         Exit Function
@@ -1933,7 +1934,7 @@ ErrOut:
         Do While EOF(fileNo) = False
 
             'Read a line
-            readStr = LineInput(1)
+            readStr = LineInput(fileNo)
 
             ssp = readStr.Split(",")
 
@@ -2717,7 +2718,7 @@ ErrOut:
                 Case CPU_SERIES_uPD
                     gbTxbuf(26 + P) = gbFswStart \ &H100S
                 Case CPU_SERIES_PANA
-                    gbTxbuf(26 + P) = paraam(3)
+                    gbTxbuf(26 + P) = paraam(0)
                 Case Else
                     ' A non-numeric code sends the character code of its first non-blank
                     ' character. A plain decimal code comes back from Convert0x as a Long, and Asc

@@ -25,8 +25,14 @@ Class NuvotonM4xxConfigParameterClass
     ''' To make a copy to this configuration parameters
     ''' </summary>
     Friend Function Clone() As NuvotonM4xxConfigParameterClass
-        ' MemberwiseClone copies only the list references and event subscribers, so the copy and
-        ' original share the same lists and handlers.
-        Return DirectCast(Me.MemberwiseClone(), NuvotonM4xxConfigParameterClass)
+        ' MemberwiseClone copies the list references and event subscribers; the lists get copies of
+        ' their own, so editing the copy leaves the original as it was.
+        Dim copy = DirectCast(Me.MemberwiseClone(), NuvotonM4xxConfigParameterClass)
+        copy.SecurityKeys = New List(Of UInt32)(SecurityKeys)
+        copy.XOMEnables = New List(Of Boolean)(XOMEnables)
+        copy.XOMBase = New List(Of UInt32)(XOMBase)
+        copy.XOMSize = New List(Of UInt32)(XOMSize)
+        copy.XOMDBGM = New List(Of Boolean)(XOMDBGM)
+        Return copy
     End Function
 End Class

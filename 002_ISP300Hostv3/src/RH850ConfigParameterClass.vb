@@ -187,9 +187,13 @@ Class RH850ConfigParameterClass
     ''' <returns></returns>
     Friend Function Clone() As RH850ConfigParameterClass
 
-        ' MemberwiseClone copies fields only: OPBT, ID, CommandProtect and the event's handler
-        ' list stay shared with the original.
-        Return DirectCast(Me.MemberwiseClone(), RH850ConfigParameterClass)
+        ' MemberwiseClone copies fields only: the event's handler list stays shared with the
+        ' original, while OPBT, ID and CommandProtect get copies of their own.
+        Dim copy = DirectCast(Me.MemberwiseClone(), RH850ConfigParameterClass)
+        copy._OPBT = _OPBT.Select(Function(b) New List(Of Byte)(b)).ToList()
+        copy._ID = New List(Of Byte)(_ID)
+        copy._CommandProtect = New Command(_CommandProtect.Erasure, _CommandProtect.Write, _CommandProtect.Read)
+        Return copy
 
     End Function
 End Class

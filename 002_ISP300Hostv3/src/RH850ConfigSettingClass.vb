@@ -108,6 +108,8 @@ Class RH850ConfigSettingClass
                         txt.Append("     ")
                         txt.Append(.ID(8).ToString("X2")).Append(.ID(9).ToString("X2")).Append(.ID(10).ToString("X2")).Append(.ID(11).ToString("X2")).Append(" ")
                         txt.Append(.ID(12).ToString("X2")).Append(.ID(13).ToString("X2")).Append(.ID(14).ToString("X2")).Append(.ID(15).ToString("X2")).AppendLine()
+                    Else
+                        txt.AppendLine("unset")
                     End If
 
                 Else

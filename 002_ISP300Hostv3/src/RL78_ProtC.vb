@@ -373,12 +373,16 @@ Friend Class RL78ProtCConfigParameterClass
     End Sub
 
     ''' <summary>
-    ''' Shallow copy. The copy shares every List(Of Byte) and the handler list with the
-    ''' original. Editing FSWS bytes in place on one shows on the other, and setting a property
-    ''' on the copy runs the original's handlers. Assign new lists to separate them.
+    ''' The copy shares the handler list with the original, so setting a property on the copy
+    ''' runs the original's handlers; each List(Of Byte) is copied, so editing FSWS bytes in place
+    ''' on one does not show on the other.
     ''' </summary>
     Friend Function Clone() As RL78ProtCConfigParameterClass
-        Return MemberwiseClone()
+        Dim copy As RL78ProtCConfigParameterClass = MemberwiseClone()
+        copy._FSWS = New List(Of Byte)(_FSWS) : copy._FSWE = New List(Of Byte)(_FSWE)
+        copy._FRPS = New List(Of Byte)(_FRPS) : copy._FRPE = New List(Of Byte)(_FRPE)
+        copy._Id = New List(Of Byte)(_Id) : copy._EXOP = New List(Of Byte)(_EXOP)
+        Return copy
     End Function
 
 End Class

@@ -83,8 +83,8 @@ Friend MustInherit Class RV40FOptByteClass
         ' Upper bound &H100 gives 257 elements. Subclasses replace this with a 256-byte image.
         ReDim data(&H100)
 
-        ' Only type &H22 selects an RX family. Any other value yields RH850.
-        If type = &H22 Then
+        ' Only type RXv2 (&HC1) selects an RX family. Any other value yields RH850.
+        If type = CPUTypeRV40FEnum.RXv2 Then
             If DAT(infoCPU.IndexCPU).Type = &HC2 Then
                 _CPUType = CPUTypeRV40FEnum.Rx651
             Else
@@ -347,10 +347,10 @@ Class RXv2ConfigClass
         If DAT(infoCPU.IndexCPU).MRomPattern > 0 Then
             If DAT(infoCPU.IndexCPU).MRomPattern And (&H1) Then
                 buf = Data(31)
-                conf(ConfigAreaEnum.RXOPB_ROMCODE) = buf And &HFFUL
-                conf(ConfigAreaEnum.RXOPB_ROMCODE + 1) = (buf And (&HFF00UL)) >> 8
-                conf(ConfigAreaEnum.RXOPB_ROMCODE + 2) = (buf And (&HFF0000UL)) >> 16
-                conf(ConfigAreaEnum.RXOPB_ROMCODE + 3) = (buf And (&HFF000000UL)) >> 24
+                conf(ConfigAreaEnum.ROMCODE) = buf And &HFFUL
+                conf(ConfigAreaEnum.ROMCODE + 1) = (buf And (&HFF00UL)) >> 8
+                conf(ConfigAreaEnum.ROMCODE + 2) = (buf And (&HFF0000UL)) >> 16
+                conf(ConfigAreaEnum.ROMCODE + 3) = (buf And (&HFF000000UL)) >> 24
             End If
         End If
 

@@ -280,8 +280,9 @@ Friend Class frmRH850Config
     ' IDコード入力欄とIDコードデータの橋渡し
     Private Sub IDReflector(ByVal str As String)
         ' Only a full 32-character string of 16 hex pairs is taken; anything else is ignored
-        ' silently.
+        ' silently. A bad pair puts back the ID as it was before.
         If str.Length = 32 Then
+            Dim before As New List(Of Byte)(Param.ID)
             Try
                 Param.ID(0) = Convert.ToByte(str.Substring(0, 2), 16)
                 Param.ID(1) = Convert.ToByte(str.Substring(2, 2), 16)
@@ -300,6 +301,7 @@ Friend Class frmRH850Config
                 Param.ID(14) = Convert.ToByte(str.Substring(28, 2), 16)
                 Param.ID(15) = Convert.ToByte(str.Substring(30, 2), 16)
             Catch ex As Exception
+                Param.ID = before
                 MessageBox.Show("Input string is invalid.")
             End Try
         End If

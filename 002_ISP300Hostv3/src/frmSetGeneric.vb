@@ -539,7 +539,7 @@ Public Class frmSetGeneric
             End If
         Next i
 
-        If i > cpunumV3 - 1 Then
+        If i > searchcnt - 1 Then
             Exit Sub
         End If
 

@@ -462,6 +462,7 @@ End_:
             System.Windows.Forms.Application.DoEvents()
         Loop
         CloseHandles_WinUSB()
+        If OptionBytes_file IsNot Nothing Then OptionBytes_file.Close()
         wk_i2 = timeGetTime()
         Do While timeGetTime() < wk_i2 + 3
         Loop
@@ -483,7 +484,7 @@ MONI_THRU_PROC:
             End If
         Loop Until iTT = 0
 
-        currentBasic.FileNameDisp = sLeft(currentBasic.FileNameDisp & ("            "), 16)
+        currentBasic.FileNameDisp = sLeft(currentBasic.FileNameDisp & ("                "), 16)
         UserDataBuf = System.Text.Encoding.GetEncoding(932).GetBytes(currentBasic.FileNameDisp)
 
         If gshAbortFlg = 1 Then GoTo End_

@@ -200,9 +200,37 @@ Public Class DialogTests
                                              s.Button3.PerformClick()
                                              Return DialogResult.None
                                          End Function)
+        ' An emptied box leaves the key as it was with Cancel (first byte), and is 0 with Set
+        ' (second byte).
+        For Each b In {0, 1}
+            Open(Of Form4)(main.mnuSecurity, Function(s)
+                                                 Dim box = If(b = 0, s._Text_ID01, s._Text_ID02)
+                                                 Dim button = If(b = 0, s.Button2, s.Button3)
+                                                 box.Focus()
+                                                 box.Text = ""
+                                                 button.Focus()
+                                                 button.PerformClick()
+                                                 Return DialogResult.None
+                                             End Function)
+        Next
         Dim sent = Write()
-        Assert.Equal(Enumerable.Range(&HA0, 16).Select(Function(i) CByte(i)), sent(0).Skip(24).Take(16))
-        Assert.Equal(New Byte() {5, 0, 0, 5}, sent(1).Skip(26).Take(4))
+        Assert.Equal(Enumerable.Range(&HA0, 16).Select(Function(i) CByte(If(i = &HA1, 0, i))), sent(0).Skip(24).Take(16))
+        ' The protect bits go high byte first.
+        Assert.Equal(New Byte() {0, 0, 0, 5}, sent(1).Skip(26).Take(4))
+    End Sub
+
+    ' H13: choosing a CPU reloads its series' saved settings (MSPM0 too); a series dialog edits a
+    ' copy, so Cancel leaves the settings as they were.
+    <Fact>
+    Public Sub ConfigDialog_CancelKeepsSettings()
+        ChooseCpu("MSPM0-128K")
+        ChooseCpu("M4XX-256K")
+        UiThread.Run(Sub() main.chkConfEnable.Checked = True)
+        Open(Of frmNuvotonM4xxConfig)(main.mnuConfig, Function(d)
+                                                          d.CheckBoxXOM0.Checked = True
+                                                          Return DialogResult.Cancel
+                                                      End Function)
+        Assert.False(NuvotonM4xxConfig.Param.XOMEnables(0))
     End Sub
 
     ' H13: the settings of the RL78 protocol C dialog (with the Config box) are the first bytes of
