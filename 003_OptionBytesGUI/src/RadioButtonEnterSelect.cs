@@ -12,8 +12,7 @@ namespace OptionBytesGUI
     {
         protected override void OnKeyUp(KeyEventArgs e)
         {
-            // This calls the key-down handler from the key-up override.
-            base.OnKeyDown(e);
+            base.OnKeyUp(e);
 
             if (e.Key == Key.Return && this.IsFocused)
             {

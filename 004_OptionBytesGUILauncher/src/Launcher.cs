@@ -166,6 +166,7 @@ namespace OptionBytesGUILauncher
                     MessageBox.Show("GUIが見つかりませんでした。\n" + process.StartInfo.FileName, this.Text, MessageBoxButtons.OK, MessageBoxIcon.Hand);
                     // If the GUI cannot be started, the launcher closes itself.
                     this.Close();
+                    process.Dispose();
                     return;
                 }
                 this.Enabled = false;
@@ -173,6 +174,7 @@ namespace OptionBytesGUILauncher
                 // repaint meanwhile; disabling the form first stops a second launch once messages
                 // resume.
                 process.WaitForExit();
+                process.Dispose();
                 this.Enabled = true;
                 // The selection is cleared and the full list restored after each run.
                 CtrlInitialize();
@@ -196,6 +198,7 @@ namespace OptionBytesGUILauncher
         {
             ComboBoxCPU.BeginUpdate();
             ComboBoxCPU.Text = string.Empty;
+            comboboxText = string.Empty;
             ComboBoxCPU.Items.Clear();
             ComboBoxCPU.Items.AddRange(csv.GetCpuNameList);
             ComboBoxCPU.EndUpdate();
