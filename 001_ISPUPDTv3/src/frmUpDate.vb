@@ -548,7 +548,7 @@ ExitProc:
 	''' Runs after HardwareUpdate. It writes the loader first, then the main program at 0, then the
 	''' library module at &amp;H1E0000. The program count goes up only when the module write returns
 	''' 0. Returns 1 by default, 0 when WRmode is already nonzero, otherwise the result of the last
-	''' OBprogram call.
+	''' OBprogram call or of the "L" echo.
 	''' </summary>
 	Private Function SoftwareUpdate() As Integer
 		Dim ret As Short
@@ -602,7 +602,8 @@ ExitProc:
 		If ret <> 0 Then GoTo Fin
 
 		' The device must echo "L" after the loader is written before the main program is sent.
-		If standbyParrot(Asc("L")) <> 0 Then GoTo Fin
+		ret = standbyParrot(Asc("L"))
+		If ret <> 0 Then GoTo Fin
 
 
 		progress = 50
@@ -659,6 +660,7 @@ ExitProc:
 		Next
 
 		prot = FILEread2(tmpfile1, MOTmod, serial_data, ip, DIVDAT(0).adr1)
+		If showErrDialog(prot, ip, addr) = False Then GoTo Err1
 
 
 		' B.
@@ -992,6 +994,8 @@ L_1:
 								Dim firm As Byte = Loader(dat)
 								Dim other As Byte = rxbuf(ret + 1)
 								Dim third As Byte = Loader(dat + 1)
+								MsgBox("Verify Error " & addr.ToString("X6") & "h " & firm.ToString("X2") & ":" & rxbuf(ret).ToString("X2"), MsgBoxStyle.Exclamation, "Verify Error")
+								GoTo Err1
 							End If
 							dat = dat + 1
 						Next
@@ -1003,6 +1007,8 @@ L_1:
 								Dim firm As Byte = MOTmod(dat)
 								Dim other As Byte = rxbuf(ret + 1)
 								Dim third As Byte = MOTmod(dat + 1)
+								MsgBox("Verify Error " & addr.ToString("X6") & "h " & firm.ToString("X2") & ":" & rxbuf(ret).ToString("X2"), MsgBoxStyle.Exclamation, "Verify Error")
+								GoTo Err1
 							End If
 							dat = dat + 1
 						Next
@@ -1435,6 +1441,10 @@ okurikaeri:
 			FileGet(fp, MOTdat(ii - 1))
 		Next
 		FileClose(fp) ' Close file.
+		If Err.Number <> 0 Then
+			HardwareUpdate = 1
+			GoTo Err1
+		End If
 		'---------------------------------------------------------------
 
 		If VerInfo = 10 Then

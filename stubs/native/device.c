@@ -70,6 +70,13 @@ static int n_units(void)
 static int legacy(void) { return strcmp(env("ISPSTUB_DRIVER", "winusb"), "legacy") == 0; }
 static int vercode(void) { return atoi(env("ISPSTUB_VERCODE", "13")); }
 static int nslots(void) { return vercode() >= 13 ? 64 : 128; }
+static int fails(const char *what) /* ISPSTUB_FAIL: a comma list of what the unit gets wrong */
+{
+    char list[256], item[32];
+    snprintf(list, sizeof list, ",%s,", env("ISPSTUB_FAIL", ""));
+    snprintf(item, sizeof item, ",%s,", what);
+    return strstr(list, item) != NULL;
+}
 
 static void logx(int i, const char *what, const uint8_t *d, size_t n)
 {
@@ -305,7 +312,7 @@ static void unit_write(int i, const uint8_t *d, size_t n)
     case AREA: /* 001: 64-byte blocks, then 'V' */
         if (n == 1 && c == 'V') {
             snprintf((char *)t, sizeof t, "area%06X", u->start);
-            put(i, (char *)t, u->buf, u->len);
+            put(i, (char *)t, u->buf, fails((char *)t) ? 0 : u->len);
             load(u, i, (char *)t);
             reply(u, "V", 1);
             u->pos = 0;
@@ -375,7 +382,7 @@ static void unit_write(int i, const uint8_t *d, size_t n)
         reply(u, "S", 1);
         return;
     case 'L':
-        reply(u, "L", 1);
+        if (!fails("L")) reply(u, "L", 1);
         return;
     case 0xEE:
         version(u);

@@ -50,7 +50,9 @@ Public Class UpdateTests
 
     ''' <summary>The unit the stand-in gives: Nothing leaves a setting at its default.</summary>
     Private Sub SetUnit(Optional ByVal revision As String = Nothing, Optional ByVal version As String = Nothing,
-                        Optional ByVal vercode As String = Nothing, Optional ByVal dir As String = Nothing)
+                        Optional ByVal vercode As String = Nothing, Optional ByVal dir As String = Nothing,
+                        Optional ByVal fail As String = Nothing)
+        Environment.SetEnvironmentVariable("ISPSTUB_FAIL", fail)
         Environment.SetEnvironmentVariable("ISPSTUB_REVISION", revision)
         Environment.SetEnvironmentVariable("ISPSTUB_VERSION", version)
         Environment.SetEnvironmentVariable("ISPSTUB_VERCODE", vercode)
@@ -59,7 +61,7 @@ Public Class UpdateTests
 
     ''' <summary>Leaves the stand-in at its defaults for the other tests.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each name In {"ISPSTUB_REVISION", "ISPSTUB_VERSION", "ISPSTUB_VERCODE", "ISPSTUB_DIR"}
+        For Each name In {"ISPSTUB_REVISION", "ISPSTUB_VERSION", "ISPSTUB_VERCODE", "ISPSTUB_DIR", "ISPSTUB_FAIL"}
             Environment.SetEnvironmentVariable(name, Nothing)
         Next
         If Directory.Exists(unitDir) Then Directory.Delete(unitDir, True)
@@ -189,13 +191,17 @@ Public Class UpdateTests
     End Sub
 
     ' A unit that keeps nothing reads back &HFF: the FPGA verify fails, or (with an FPGA image of
-    ' &HFF) the main program's verify; "Write Error!" and no count.
+    ' &HFF) the loader's verify (its zero padding from 100h); a unit that keeps nothing of the
+    ' library module fails its verify, and one that does not echo "L" stops the update before the
+    ' main program. "Write Error!" and no count.
     <Theory>
-    <InlineData(1, "Verify Error  ADR:000000h FILE=01h,ROM=FFh")>
-    <InlineData(&HFF, "Verify Error 000000h 01:FF")>
-    Public Sub VerifyMismatch_Reported(ByVal fpgaFill As Byte, ByVal message As String)
+    <InlineData(1, Nothing, "Verify Error  ADR:000000h FILE=01h,ROM=FFh")>
+    <InlineData(&HFF, Nothing, "Verify Error 000100h 00:FF")>
+    <InlineData(1, "area1E0000", "Verify Error 1E0000h 01:FF")>
+    <InlineData(1, "L", "Write Error!")>
+    Public Sub WriteFault_Reported(ByVal fpgaFill As Byte, ByVal fail As String, ByVal message As String)
         WriteFirm(fpgaFill)
-        SetUnit(dir:=Path.Combine(unitDir, "missing", "dir"))
+        SetUnit(dir:=If(fail Is Nothing, Path.Combine(unitDir, "missing", "dir"), Nothing), fail:=fail)
         Dim label As String = Nothing
         Dim texts = Run(3, Sub(f) f.btnStartUpdate.PerformClick(), label)
 
@@ -203,6 +209,22 @@ Public Class UpdateTests
         Assert.Contains(texts, Function(t) t.Contains("Write Error!"))
         Assert.DoesNotContain(texts, Function(t) t.Contains("Please Restart"))
         Assert.Equal("PGM Count:    3", label)
+    End Sub
+
+    ' An FPGA image that another program holds can't be read: nothing is written, "Write Error!".
+    <Fact>
+    Public Sub UnreadableFpgaFile_Reported()
+        WriteFirm(Nothing)
+        SetUnit()
+        Dim texts As List(Of String)
+        Dim rpd As String = Path.Combine(Path.GetDirectoryName(GetType(frmUpDate).Assembly.Location), "Firm", "REVBB01.rpd")
+        Using held As New FileStream(rpd, FileMode.Open, FileAccess.Read, FileShare.None)
+            texts = Run(0, Sub(f) f.btnStartUpdate.PerformClick())
+        End Using
+
+        Assert.Contains(texts, Function(t) t.Contains("Write Error!"))
+        Assert.DoesNotContain(texts, Function(t) t.Contains("Please Restart"))
+        Assert.Null(Stored("fpga"))
     End Sub
 
     ' U4 and U7: Clear Count, then the count saved on close is what the next start shows.

@@ -167,7 +167,7 @@ Namespace WinUsbDemo
 
             ' pathname must be allocated by the caller with a slot for every distinct path.
             ' Entries are written by index without resizing, so one path too many raises
-            ' IndexOutOfRangeException, which is rethrown.
+            ' IndexOutOfRangeException, which is rethrown once the set and the buffer are freed.
             Dim bufferSize As Integer
             Dim detailDataBuffer As IntPtr
             Dim deviceInfoSet As IntPtr
@@ -293,12 +293,13 @@ Namespace WinUsbDemo
                         ' and stops at the null terminator. The path starts at offset 4 on both
                         ' 32-bit and 64-bit, while cbSize is 6 on 32-bit Unicode (4 + 2) and 8 on
                         ' 64-bit because of padding.
-                        mystr = Marshal.PtrToStringAuto(pd)
+                        If success Then mystr = Marshal.PtrToStringAuto(pd)
 
 
                         ' The first path is stored without a duplicate check because the list is
-                        ' still empty.
-                        If chk < 1 Then
+                        ' still empty. A failed second call (the device went away) leaves no path.
+                        If Not success Then
+                        ElseIf chk < 1 Then
                             If mystr = "\\?\usb#vid_2801&pid_c005#5&33dc01fa&0&2#{86e9b3e3-6230-483c-80fc-668fb57fb306}" Then mystr = "\\?\usb#vid_2801&pid_c005#5&33dc01fa&0&2#{86e9b3e3-6230-483c-80fc-668fb57fb306}"
                             pathname(chk) = mystr
                             chk = chk + 1
@@ -332,6 +333,7 @@ Namespace WinUsbDemo
                         ' Freed on each pass because every interface gets its own buffer, sized by
                         ' the first detail call.
                         Marshal.FreeHGlobal(detailDataBuffer)
+                        detailDataBuffer = IntPtr.Zero
 
 
                         ' Advances only after a successful enumeration. The loop ends at the first
@@ -349,6 +351,8 @@ Namespace WinUsbDemo
                 Return chk
 
             Catch ex As Exception
+                Marshal.FreeHGlobal(detailDataBuffer)
+                SetupDiDestroyDeviceInfoList(deviceInfoSet)
                 Throw
 
 

@@ -600,11 +600,11 @@ ErrHandler:
             End If
 
             dev_info.cmd_OutPipe = pipeinfo(0).PipeId
+            dev_info.cmd_InPipe = pipeinfo(1).PipeId
             success = SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.IGNORE_SHORT_PACKETS, Convert.ToByte(False))
 
             success = SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, lengthReceived)
 
-            dev_info.cmd_InPipe = pipeinfo(1).PipeId
             ' Convert.ToByte(False) is 0 and selects the Byte overload, which sends a 1-byte
             ' policy value.
             success = SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, POLICY_TYPE.IGNORE_SHORT_PACKETS, Convert.ToByte(False))
