@@ -7,6 +7,7 @@ Public Class Form_SETUP
         ' A runtime error skips to the next statement instead of leaving the loop. It is cleared
         ' at the end.
         On Error Resume Next
+        Dim selected As Integer = currentDevIndex
         If frmMain.chkAll.Checked = True Then
             For index = 0 To UBound(USB_Device)
 
@@ -15,18 +16,22 @@ Public Class Form_SETUP
                 If (frmMain.cmbSN.Items.Count - 1) < index Then
                     Exit For
                 End If
-                ' currentDevIndex is shared. After a write to all units it stays at the last index
-                ' tried, and later reads use that unit.
+                ' currentDevIndex is shared; the selected unit is restored after the loop.
                 currentDevIndex = index
 
                 ' Writing stops at the first unit that fails, and later units are left unchanged.
+                ' A failure, or an error skipped here, is reported.
                 If procWriteSetting() = False Then
+                    MsgDisplay(9, MsgBoxStyle.OkOnly)
                     Exit For
                 End If
             Next
+            currentDevIndex = selected
 
         Else
-            procWriteSetting()
+            If procWriteSetting() = False Then
+                MsgDisplay(9, MsgBoxStyle.OkOnly)
+            End If
         End If
 
         Err.Clear()

@@ -99,16 +99,22 @@ Public Class frmDivider
 		Area = AreaCombo.SelectedIndex + 1
 		' Base-16 parsing reads eight digits with the top bit set as a negative number. For
 		' example, "FFFFFFFF" gives -1 and "80000000" gives -2147483648.
-		StaAdr0 = Convert.ToInt32(TextBox1.Text, &H10)
-		Siz0 = Convert.ToInt32(TextBox6.Text, &H10)
-		StaAdr1 = Convert.ToInt32(TextBox2.Text, &H10)
-		Siz1 = Convert.ToInt32(TextBox7.Text, &H10)
-		StaAdr2 = Convert.ToInt32(TextBox3.Text, &H10)
-		Siz2 = Convert.ToInt32(TextBox8.Text, &H10)
-		StaAdr3 = Convert.ToInt32(TextBox4.Text, &H10)
-		Siz3 = Convert.ToInt32(TextBox9.Text, &H10)
-		StaAdr4 = Convert.ToInt32(TextBox5.Text, &H10)
-		Siz4 = Convert.ToInt32(TextBox10.Text, &H10)
+		Try
+			StaAdr0 = Convert.ToInt32(TextBox1.Text, &H10)
+			Siz0 = Convert.ToInt32(TextBox6.Text, &H10)
+			StaAdr1 = Convert.ToInt32(TextBox2.Text, &H10)
+			Siz1 = Convert.ToInt32(TextBox7.Text, &H10)
+			StaAdr2 = Convert.ToInt32(TextBox3.Text, &H10)
+			Siz2 = Convert.ToInt32(TextBox8.Text, &H10)
+			StaAdr3 = Convert.ToInt32(TextBox4.Text, &H10)
+			Siz3 = Convert.ToInt32(TextBox9.Text, &H10)
+			StaAdr4 = Convert.ToInt32(TextBox5.Text, &H10)
+			Siz4 = Convert.ToInt32(TextBox10.Text, &H10)
+		Catch ex As Exception
+			' An empty box or one of more than eight hex digits is refused.
+			MsgBox("Input start address and size in hex.", MsgBoxStyle.OkOnly)
+			Exit Sub
+		End Try
 
 		'パス確認
 		If TextBox11.Text = "" Then
@@ -125,9 +131,11 @@ Public Class frmDivider
 
 		'ファイル名確認
 		path = TextBox11.Text & "\"
-		' All five names are checked and cleared before anything is divided, including names in
-		' rows that are disabled. If a later name is empty, the files for the earlier names have
-		' already been deleted by then.
+		' The names of the rows in use are checked, then their files cleared, before anything is
+		' divided; an empty name stops the divide before any file is deleted.
+		For Each txtbox As TextBox In New TextBox() {txtFileNameMain, txtFileNameA, txtFileNameB, txtFileNameC, txtFileNameD}
+			If txtbox.Text = "" AndAlso checkFilenameOutput(path, txtbox, "") = False Then Exit Sub
+		Next
 		If checkFilenameOutput(path, txtFileNameMain, Filename1) = False Then Exit Sub
 		If checkFilenameOutput(path, txtFileNameA, Filename2) = False Then Exit Sub
 		If checkFilenameOutput(path, txtFileNameB, Filename3) = False Then Exit Sub
@@ -218,7 +226,10 @@ Public Class frmDivider
 		returnvalue = False
 		''確認
 
-		If txtbox.Text = "" Then
+		' A row that is not in use keeps its file, and its name is not sent.
+		If txtbox.Enabled = False Then
+			returnvalue = True
+		ElseIf txtbox.Text = "" Then
 			MsgBox("Input file-name.", MsgBoxStyle.OkOnly)
 			txtbox.Select()
 		Else
@@ -422,7 +433,7 @@ Public Class frmDivider
 			FBD.SelectedPath = "C:\"
 		Else
 			'パスを取得
-			path = System.IO.Path.GetDirectoryName(TextBox11.Text)
+			path = TextBox11.Text
 			If System.IO.Directory.Exists(path) Then
 				FBD.SelectedPath = path
 			Else

@@ -12,7 +12,7 @@ Public Class frmM1
         Dim iRet As Integer
         Dim NowSerialList(bufsize) As Byte
         Dim bytesRead As Integer
-        Dim Acttimer As Short
+        Dim Acttimer As Integer
 
 
         On Error Resume Next
@@ -46,7 +46,7 @@ Public Class frmM1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim bytesWritten As Integer
-        Dim Acttimer As Short
+        Dim Acttimer As Integer
 
         ''from maintenance dao take serial no
         Dim tmp() As Byte
@@ -65,9 +65,9 @@ Public Class frmM1
 
                 giHandleNum = Mpage
 
-                ' Only the first nine bytes of the code page 932 encoding are sent, so the entered
-                ' serial number must encode to at least nine bytes.
-                tmp = System.Text.Encoding.GetEncoding(932).GetBytes(TextBox1.Text)
+                ' Only the first nine bytes of the code page 932 encoding are sent; a shorter
+                ' serial number is padded with spaces, as the list shows it.
+                tmp = System.Text.Encoding.GetEncoding(932).GetBytes(TextBox1.Text & Space(9))
                 ' The frame is ten bytes, this leading byte plus nine serial bytes, matching the
                 ' length passed to the send call.
                 gbTxbuf(0) = &HC1

@@ -32,6 +32,20 @@ Public Class DeviceTests
                                  Module1.currentDevIndex = 0
                                  Assert.Equal(0, Module1.GetSetup(0, 16))
                                  Assert.Equal(setup, Module1.gbSetupstr.Take(16).ToArray())
+
+                                 ' Each unit's read pipe gets the 3 s timeout; a job's own timeout
+                                 ' reaches both pipes of the unit it opens.
+                                 Dim usb As New WinUsbDemo.WinUsbDevice, ms As UInteger
+                                 For Each d In Module1.USB_Device.Take(2)
+                                     usb.GetPipePolicy(d.USB_DevInfo, d.USB_DevInfo.cmd_InPipe, 3, ms)
+                                     Assert.Equal(3000UI, ms)
+                                 Next
+                                 Assert.Equal(0, Module1.open_USB(0, 768000))
+                                 Dim dev = Module1.USB_Device(0).USB_DevInfo
+                                 For Each pipe In {dev.cmd_InPipe, dev.cmd_OutPipe}
+                                     usb.GetPipePolicy(dev, pipe, 3, ms)
+                                     Assert.Equal(768000UI, ms)
+                                 Next
                              Finally
                                  Module1.CloseHandles_WinUSB()
                              End Try

@@ -109,11 +109,20 @@ Public Class DialogTests
                                                             Dim later As New Timer With {.Interval = 10}
                                                             AddHandler later.Tick, Sub()
                                                                                        later.Stop()
-                                                                                       d.Divide.PerformClick()
+                                                                                       ' An empty size box is refused with a message.
+                                                                                       Dim size = d.TextBox6.Text
+                                                                                       d.TextBox6.Text = ""
+                                                                                       Try
+                                                                                           d.Divide.PerformClick()
+                                                                                       Finally
+                                                                                           d.TextBox6.Text = size
+                                                                                           d.Divide.PerformClick()
+                                                                                       End Try
                                                                                    End Sub
                                                             later.Start()
                                                             Return DialogResult.None
                                                         End Function)
+        Assert.Contains("Input start address and size in hex.", seen)
         Assert.Contains("3 Files Created", seen)
         Assert.Contains("S1134000000102030405060708090A0B0C0D0E0F34", File.ReadAllText(Path.Combine(output, "MainProg.mot")))
         Assert.Contains("S1132000A0A1A2A3A4A5A6A7A8A9AAABACADAEAF54", File.ReadAllText(Path.Combine(output, "DataBlkA.mot")))
@@ -165,6 +174,14 @@ Public Class DialogTests
         Assert.Equal("NEW000123", File.ReadAllText(Path.Combine(units, "unit2", "serial")))
         Assert.Equal("NEW000123", main.cmbSN.Text)
         Assert.Equal(main.cmbSN.SelectedIndex, Module1.currentDevIndex)
+
+        ' A shorter serial number is sent padded with spaces.
+        Open(Of frmM1)(main.mnuMaintenance, Function(m)
+                                                m.TextBox1.Text = "AB"
+                                                m.Button1.PerformClick()
+                                                Return DialogResult.Cancel
+                                            End Function)
+        Assert.Equal("AB       ", File.ReadAllText(Path.Combine(units, "unit2", "serial")))
     End Sub
 
     ' H11: the slot chosen in File No. becomes the page.

@@ -447,8 +447,8 @@ L0:     ' ::::: anything else
             ' Disable Auto Suspend for the Le loader.
             SetPowerPolicy_64(dev_info, &H81, 0)
 
-            ' set the ID and direction of the outgoing pipe
-            dev_info.cmd_OutPipe = lPipes(0).PipeId
+            ' set the ID and direction of the incoming pipe
+            dev_info.cmd_InPipe = lPipes(1).PipeId
 
             ' do not automatically handle short packets
             SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, 4, Convert.ToByte(False))
@@ -462,8 +462,8 @@ L0:     ' ::::: anything else
                 setValue = 0
             End If
 
-            ' set the ID and direction of the incoming pipe
-            dev_info.cmd_InPipe = lPipes(1).PipeId
+            ' set the ID and direction of the outgoing pipe
+            dev_info.cmd_OutPipe = lPipes(0).PipeId
 
             ' do not automatically handle short packets
             SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, 4, Convert.ToByte(False))
@@ -535,8 +535,8 @@ L0:
             ' Disable Auto Suspend for the Le loader.
             SetPowerPolicy_64(dev_info, &H81, 0)
 
-            ' set the ID and direction of the outgoing pipe
-            dev_info.cmd_OutPipe = lPipes(0).PipeId
+            ' set the ID and direction of the incoming pipe
+            dev_info.cmd_InPipe = lPipes(1).PipeId
 
             ' do not automatically handle short packets
             SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, 4, Convert.ToByte(False))
@@ -545,13 +545,13 @@ L0:
             SetPipeTimeout_64(dev_info, dev_info.cmd_InPipe, timeout)
 
             'verifying that set pipe timeout value was set correctly to read back argument
-            GetPipePolicy(dev_info, dev_info.cmd_OutPipe, 2 + 1, setValue)
-            If timeout <> 3000 Then
-                timeout = 0
+            GetPipePolicy(dev_info, dev_info.cmd_InPipe, 2 + 1, setValue)
+            If timeout <> setValue Then
+                setValue = 0
             End If
 
-            ' set the ID and direction of the incoming pipe
-            dev_info.cmd_InPipe = lPipes(1).PipeId
+            ' set the ID and direction of the outgoing pipe
+            dev_info.cmd_OutPipe = lPipes(0).PipeId
 
             ' do not automatically handle short packets
             SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, 4, Convert.ToByte(False))
@@ -561,8 +561,8 @@ L0:
 
             'verifying that set pipe timeout value was set correctly to read back argument
             GetPipePolicy(dev_info, dev_info.cmd_OutPipe, 2 + 1, setValue)
-            If timeout <> 3000 Then
-                timeout = 0
+            If timeout <> setValue Then
+                setValue = 0
             End If
 
             ' Give them colors
