@@ -9,8 +9,8 @@ Public Class Dialog3
         Dim file_name As String
         Dim cpuname As String
         Dim FileNameBuf(18) As Byte
-        ' Any error after this line, such as an unreadable path or a file too short for the
-        ' offsets read below, skips to the next statement instead of leaving the handler.
+        ' Any error after this line, such as an unreadable path, skips to the next statement
+        ' instead of leaving the handler.
         On Error Resume Next
         If Text2.Text = "" Then
             MsgBox("please select file.")
@@ -23,7 +23,8 @@ Public Class Dialog3
         Else
             Dim DataBuf() As Byte
             DataBuf = File.ReadAllBytes(Text2.Text)
-            If DataBuf(&H0) <> &HA Then
+            ' A file too short for the version bytes read below (up to offset 65) is no SD data.
+            If DataBuf.Length < 66 OrElse DataBuf(&H0) <> &HA Then
                 MsgBox("This file is not SD data.")
                 attend_version.Text = ""
                 filename_is.Text = ""
@@ -103,6 +104,7 @@ Public Class Dialog3
         FileNameBuf(i) = 0
         file_name = Encoding.GetEncoding(932).GetString(FileNameBuf)
         ' cpu name
+        Array.Clear(FileNameBuf, 0, FileNameBuf.Length)
         For i = 0 To 13
             FileNameBuf(i) = DataBuf(47 + i)
         Next

@@ -152,7 +152,7 @@ Public Class RA_M33Class
               Try
                   ' One KEY=0xHEX entry per line, read as Shift_JIS; unrecognised keys are
                   ' skipped and a key that repeats keeps its last value.
-                  Dim sr As New System.IO.StreamReader(path, _
+                  Using sr As New System.IO.StreamReader(path, _
                                                      System.Text.Encoding.GetEncoding("shift_jis"))
                   Do While sr.Peek() > -1
                       Dim linestr As String = sr.ReadLine()
@@ -174,6 +174,7 @@ Public Class RA_M33Class
                           Me.DATA_SEC = KByte(size)
                       End If
                   Loop
+                  End Using
               Catch ex As Exception
                   Throw New Exception("Decode of rpd-file failed.")
               End Try
@@ -230,7 +231,7 @@ Public Class RA_M33Class
 
           Public Sub DecodeBase64(ByVal path As String)
               Try
-                  Dim sr As New System.IO.StreamReader(path, _
+                  Using sr As New System.IO.StreamReader(path, _
                                                  System.Text.Encoding.GetEncoding("shift_jis"))
                   Dim encode As String = ""
                   Do While sr.Peek() > -1
@@ -247,6 +248,7 @@ Public Class RA_M33Class
                   Array.Copy(decode, 24, Me.ESKY, 0, 32)
                   Array.Copy(decode, 56, Me.IVEC, 0, 16)
                   Array.Copy(decode, 72, Me.EOKY, 0, 32)
+                  End Using
               Catch ex As Exception
                   Throw New Exception("Decode of rkey-file failed.")
               End Try

@@ -228,7 +228,7 @@ Public Class frmRA_M33Config
 
         Try
 
-            Dim dlg As New System.Windows.Forms.OpenFileDialog
+            Using dlg As New System.Windows.Forms.OpenFileDialog
 
             dlg.InitialDirectory = currentBasic.DirDefault
             dlg.Filter = filter
@@ -247,6 +247,7 @@ Public Class frmRA_M33Config
             End If
 
             Return True
+            End Using
 
         Catch ex As Exception
 
