@@ -124,6 +124,12 @@ Public Class JobTests
         Choose("GENERIC-256K", Pattern(&H40000), 3)
         Assert.Contains("Flash memory Full", Click(main.btnWrite))
         Assert.False(IO.File.Exists(Path.Combine(unitDir, "page03")))
+
+        ' A THRU page is not erased, and nothing is written with a zero clock; each says why.
+        Choose("GENERIC-256K", Pattern(16), 20)
+        Assert.Contains("Cannot erase on THRU", Click(main.btnErase))
+        UiThread.Run(Sub() main.txtClock.Text = "0")
+        Assert.Contains("P-Clock is Zero", Click(main.btnWrite))
     End Sub
 
     ' H15: the choices are saved on close and restored at the next start.
