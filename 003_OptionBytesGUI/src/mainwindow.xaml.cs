@@ -99,9 +99,9 @@ namespace OptionBytesGUI
 
             using (StreamReader sr = new StreamReader(xmlFile, Encoding.UTF8))
             {
-                using (XmlReader xxr = XmlReader.Create(sr, settings))
+                using (XmlReader xmlReader = XmlReader.Create(sr, settings))
                 {
-                    ss = (AppSetting)serializer.Deserialize(xxr);
+                    ss = (AppSetting)serializer.Deserialize(xmlReader);
                 }
             }
             // A file that deserializes but has no channel settings is treated as a failed read.
@@ -117,11 +117,7 @@ namespace OptionBytesGUI
         /// </summary>
         private void SetBinding(AppSetting appset)
         {
-            // This first instance is replaced at once by obj below.
             NvBindingData = new BindItem();
-
-            BindItem obj = new BindItem();
-            NvBindingData = obj;
 
             int bindingAreaCount = 0;
 
@@ -319,7 +315,7 @@ namespace OptionBytesGUI
         private void ChangeOptionByteParam(Paramter param)
         {
             //Visbility Collapsedは（画面に表示しない＝参照されない）はオプションバイトを上書きせず初期値とする
-            if ((byte)param.Visibility == (byte)Visibility.Visible || param.reserve == true)
+            if (param.Visibility == Visibility.Visible || param.reserve == true)
             {
                 uint setvar = 0;
                 string setstr = param.Value;
