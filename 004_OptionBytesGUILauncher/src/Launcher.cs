@@ -81,16 +81,16 @@ namespace OptionBytesGUILauncher
             string tmpStr = ComboBoxCPU.Text;
 
             // はじめのCPUのリストに入力文字列が一致するかを検索
-            bool find = true;
-            foreach (string i in csv.GetCpuNameList)
+            bool noMatch = true;
+            foreach (string cpuName in csv.GetCpuNameList)
             {
                 // 入力文字列を部分文字列として含むCPU名
-                if (i.Contains(tmpStr)) { find = false; break; }
+                if (cpuName.Contains(tmpStr)) { noMatch = false; break; }
             }
 
-            // find stays true only when no CPU name contains the text. Contains is case-sensitive,
+            // noMatch stays true only when no CPU name contains the text. Contains is case-sensitive,
             // and an empty text matches every name, so deleting everything shows the full list.
-            if (find == true)
+            if (noMatch == true)
             {
                 // 一致する文字列がないのでドロップダウンを閉じる
                 ComboBoxCPU.DroppedDown = false;
@@ -100,10 +100,10 @@ namespace OptionBytesGUILauncher
             {
                 // 新規のリストを代入
                 ComboBoxCPU.Items.Clear();
-                foreach (string i in csv.GetCpuNameList)
+                foreach (string cpuName in csv.GetCpuNameList)
                 {
                     // 入力文字列を部分文字列として含むCPU名
-                    if (i.Contains(tmpStr)) { ComboBoxCPU.Items.Add(i); }
+                    if (cpuName.Contains(tmpStr)) { ComboBoxCPU.Items.Add(cpuName); }
                 }
             }
                 
