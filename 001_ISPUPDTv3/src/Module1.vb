@@ -127,8 +127,8 @@ Module Module1
     ''' An upper bound of 256 gives 257 bytes each.
     ''' </summary>
     Public txbuf(256), txbuf2(256), rxbuf(256) As Byte
-    Public Module_Renamed(10000) As Byte
-    Public Module_Renamed_FFB000(10000) As Byte
+    Public ModuleImage(10000) As Byte
+    Public ModuleImage_FFB000(10000) As Byte
     Public Loader(10000) As Byte
     Public flg_USBDriver As Int32 = 0 '20130629
     Private myDeviceManagement As New DeviceManagement

@@ -112,8 +112,8 @@ Friend Class frmUpDate
 	End Sub
 
 	''' <summary>
-	''' Reads version and revision, then has the matching DLL routines fill Module_Renamed,
-	''' Module_Renamed_FFB000 and their sizes, which BootStart uploads later. A failed read ends the
+	''' Reads version and revision, then has the matching DLL routines fill ModuleImage,
+	''' ModuleImage_FFB000 and their sizes, which BootStart uploads later. A failed read ends the
 	''' whole process with End.
 	''' </summary>
 	Private Function getVersetDLL() As Boolean
@@ -144,12 +144,12 @@ Friend Class frmUpDate
 		If LCD_IS_M95110(rev) Then
 			'M95110, M95110Q rev>=9024
 			' CPLD Revsn問わず実施　すべてのライブラリで実装したため、ここでは時限措置は削除　H29.9.28
-			DLL1653F_M95110_FFB000(Module_Renamed_FFB000(0), moduleSizeFFB000, sizeWork)
-			DLL1653F_M95110(Module_Renamed(0), moduleSize, sizeWork)
+			DLL1653F_M95110_FFB000(ModuleImage_FFB000(0), moduleSizeFFB000, sizeWork)
+			DLL1653F_M95110(ModuleImage(0), moduleSize, sizeWork)
 		Else
 			'旧LIB 長らく１本運用されていたため、帰還創出する場合も古い版wの仕様でよい
-			DLL1653F_S1D_FFB000(Module_Renamed_FFB000(0), moduleSizeFFB000, sizeWork)
-			DLL1653F_S1D(Module_Renamed(0), moduleSize, sizeWork)
+			DLL1653F_S1D_FFB000(ModuleImage_FFB000(0), moduleSizeFFB000, sizeWork)
+			DLL1653F_S1D(ModuleImage(0), moduleSize, sizeWork)
 		End If
 		iModuleSize = moduleSize
 		iModuleSize_FFB000 = moduleSizeFFB000
@@ -754,8 +754,8 @@ Err1:
 	End Function
 
 	''' <summary>
-	''' Writes one area of device memory. BootStart uploads Module_Renamed for ROM or
-	''' Module_Renamed_FFB000 for LOADER; FROM uploads nothing. The device must then answer "R", the
+	''' Writes one area of device memory. BootStart uploads ModuleImage for ROM or
+	''' ModuleImage_FFB000 for LOADER; FROM uploads nothing. The device must then answer "R", the
 	''' host sends "O" with the start address and endblk, and the device must answer "S". Data goes
 	''' in 64-byte chunks, "V" must be echoed, and the device sends the data back for verify.
 	''' Returns 0 only when every step succeeds.
@@ -782,11 +782,11 @@ Err1:
 		block = endblk
 
 		If updateMode = enUpdateMode.ROM Then
-			If BootStart(Module_Renamed, iModuleSize) = 1 Then
+			If BootStart(ModuleImage, iModuleSize) = 1 Then
 				GoTo Err1
 			End If
 		ElseIf updateMode = enUpdateMode.LOADER Then
-			If BootStart(Module_Renamed_FFB000, iModuleSize_FFB000) = 1 Then
+			If BootStart(ModuleImage_FFB000, iModuleSize_FFB000) = 1 Then
 				GoTo Err1
 			End If
 		End If
