@@ -129,7 +129,7 @@ Friend Class frmUpDate
 
 		Dim moduleSize As Short
 		Dim moduleSizeFFB000 As Short
-		Dim sizeWork As Short
+		Dim moduleVer As Short
 
 		'CPLDリビジョンにより、DLLに渡す鉄板数を変更する。
 		'M95110以降のCPLDは、鉄板数上位1byteを別に渡すため。
@@ -144,12 +144,12 @@ Friend Class frmUpDate
 		If LCD_IS_M95110(rev) Then
 			'M95110, M95110Q rev>=9024
 			' CPLD Revsn問わず実施　すべてのライブラリで実装したため、ここでは時限措置は削除　H29.9.28
-			DLL1653F_M95110_FFB000(ModuleImage_FFB000(0), moduleSizeFFB000, sizeWork)
-			DLL1653F_M95110(ModuleImage(0), moduleSize, sizeWork)
+			DLL1653F_M95110_FFB000(ModuleImage_FFB000(0), moduleSizeFFB000, moduleVer)
+			DLL1653F_M95110(ModuleImage(0), moduleSize, moduleVer)
 		Else
 			'旧LIB 長らく１本運用されていたため、帰還創出する場合も古い版wの仕様でよい
-			DLL1653F_S1D_FFB000(ModuleImage_FFB000(0), moduleSizeFFB000, sizeWork)
-			DLL1653F_S1D(ModuleImage(0), moduleSize, sizeWork)
+			DLL1653F_S1D_FFB000(ModuleImage_FFB000(0), moduleSizeFFB000, moduleVer)
+			DLL1653F_S1D(ModuleImage(0), moduleSize, moduleVer)
 		End If
 		iModuleSize = moduleSize
 		iModuleSize_FFB000 = moduleSizeFFB000
@@ -1414,8 +1414,8 @@ okurikaeri:
 		Dim percent As Short
 
 		' get a_length
-		Dim myAsciiList As System.IO.FileInfo = New System.IO.FileInfo(FileNameFPGA)
-		size = myAsciiList.Length
+		Dim fpgaFileInfo As System.IO.FileInfo = New System.IO.FileInfo(FileNameFPGA)
+		size = fpgaFileInfo.Length
 
 		On Error Resume Next
 

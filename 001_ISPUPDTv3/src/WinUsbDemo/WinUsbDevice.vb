@@ -574,7 +574,7 @@ ErrHandler:
 
             ' Passed below as the transfer timeout. Being UInt32, it selects the 4-byte
             ' SetPipePolicy_64 overload, and a timeout of 0 means a transfer waits with no limit.
-            Dim lengthReceived As UInt32 = 0
+            Dim pipeTimeout As UInt32 = 0
 
 
             ' get pipe info
@@ -603,14 +603,14 @@ ErrHandler:
             dev_info.cmd_InPipe = pipeinfo(1).PipeId
             success = SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.IGNORE_SHORT_PACKETS, Convert.ToByte(False))
 
-            success = SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, lengthReceived)
+            success = SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, pipeTimeout)
 
             ' Convert.ToByte(False) is 0 and selects the Byte overload, which sends a 1-byte
             ' policy value.
             success = SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, POLICY_TYPE.IGNORE_SHORT_PACKETS, Convert.ToByte(False))
 
 
-            success = SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, lengthReceived)
+            success = SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, pipeTimeout)
 
             ' Policy results are overwritten without being checked, so 0 means only that
             ' WinUsb_Initialize succeeded and nothing threw.
