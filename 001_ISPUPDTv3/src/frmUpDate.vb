@@ -189,7 +189,7 @@ Friend Class frmUpDate
         End If
     End Sub
 
-	Private Sub Form1_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+	Private Sub frmUpDate_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		Dim ret As Short
 		Dim mseg As New StringBuilder(1000)
 		'２重起動禁止にする
@@ -222,7 +222,7 @@ Friend Class frmUpDate
 
 
     'UPGRADE_NOTE: フォーム オブジェクトの外観が破棄されるとき、Form_Unload は新しいオブジェクト 'Me の外観にアクセスする可能性があります。
-    Private Sub Form1_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Closed
+    Private Sub frmUpDate_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Closed
 
         Dim ret As Integer
 
@@ -2002,7 +2002,7 @@ Err1:
 	End Sub
 
 
-	Private Sub lblCntF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblIndicator.Click
+	Private Sub lblIndicator_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblIndicator.Click
 
 	End Sub
 
