@@ -597,7 +597,7 @@ Dev_cont4:
         Else
             ' hDeviceHandle keeps the open old-driver handle that usb_tx and usb_rx use.
             USBcheck = &H1
-            flg_USBDriver = &H1
+            flg_USBDriver = USBDriverold
             Exit Function
             '20130625
         End If

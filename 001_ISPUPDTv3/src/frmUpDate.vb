@@ -226,18 +226,18 @@ Friend Class frmUpDate
 
         Dim ret As Integer
 
-        ' gOpen = -1 marks an open handle. flg_USBDriver 1 closes it with CloseHandle, and 0
-        ' closes it through CloseHandles_WinUSB.
+        ' gOpen = -1 marks an open handle. flg_USBDriver USBDriverold closes it with CloseHandle, and
+        ' USBDriver4103 closes it through CloseHandles_WinUSB.
         If gOpen = -1 Then
             ' Select Case
             Select Case flg_USBDriver
-                Case 1
+                Case USBDriverold
                     If CloseHandle(hDeviceHandle) = 0 Then
                         ret = 1 'close error
                     Else
                         ret = 0 ' no error
                     End If
-                Case 0
+                Case USBDriver4103
                     CloseHandles_WinUSB()
                     ret = 0 ' no error
             End Select
@@ -517,14 +517,14 @@ ExitProc:
 
 		txbuf(0) = sig
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				If usb_tx(txbuf, 1) Then
 					Return ret
 				End If
 				If usb_rx(rxbuf, 1) Then
 					Return ret
 				End If
-			Case 0
+			Case USBDriver4103
                 If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 1) Then Return ret
                 If Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                            USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
@@ -694,13 +694,13 @@ Err1:
 		If gOpen = -1 Then
 			' Select Case
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If CloseHandle(hDeviceHandle) = 0 Then
 						closeRet = 1 'close error
 					Else
 						closeRet = 0 ' no error
 					End If
-				Case 0
+				Case USBDriver4103
 					CloseHandles_WinUSB()
 					closeRet = 0 ' no error
 			End Select
@@ -792,9 +792,9 @@ Err1:
 		End If
 
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				If usb_rx(rxbuf, 4) Then GoTo Err1
-			Case 0
+			Case USBDriver4103
 
 				If Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
 								   USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
@@ -823,22 +823,22 @@ Err1:
 			txbuf(10) = roundup Mod 256
 
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If usb_tx(txbuf, 11) Then
 						GoTo Err1
 					End If
-				Case 0
+				Case USBDriver4103
 					If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 11) Then
 						GoTo Err1
 					End If
 			End Select
 
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If usb_rx(rxbuf, 1) Then
 						GoTo Err1
 					End If
-				Case 0
+				Case USBDriver4103
 					If Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
 							   USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
 							   rxbuf, 1, usb_data_count) Then
@@ -880,7 +880,7 @@ L_1:
 					End If
 					dat = dat + 64
 					Select Case flg_USBDriver
-						Case 1
+						Case USBDriverold
 							If usb_tx(txbuf, 64) Then
 								GoTo Err1
 							End If
@@ -889,7 +889,7 @@ L_1:
 							If usb_rx(rxbuf, 1) Then
 								GoTo Err1
 							End If
-						Case 0
+						Case USBDriver4103
 							If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 64) Then
 								GoTo Err1
 							End If
@@ -957,9 +957,9 @@ L_1:
 
 					' E. receive
 					Select Case flg_USBDriver
-						Case 1
+						Case USBDriverold
 							rxRet = usb_rx(rxbuf, 64)
-						Case 0
+						Case USBDriver4103
                             rxRet = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                        USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                        rxbuf, 64, usb_data_count)
@@ -1023,11 +1023,11 @@ L_1:
 					If block > 0 Then
 						txbuf(0) = Asc("O")
 						Select Case flg_USBDriver
-							Case 1
+							Case USBDriverold
 								If usb_tx(txbuf, 1) Then
 									GoTo Err1
 								End If
-							Case 0
+							Case USBDriver4103
 								If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 1) Then
 									GoTo Err1
 								End If
@@ -1035,9 +1035,9 @@ L_1:
 					Else
 						txbuf(0) = Asc("E")
 						Select Case flg_USBDriver
-							Case 1
+							Case USBDriverold
 								If usb_tx(txbuf, 1) Then GoTo Err1
-							Case 0
+							Case USBDriver4103
 								If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 1) Then GoTo Err1
 						End Select
 					End If
@@ -1100,14 +1100,14 @@ Err1:
 		rxbuf(3) = 0
 
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				If usb_tx(txbuf, 5) Then
 					Exit Function
 				End If
                 If usb_rx(rxbuf, 4) Then
                     Exit Function
                 End If
-			Case 0
+			Case USBDriver4103
 
 				'(2009/10/16)
 				sec = SetPipeTimeout_WinUSB(USB_Device(current_Target).USB_DevInfo, _
@@ -1161,7 +1161,7 @@ Err1:
 					txbuf2(2) = 0
 					txbuf2(3) = a
 					Select Case flg_USBDriver
-						Case 1
+						Case USBDriverold
 							If usb_tx(txbuf2, 4) Then
 								MsgBox("transfer ERROR", MsgBoxStyle.Exclamation, "boot ERRPR")
 								Exit Function
@@ -1170,7 +1170,7 @@ Err1:
 								MsgBox("transfer ERROR", MsgBoxStyle.Exclamation, "boot ERRPR")
 								Exit Function
 							End If
-						Case 0
+						Case USBDriver4103
 							If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf2, 4) Then
 								MsgBox("transfer ERROR", MsgBoxStyle.Exclamation, "boot ERRPR")
 								Exit Function
@@ -1185,11 +1185,11 @@ Err1:
 					j = CShort(Not dsum And &HFF) + 1
 					dsum = 0
 					Select Case flg_USBDriver
-						Case 1
+						Case USBDriverold
 							If usb_rx(rxbuf, 4) Then
 								GoTo Err1
 							End If
-						Case 0
+						Case USBDriver4103
                             If Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                               USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                               rxbuf, 4, usb_data_count) Then
@@ -1217,7 +1217,7 @@ Err1:
 
 
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If usb_tx(txbuf, 4) Then
 						GoTo Err1
 					End If
@@ -1227,7 +1227,7 @@ Err1:
 						GoTo Err1
 					End If
 
-				Case 0
+				Case USBDriver4103
 					If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4) Then
 						GoTo Err1
 					End If
@@ -1461,14 +1461,14 @@ okurikaeri:
 
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				If usb_tx(txbuf, 5) Then
 					GoTo Err1
 				End If
 				If usb_rx(rxbuf, 4) Then
 					GoTo Err1
 				End If
-			Case 0
+			Case USBDriver4103
                 If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 5) Then
                     GoTo Err1
                 End If
@@ -1520,7 +1520,7 @@ okurikaeri:
 				txbuf2(3) = ii
 				' Select Case
 				Select Case flg_USBDriver
-					Case 1
+					Case USBDriverold
 						If usb_tx(txbuf2, 4) Then
 							MsgBox("transfer ERROR", MsgBoxStyle.Exclamation, "ERROR")
 							HardwareUpdate = 1
@@ -1533,7 +1533,7 @@ okurikaeri:
 							GoTo Err1
 						End If
 
-					Case 0
+					Case USBDriver4103
                         If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf2, 4) Then
                             MsgBox("transfer ERROR", MsgBoxStyle.Exclamation, "ERROR")
                             HardwareUpdate = 1
@@ -1554,9 +1554,9 @@ okurikaeri:
                 dsum = 0
 				' Select Case
 				Select Case flg_USBDriver
-					Case 1
+					Case USBDriverold
 						ret = usb_rx(rxbuf, 4)
-                    Case 0
+                    Case USBDriver4103
                         ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                        USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                        rxbuf, 4, usb_data_count)
@@ -1594,9 +1594,9 @@ okurikaeri:
 		txbuf(3) = 0
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				ret = usb_tx(txbuf, 4)
-			Case 0
+			Case USBDriver4103
                 ret = Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4)
         End Select
 
@@ -1607,9 +1607,9 @@ okurikaeri:
 
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				ret = usb_rx(rxbuf, 4)
-			Case 0
+			Case USBDriver4103
                 ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                           USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                           rxbuf, 4, usb_data_count)
@@ -1645,9 +1645,9 @@ okurikaeri:
 
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				ret = usb_tx(txbuf, 5)
-			Case 0
+			Case USBDriver4103
                 ret = Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 5)
         End Select
 
@@ -1658,9 +1658,9 @@ okurikaeri:
 
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				ret = usb_rx(rxbuf, 4)
-			Case 0
+			Case USBDriver4103
                 ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                           USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                           rxbuf, 4, usb_data_count)
@@ -1685,9 +1685,9 @@ okurikaeri:
 
 			' Select Case
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					ret = usb_rx(rxbuf, 64)
-				Case 0
+				Case USBDriver4103
                     ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                            USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                            rxbuf, 64, _
@@ -1724,9 +1724,9 @@ okurikaeri:
 				txbuf(0) = 6
 				' Select Case
 				Select Case flg_USBDriver
-					Case 1
+					Case USBDriverold
 						ret = usb_tx(txbuf, 4)
-					Case 0
+					Case USBDriver4103
 						ret = Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4)
 				End Select
 
@@ -1738,9 +1738,9 @@ okurikaeri:
 				HardwareUpdate = 1
 				' Select Case
 				Select Case flg_USBDriver
-					Case 1
+					Case USBDriverold
 						usb_tx(txbuf, 4)
-					Case 0
+					Case USBDriver4103
 						Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4)
 				End Select
 
@@ -1766,13 +1766,13 @@ Err1:
 		If gOpen = -1 Then
 			' Select Case
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If CloseHandle(hDeviceHandle) = 0 Then
 						ret = 1 'close error
 					Else
 						ret = 0 ' no error
 					End If
-				Case 0
+				Case USBDriver4103
 					CloseHandles_WinUSB()
 					ret = 0 ' no error
 			End Select
@@ -1817,9 +1817,9 @@ Err1:
 		txbuf(3) = 0
 
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				Ret = usb_tx(txbuf, 4)
-			Case 0
+			Case USBDriver4103
                 Ret = Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4)
         End Select
 
@@ -1833,9 +1833,9 @@ Err1:
 			' receive data analysis
 
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					Ret = usb_rx(rxbuf, 27)
-				Case 0
+				Case USBDriver4103
                     Ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                               USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                               rxbuf, 27, usb_data_count)
@@ -1919,9 +1919,9 @@ Err1:
 		txbuf(3) = 0
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				ret = usb_tx(txbuf, 4)
-			Case 0
+			Case USBDriver4103
                 ret = Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4)
         End Select
 
@@ -1930,9 +1930,9 @@ Err1:
 		Else
 			' Select Case
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					ret = usb_rx(rxbuf, 4)
-				Case 0
+				Case USBDriver4103
                     ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                               USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                               rxbuf, 4, Usb_Length)
@@ -1960,13 +1960,13 @@ Err1:
 		If gOpen = -1 Then
 			' Select Case
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If CloseHandle(hDeviceHandle) = 0 Then
 						ret = 1 'close error
 					Else
 						ret = 0 ' no error
 					End If
-				Case 0
+				Case USBDriver4103
 					CloseHandles_WinUSB()
 					ret = 0 ' no error
 			End Select
