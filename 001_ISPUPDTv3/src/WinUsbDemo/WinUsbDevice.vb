@@ -531,12 +531,12 @@ ErrHndlr:
             On Error GoTo ErrHandler
 
             ' Read and write access, shared read and write, open existing, overlapped with normal attributes.
-            handle = FileIO.CreateFile(pathname, &HC0000000UI, _
-                                                            3, _
-                                                            IntPtr.Zero, 3, &H40000080, 0)
+            handle = FileIO.CreateFile(pathname, FileIO.GENERIC_ACCESS.GENERIC_READ Or FileIO.GENERIC_ACCESS.GENERIC_WRITE, _
+                                                            FileIO.FILE_SHARE.FILE_SHARE_READ Or FileIO.FILE_SHARE.FILE_SHARE_WRITE, _
+                                                            IntPtr.Zero, FileIO.CREATION_DISPOSITION.OPEN_EXISTING, FileIO.FILE_ATTRIBUTE_NORMAL Or FileIO.FILE_FLAG_OVERLAPPED, 0)
 
             ' WinUSB works only with handles opened for overlapped I/O, which is why the flags
-            ' include &H40000000. An invalid handle shows a message and then falls through into
+            ' include FILE_FLAG_OVERLAPPED. An invalid handle shows a message and then falls through into
             ' ErrHandler, so the caller receives 1 and must not use the handle.
             If handle.IsInvalid Then
 
@@ -680,7 +680,7 @@ errend_SendViaBulkTransfer:
 
                 ' LastDllError holds the Win32 code because the import sets SetLastError. On this
                 ' timeout code, the handles stay open and the read can be repeated.
-                If Err.LastDllError = 121 Then
+                If Err.LastDllError = ERROR_SEM_TIMEOUT Then
                     'A period of time has expired, but there is no error. This value is returned or expected from a system call.
                     ReadViaBulkTransfer = 1  'success
                     Exit Function
