@@ -552,11 +552,11 @@ Dev_cont1:
         DvName = DeviceName & VB6.Format(DeviceNo, "##0")
         i = CreateFile(DvName, GENERIC_READ Or GENERIC_WRITE, 0, 0, OPEN_EXISTING, 0, 0)
         ' On -1 the same name is tried once more before moving to the next number.
-        If (i = -1) Then
+        If (i = INVALID_HANDLE_VALUE) Then
             i = CreateFile(DvName, GENERIC_READ Or GENERIC_WRITE, 0, 0, OPEN_EXISTING, 0, 0)
         End If
         hDeviceHandle = i
-        If (hDeviceHandle <> -1) Then
+        If (hDeviceHandle <> INVALID_HANDLE_VALUE) Then
             ' &HFFFFFFFF is -1 as an Int32, the same open marker that OpenAnyHandles_WinUSB stores
             ' in gOpen.
             gOpen = &HFFFFFFFF
@@ -576,11 +576,11 @@ Dev_cont2:
 Dev_cont3:
             DvName = DeviceName & VB6.Format(DeviceNo, "##0")
             i = CreateFile(DvName, GENERIC_READ Or GENERIC_WRITE, 0, 0, OPEN_EXISTING, 0, 0)
-            If (i = -1) Then
+            If (i = INVALID_HANDLE_VALUE) Then
                 i = CreateFile(DvName, GENERIC_READ Or GENERIC_WRITE, 0, 0, OPEN_EXISTING, 0, 0)
             End If
             hDeviceHandle = i
-            If (hDeviceHandle <> -1) Then
+            If (hDeviceHandle <> INVALID_HANDLE_VALUE) Then
                 gOpen = &HFFFFFFFF
                 GoTo Dev_cont4
             End If
