@@ -952,8 +952,7 @@ L_1:
 					Else
 						lblIndicator.Text = "Library Verify : " & sRight("    " & CStr(percent), 3) & "%"
 					End If
-					Dim verwk As Double = progress + 12.5 + percent / 10
-					ProgressBar1.Value = verwk
+					ProgressBar1.Value = progress + 12.5 + percent / 10
 
 					' E. receive
 					Select Case flg_USBDriver

@@ -395,11 +395,10 @@ Namespace WinUsbDemo
         ''' Marshal.GetLastWin32Error because the import sets SetLastError.
         ''' </summary>
         Friend Function WinUsb_ResetPipe_64(ByVal InterfaceHandle As IntPtr, ByRef PipeID As Byte) As Boolean
-            Dim success As Boolean = False
             Try
 
-                Dim success1 As Boolean = WinUsb_ResetPipe(InterfaceHandle, PipeID)
-                Return success1
+                Dim success As Boolean = WinUsb_ResetPipe(InterfaceHandle, PipeID)
+                Return success
             Catch ex As Exception
                 Throw
 
@@ -408,11 +407,10 @@ Namespace WinUsbDemo
 
 
         Friend Function WinUsb_FlushPipe_64(ByVal InterfaceHandle As IntPtr, ByRef PipeID As Byte) As Boolean
-            Dim success As Boolean = False
             Try
 
-                Dim success1 As Boolean = WinUsb_FlushPipe(InterfaceHandle, PipeID)
-                Return success1
+                Dim success As Boolean = WinUsb_FlushPipe(InterfaceHandle, PipeID)
+                Return success
             Catch ex As Exception
                 Throw
 
