@@ -141,7 +141,7 @@ Friend Class frmUpDate
 		Dim rev As Integer = Convert.ToUInt32(Module1.up_ISP_nowRev.Substring(0, 8), 16)
 		' Only the first eight characters of up_ISP_nowRev are used, parsed as hex; fewer than
 		' eight characters throws.
-		If LCD_IS_M95110(rev) Then
+		If CPLD_IS_M95110(rev) Then
 			'M95110, M95110Q rev>=9024
 			' CPLD Revsn問わず実施　すべてのライブラリで実装したため、ここでは時限措置は削除　H29.9.28
 			DLL1653F_M95110_FFB000(ModuleImage_FFB000(0), moduleSizeFFB000, moduleVer)
@@ -166,7 +166,7 @@ Friend Class frmUpDate
     ''' and from &amp;HA000 to &amp;HAFFF. Examples: &amp;H9024 gives True, &amp;HA500 False,
     ''' &amp;HBB00 True.
     ''' </summary>
-    Private Function LCD_IS_M95110(ByVal cpld_rev As Integer) As Boolean
+    Private Function CPLD_IS_M95110(ByVal cpld_rev As Integer) As Boolean
         Dim ret As Boolean = True
 
         If (cpld_rev < &H9000) Or _
@@ -1266,7 +1266,7 @@ Err1:
 
 	''' <summary>
 	''' Picks the FPGA file. With KOnly it always looks for REVB*.rpd. Otherwise a revision below
-	''' &amp;H8000 returns ISP300, LCD_IS_M95110 chooses REV9/REVB over REV8/REVA, and chkLegacy
+	''' &amp;H8000 returns ISP300, CPLD_IS_M95110 chooses REV9/REVB over REV8/REVA, and chkLegacy
 	''' picks the first of each pair. The newest match by hex revision becomes FileNameFPGA.
 	''' </summary>
 	Private Function getFilenameFirm() As engetFilenameFirmRes
@@ -1290,7 +1290,7 @@ Err1:
 				result = engetFilenameFirmRes.ISP300
 				GoTo okurikaeri
 
-			ElseIf LCD_IS_M95110(rev) = False Then
+			ElseIf CPLD_IS_M95110(rev) = False Then
 				If chkLegacy.Checked = True Then
 					' REV8*
 					nameType = "REV8*.rpd"
