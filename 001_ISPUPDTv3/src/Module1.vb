@@ -620,16 +620,16 @@ Dev_cont4:
         Dim strdata As String
         Dim startadr As Int64
         Dim istartadr As Int32
-        Dim strilinenoROM As Int32
+        Dim ilinenoROM As Int32
 
         strdata = FileNameMOT
         ClrBuf(MOTdat(0), &H100000, &HFF)
-        strilinenoROM = CType(linenoROM, System.Int32)
+        ilinenoROM = CType(linenoROM, System.Int32)
 
         ' istartadr is never assigned, so the offset passed is 0. endadrROM is converted to Int32
         ' for the call and copied back afterwards.
-        rtn1 = MakeBuf(MOTdat(0), strdata, endadrROM, 0, strilinenoROM, lSize, istartadr, startadr, 1)
-        linenoROM = strilinenoROM
+        rtn1 = MakeBuf(MOTdat(0), strdata, endadrROM, 0, ilinenoROM, lSize, istartadr, startadr, 1)
+        linenoROM = ilinenoROM
         Return rtn1
 
     End Function
@@ -642,14 +642,14 @@ Dev_cont4:
         Dim rtn1 As Int16
         Dim strdata As String
         Dim startadr As Int64
-        Dim strilinenoROM As Int32
+        Dim ilinenoROM As Int32
 
         strdata = fileName
         ClrBuf(buf(0), buf.Length, &HFF)
-        strilinenoROM = CType(linenoROM, System.Int32)
+        ilinenoROM = CType(linenoROM, System.Int32)
 
-        rtn1 = MakeBuf(buf(0), strdata, endadrROM, 0, strilinenoROM, lSize, OffSet, startadr, 1)
-        linenoROM = strilinenoROM
+        rtn1 = MakeBuf(buf(0), strdata, endadrROM, 0, ilinenoROM, lSize, OffSet, startadr, 1)
+        linenoROM = ilinenoROM
         Return rtn1
 
     End Function
@@ -741,18 +741,18 @@ Dev_cont4:
 
         DumFilename = FileNameMOT
 
-        Dim Resource As Object
+        Dim tmpFolder As Object
 
         'From AssemblyInfo
-        Resource = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
+        tmpFolder = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
         ' The output folder is the user's application-data folder plus the assembly name.
-        Resource = Resource + "\" + My.Application.Info.AssemblyName
+        tmpFolder = tmpFolder + "\" + My.Application.Info.AssemblyName
 
-        tmpfile0 = Resource + "\" + "MainProg.mot"
-        tmpfile1 = Resource + "\" + "DataBlkA.mot"
-        tmpfile2 = Resource + "\" + "DataBlkB.mot"
-        tmpfile3 = Resource + "\" + "DataBlkC.mot"
-        tmpfile4 = Resource + "\" + "DataBlkD.mot"
+        tmpfile0 = tmpFolder + "\" + "MainProg.mot"
+        tmpfile1 = tmpFolder + "\" + "DataBlkA.mot"
+        tmpfile2 = tmpFolder + "\" + "DataBlkB.mot"
+        tmpfile3 = tmpFolder + "\" + "DataBlkC.mot"
+        tmpfile4 = tmpFolder + "\" + "DataBlkD.mot"
 
         ' Each array holds 8388609 bytes, so a call allocates about 40 MiB.
         Dim DumByte(8388608) As Byte
@@ -793,11 +793,11 @@ Dev_cont4:
         Next
 
         ' Creates the folder if it is absent and keeps an existing one.
-        Dim NewDir As DirectoryInfo = Directory.CreateDirectory(Resource)
+        Dim NewDir As DirectoryInfo = Directory.CreateDirectory(tmpFolder)
 
         ' Every file in the folder is deleted before dividing, so no block from an earlier split
         ' remains. Subfolders are not touched.
-        For Each file As String In System.IO.Directory.GetFiles(Resource)
+        For Each file As String In System.IO.Directory.GetFiles(tmpFolder)
             System.IO.File.Delete(file)
         Next 'file
 
