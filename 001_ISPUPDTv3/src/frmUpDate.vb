@@ -112,8 +112,8 @@ Friend Class frmUpDate
 	End Sub
 
 	''' <summary>
-	''' Reads version and revision, then has the matching DLL routines fill Module_Renamed,
-	''' Module_Renamed_FFB000 and their sizes, which BootStart uploads later. A failed read ends the
+	''' Reads version and revision, then has the matching DLL routines fill ModuleImage,
+	''' ModuleImage_FFB000 and their sizes, which BootStart uploads later. A failed read ends the
 	''' whole process with End.
 	''' </summary>
 	Private Function getVersetDLL() As Boolean
@@ -129,7 +129,7 @@ Friend Class frmUpDate
 
 		Dim moduleSize As Short
 		Dim moduleSizeFFB000 As Short
-		Dim sizeWork As Short
+		Dim moduleVer As Short
 
 		'CPLDリビジョンにより、DLLに渡す鉄板数を変更する。
 		'M95110以降のCPLDは、鉄板数上位1byteを別に渡すため。
@@ -141,15 +141,15 @@ Friend Class frmUpDate
 		Dim rev As Integer = Convert.ToUInt32(Module1.up_ISP_nowRev.Substring(0, 8), 16)
 		' Only the first eight characters of up_ISP_nowRev are used, parsed as hex; fewer than
 		' eight characters throws.
-		If LCD_IS_M95110(rev) Then
+		If CPLD_IS_M95110(rev) Then
 			'M95110, M95110Q rev>=9024
 			' CPLD Revsn問わず実施　すべてのライブラリで実装したため、ここでは時限措置は削除　H29.9.28
-			DLL1653F_M95110_FFB000(Module_Renamed_FFB000(0), moduleSizeFFB000, sizeWork)
-			DLL1653F_M95110(Module_Renamed(0), moduleSize, sizeWork)
+			DLL1653F_M95110_FFB000(ModuleImage_FFB000(0), moduleSizeFFB000, moduleVer)
+			DLL1653F_M95110(ModuleImage(0), moduleSize, moduleVer)
 		Else
 			'旧LIB 長らく１本運用されていたため、帰還創出する場合も古い版wの仕様でよい
-			DLL1653F_S1D_FFB000(Module_Renamed_FFB000(0), moduleSizeFFB000, sizeWork)
-			DLL1653F_S1D(Module_Renamed(0), moduleSize, sizeWork)
+			DLL1653F_S1D_FFB000(ModuleImage_FFB000(0), moduleSizeFFB000, moduleVer)
+			DLL1653F_S1D(ModuleImage(0), moduleSize, moduleVer)
 		End If
 		iModuleSize = moduleSize
 		iModuleSize_FFB000 = moduleSizeFFB000
@@ -166,7 +166,7 @@ Friend Class frmUpDate
     ''' and from &amp;HA000 to &amp;HAFFF. Examples: &amp;H9024 gives True, &amp;HA500 False,
     ''' &amp;HBB00 True.
     ''' </summary>
-    Private Function LCD_IS_M95110(ByVal cpld_rev As Integer) As Boolean
+    Private Function CPLD_IS_M95110(ByVal cpld_rev As Integer) As Boolean
         Dim ret As Boolean = True
 
         If (cpld_rev < &H9000) Or _
@@ -189,7 +189,7 @@ Friend Class frmUpDate
         End If
     End Sub
 
-	Private Sub Form1_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+	Private Sub frmUpDate_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		Dim ret As Short
 		Dim mseg As New StringBuilder(1000)
 		'２重起動禁止にする
@@ -222,22 +222,22 @@ Friend Class frmUpDate
 
 
     'UPGRADE_NOTE: フォーム オブジェクトの外観が破棄されるとき、Form_Unload は新しいオブジェクト 'Me の外観にアクセスする可能性があります。
-    Private Sub Form1_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Closed
+    Private Sub frmUpDate_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Closed
 
         Dim ret As Integer
 
-        ' gOpen = -1 marks an open handle. flg_USBDriver 1 closes it with CloseHandle, and 0
-        ' closes it through CloseHandles_WinUSB.
+        ' gOpen = -1 marks an open handle. flg_USBDriver USBDriverold closes it with CloseHandle, and
+        ' USBDriver4103 closes it through CloseHandles_WinUSB.
         If gOpen = -1 Then
             ' Select Case
             Select Case flg_USBDriver
-                Case 1
+                Case USBDriverold
                     If CloseHandle(hDeviceHandle) = 0 Then
                         ret = 1 'close error
                     Else
                         ret = 0 ' no error
                     End If
-                Case 0
+                Case USBDriver4103
                     CloseHandles_WinUSB()
                     ret = 0 ' no error
             End Select
@@ -517,14 +517,14 @@ ExitProc:
 
 		txbuf(0) = sig
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				If usb_tx(txbuf, 1) Then
 					Return ret
 				End If
 				If usb_rx(rxbuf, 1) Then
 					Return ret
 				End If
-			Case 0
+			Case USBDriver4103
                 If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 1) Then Return ret
                 If Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                            USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
@@ -694,13 +694,13 @@ Err1:
 		If gOpen = -1 Then
 			' Select Case
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If CloseHandle(hDeviceHandle) = 0 Then
 						closeRet = 1 'close error
 					Else
 						closeRet = 0 ' no error
 					End If
-				Case 0
+				Case USBDriver4103
 					CloseHandles_WinUSB()
 					closeRet = 0 ' no error
 			End Select
@@ -754,8 +754,8 @@ Err1:
 	End Function
 
 	''' <summary>
-	''' Writes one area of device memory. BootStart uploads Module_Renamed for ROM or
-	''' Module_Renamed_FFB000 for LOADER; FROM uploads nothing. The device must then answer "R", the
+	''' Writes one area of device memory. BootStart uploads ModuleImage for ROM or
+	''' ModuleImage_FFB000 for LOADER; FROM uploads nothing. The device must then answer "R", the
 	''' host sends "O" with the start address and endblk, and the device must answer "S". Data goes
 	''' in 64-byte chunks, "V" must be echoed, and the device sends the data back for verify.
 	''' Returns 0 only when every step succeeds.
@@ -782,19 +782,19 @@ Err1:
 		block = endblk
 
 		If updateMode = enUpdateMode.ROM Then
-			If BootStart(Module_Renamed, iModuleSize) = 1 Then
+			If BootStart(ModuleImage, iModuleSize) = 1 Then
 				GoTo Err1
 			End If
 		ElseIf updateMode = enUpdateMode.LOADER Then
-			If BootStart(Module_Renamed_FFB000, iModuleSize_FFB000) = 1 Then
+			If BootStart(ModuleImage_FFB000, iModuleSize_FFB000) = 1 Then
 				GoTo Err1
 			End If
 		End If
 
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				If usb_rx(rxbuf, 4) Then GoTo Err1
-			Case 0
+			Case USBDriver4103
 
 				If Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
 								   USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
@@ -823,22 +823,22 @@ Err1:
 			txbuf(10) = roundup Mod 256
 
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If usb_tx(txbuf, 11) Then
 						GoTo Err1
 					End If
-				Case 0
+				Case USBDriver4103
 					If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 11) Then
 						GoTo Err1
 					End If
 			End Select
 
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If usb_rx(rxbuf, 1) Then
 						GoTo Err1
 					End If
-				Case 0
+				Case USBDriver4103
 					If Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
 							   USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
 							   rxbuf, 1, usb_data_count) Then
@@ -880,7 +880,7 @@ L_1:
 					End If
 					dat = dat + 64
 					Select Case flg_USBDriver
-						Case 1
+						Case USBDriverold
 							If usb_tx(txbuf, 64) Then
 								GoTo Err1
 							End If
@@ -889,7 +889,7 @@ L_1:
 							If usb_rx(rxbuf, 1) Then
 								GoTo Err1
 							End If
-						Case 0
+						Case USBDriver4103
 							If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 64) Then
 								GoTo Err1
 							End If
@@ -952,14 +952,13 @@ L_1:
 					Else
 						lblIndicator.Text = "Library Verify : " & sRight("    " & CStr(percent), 3) & "%"
 					End If
-					Dim verwk As Double = progress + 12.5 + percent / 10
-					ProgressBar1.Value = verwk
+					ProgressBar1.Value = progress + 12.5 + percent / 10
 
 					' E. receive
 					Select Case flg_USBDriver
-						Case 1
+						Case USBDriverold
 							rxRet = usb_rx(rxbuf, 64)
-						Case 0
+						Case USBDriver4103
                             rxRet = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                        USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                        rxbuf, 64, usb_data_count)
@@ -1023,11 +1022,11 @@ L_1:
 					If block > 0 Then
 						txbuf(0) = Asc("O")
 						Select Case flg_USBDriver
-							Case 1
+							Case USBDriverold
 								If usb_tx(txbuf, 1) Then
 									GoTo Err1
 								End If
-							Case 0
+							Case USBDriver4103
 								If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 1) Then
 									GoTo Err1
 								End If
@@ -1035,9 +1034,9 @@ L_1:
 					Else
 						txbuf(0) = Asc("E")
 						Select Case flg_USBDriver
-							Case 1
+							Case USBDriverold
 								If usb_tx(txbuf, 1) Then GoTo Err1
-							Case 0
+							Case USBDriver4103
 								If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 1) Then GoTo Err1
 						End Select
 					End If
@@ -1100,14 +1099,14 @@ Err1:
 		rxbuf(3) = 0
 
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				If usb_tx(txbuf, 5) Then
 					Exit Function
 				End If
                 If usb_rx(rxbuf, 4) Then
                     Exit Function
                 End If
-			Case 0
+			Case USBDriver4103
 
 				'(2009/10/16)
 				sec = SetPipeTimeout_WinUSB(USB_Device(current_Target).USB_DevInfo, _
@@ -1161,7 +1160,7 @@ Err1:
 					txbuf2(2) = 0
 					txbuf2(3) = a
 					Select Case flg_USBDriver
-						Case 1
+						Case USBDriverold
 							If usb_tx(txbuf2, 4) Then
 								MsgBox("transfer ERROR", MsgBoxStyle.Exclamation, "boot ERRPR")
 								Exit Function
@@ -1170,7 +1169,7 @@ Err1:
 								MsgBox("transfer ERROR", MsgBoxStyle.Exclamation, "boot ERRPR")
 								Exit Function
 							End If
-						Case 0
+						Case USBDriver4103
 							If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf2, 4) Then
 								MsgBox("transfer ERROR", MsgBoxStyle.Exclamation, "boot ERRPR")
 								Exit Function
@@ -1185,11 +1184,11 @@ Err1:
 					j = CShort(Not dsum And &HFF) + 1
 					dsum = 0
 					Select Case flg_USBDriver
-						Case 1
+						Case USBDriverold
 							If usb_rx(rxbuf, 4) Then
 								GoTo Err1
 							End If
-						Case 0
+						Case USBDriver4103
                             If Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                               USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                               rxbuf, 4, usb_data_count) Then
@@ -1217,7 +1216,7 @@ Err1:
 
 
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If usb_tx(txbuf, 4) Then
 						GoTo Err1
 					End If
@@ -1227,7 +1226,7 @@ Err1:
 						GoTo Err1
 					End If
 
-				Case 0
+				Case USBDriver4103
 					If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4) Then
 						GoTo Err1
 					End If
@@ -1267,7 +1266,7 @@ Err1:
 
 	''' <summary>
 	''' Picks the FPGA file. With KOnly it always looks for REVB*.rpd. Otherwise a revision below
-	''' &amp;H8000 returns ISP300, LCD_IS_M95110 chooses REV9/REVB over REV8/REVA, and chkLegacy
+	''' &amp;H8000 returns ISP300, CPLD_IS_M95110 chooses REV9/REVB over REV8/REVA, and chkLegacy
 	''' picks the first of each pair. The newest match by hex revision becomes FileNameFPGA.
 	''' </summary>
 	Private Function getFilenameFirm() As engetFilenameFirmRes
@@ -1291,7 +1290,7 @@ Err1:
 				result = engetFilenameFirmRes.ISP300
 				GoTo okurikaeri
 
-			ElseIf LCD_IS_M95110(rev) = False Then
+			ElseIf CPLD_IS_M95110(rev) = False Then
 				If chkLegacy.Checked = True Then
 					' REV8*
 					nameType = "REV8*.rpd"
@@ -1414,8 +1413,8 @@ okurikaeri:
 		Dim percent As Short
 
 		' get a_length
-		Dim myAsciiList As System.IO.FileInfo = New System.IO.FileInfo(FileNameFPGA)
-		size = myAsciiList.Length
+		Dim fpgaFileInfo As System.IO.FileInfo = New System.IO.FileInfo(FileNameFPGA)
+		size = fpgaFileInfo.Length
 
 		On Error Resume Next
 
@@ -1461,14 +1460,14 @@ okurikaeri:
 
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				If usb_tx(txbuf, 5) Then
 					GoTo Err1
 				End If
 				If usb_rx(rxbuf, 4) Then
 					GoTo Err1
 				End If
-			Case 0
+			Case USBDriver4103
                 If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 5) Then
                     GoTo Err1
                 End If
@@ -1520,7 +1519,7 @@ okurikaeri:
 				txbuf2(3) = ii
 				' Select Case
 				Select Case flg_USBDriver
-					Case 1
+					Case USBDriverold
 						If usb_tx(txbuf2, 4) Then
 							MsgBox("transfer ERROR", MsgBoxStyle.Exclamation, "ERROR")
 							HardwareUpdate = 1
@@ -1533,7 +1532,7 @@ okurikaeri:
 							GoTo Err1
 						End If
 
-					Case 0
+					Case USBDriver4103
                         If Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf2, 4) Then
                             MsgBox("transfer ERROR", MsgBoxStyle.Exclamation, "ERROR")
                             HardwareUpdate = 1
@@ -1554,9 +1553,9 @@ okurikaeri:
                 dsum = 0
 				' Select Case
 				Select Case flg_USBDriver
-					Case 1
+					Case USBDriverold
 						ret = usb_rx(rxbuf, 4)
-                    Case 0
+                    Case USBDriver4103
                         ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                        USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                        rxbuf, 4, usb_data_count)
@@ -1594,9 +1593,9 @@ okurikaeri:
 		txbuf(3) = 0
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				ret = usb_tx(txbuf, 4)
-			Case 0
+			Case USBDriver4103
                 ret = Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4)
         End Select
 
@@ -1607,9 +1606,9 @@ okurikaeri:
 
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				ret = usb_rx(rxbuf, 4)
-			Case 0
+			Case USBDriver4103
                 ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                           USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                           rxbuf, 4, usb_data_count)
@@ -1645,9 +1644,9 @@ okurikaeri:
 
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				ret = usb_tx(txbuf, 5)
-			Case 0
+			Case USBDriver4103
                 ret = Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 5)
         End Select
 
@@ -1658,9 +1657,9 @@ okurikaeri:
 
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				ret = usb_rx(rxbuf, 4)
-			Case 0
+			Case USBDriver4103
                 ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                           USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                           rxbuf, 4, usb_data_count)
@@ -1685,9 +1684,9 @@ okurikaeri:
 
 			' Select Case
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					ret = usb_rx(rxbuf, 64)
-				Case 0
+				Case USBDriver4103
                     ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                            USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                            rxbuf, 64, _
@@ -1724,9 +1723,9 @@ okurikaeri:
 				txbuf(0) = 6
 				' Select Case
 				Select Case flg_USBDriver
-					Case 1
+					Case USBDriverold
 						ret = usb_tx(txbuf, 4)
-					Case 0
+					Case USBDriver4103
 						ret = Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4)
 				End Select
 
@@ -1738,9 +1737,9 @@ okurikaeri:
 				HardwareUpdate = 1
 				' Select Case
 				Select Case flg_USBDriver
-					Case 1
+					Case USBDriverold
 						usb_tx(txbuf, 4)
-					Case 0
+					Case USBDriver4103
 						Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4)
 				End Select
 
@@ -1766,13 +1765,13 @@ Err1:
 		If gOpen = -1 Then
 			' Select Case
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If CloseHandle(hDeviceHandle) = 0 Then
 						ret = 1 'close error
 					Else
 						ret = 0 ' no error
 					End If
-				Case 0
+				Case USBDriver4103
 					CloseHandles_WinUSB()
 					ret = 0 ' no error
 			End Select
@@ -1817,9 +1816,9 @@ Err1:
 		txbuf(3) = 0
 
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				Ret = usb_tx(txbuf, 4)
-			Case 0
+			Case USBDriver4103
                 Ret = Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4)
         End Select
 
@@ -1833,9 +1832,9 @@ Err1:
 			' receive data analysis
 
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					Ret = usb_rx(rxbuf, 27)
-				Case 0
+				Case USBDriver4103
                     Ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                               USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                               rxbuf, 27, usb_data_count)
@@ -1919,9 +1918,9 @@ Err1:
 		txbuf(3) = 0
 		' Select Case
 		Select Case flg_USBDriver
-			Case 1
+			Case USBDriverold
 				ret = usb_tx(txbuf, 4)
-			Case 0
+			Case USBDriver4103
                 ret = Usb_tx_cmd_WinUSB(USB_Device(current_Target).USB_DevInfo, txbuf, 4)
         End Select
 
@@ -1930,9 +1929,9 @@ Err1:
 		Else
 			' Select Case
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					ret = usb_rx(rxbuf, 4)
-				Case 0
+				Case USBDriver4103
                     ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                               USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                               rxbuf, 4, Usb_Length)
@@ -1960,13 +1959,13 @@ Err1:
 		If gOpen = -1 Then
 			' Select Case
 			Select Case flg_USBDriver
-				Case 1
+				Case USBDriverold
 					If CloseHandle(hDeviceHandle) = 0 Then
 						ret = 1 'close error
 					Else
 						ret = 0 ' no error
 					End If
-				Case 0
+				Case USBDriver4103
 					CloseHandles_WinUSB()
 					ret = 0 ' no error
 			End Select
@@ -2002,7 +2001,7 @@ Err1:
 	End Sub
 
 
-	Private Sub lblCntF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblIndicator.Click
+	Private Sub lblIndicator_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblIndicator.Click
 
 	End Sub
 

@@ -395,11 +395,10 @@ Namespace WinUsbDemo
         ''' Marshal.GetLastWin32Error because the import sets SetLastError.
         ''' </summary>
         Friend Function WinUsb_ResetPipe_64(ByVal InterfaceHandle As IntPtr, ByRef PipeID As Byte) As Boolean
-            Dim success As Boolean = False
             Try
 
-                Dim success1 As Boolean = WinUsb_ResetPipe(InterfaceHandle, PipeID)
-                Return success1
+                Dim success As Boolean = WinUsb_ResetPipe(InterfaceHandle, PipeID)
+                Return success
             Catch ex As Exception
                 Throw
 
@@ -408,11 +407,10 @@ Namespace WinUsbDemo
 
 
         Friend Function WinUsb_FlushPipe_64(ByVal InterfaceHandle As IntPtr, ByRef PipeID As Byte) As Boolean
-            Dim success As Boolean = False
             Try
 
-                Dim success1 As Boolean = WinUsb_FlushPipe(InterfaceHandle, PipeID)
-                Return success1
+                Dim success As Boolean = WinUsb_FlushPipe(InterfaceHandle, PipeID)
+                Return success
             Catch ex As Exception
                 Throw
 
@@ -531,12 +529,12 @@ ErrHndlr:
             On Error GoTo ErrHandler
 
             ' Read and write access, shared read and write, open existing, overlapped with normal attributes.
-            handle = FileIO.CreateFile(pathname, &HC0000000UI, _
-                                                            3, _
-                                                            IntPtr.Zero, 3, &H40000080, 0)
+            handle = FileIO.CreateFile(pathname, FileIO.GENERIC_ACCESS.GENERIC_READ Or FileIO.GENERIC_ACCESS.GENERIC_WRITE, _
+                                                            FileIO.FILE_SHARE.FILE_SHARE_READ Or FileIO.FILE_SHARE.FILE_SHARE_WRITE, _
+                                                            IntPtr.Zero, FileIO.CREATION_DISPOSITION.OPEN_EXISTING, FileIO.FILE_ATTRIBUTE_NORMAL Or FileIO.FILE_FLAG_OVERLAPPED, 0)
 
             ' WinUSB works only with handles opened for overlapped I/O, which is why the flags
-            ' include &H40000000. An invalid handle shows a message and then falls through into
+            ' include FILE_FLAG_OVERLAPPED. An invalid handle shows a message and then falls through into
             ' ErrHandler, so the caller receives 1 and must not use the handle.
             If handle.IsInvalid Then
 
@@ -574,7 +572,7 @@ ErrHandler:
 
             ' Passed below as the transfer timeout. Being UInt32, it selects the 4-byte
             ' SetPipePolicy_64 overload, and a timeout of 0 means a transfer waits with no limit.
-            Dim lengthReceived As UInt32 = 0
+            Dim pipeTimeout As UInt32 = 0
 
 
             ' get pipe info
@@ -603,14 +601,14 @@ ErrHandler:
             dev_info.cmd_InPipe = pipeinfo(1).PipeId
             success = SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.IGNORE_SHORT_PACKETS, Convert.ToByte(False))
 
-            success = SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, lengthReceived)
+            success = SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, pipeTimeout)
 
             ' Convert.ToByte(False) is 0 and selects the Byte overload, which sends a 1-byte
             ' policy value.
             success = SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, POLICY_TYPE.IGNORE_SHORT_PACKETS, Convert.ToByte(False))
 
 
-            success = SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, lengthReceived)
+            success = SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, pipeTimeout)
 
             ' Policy results are overwritten without being checked, so 0 means only that
             ' WinUsb_Initialize succeeded and nothing threw.
@@ -680,7 +678,7 @@ errend_SendViaBulkTransfer:
 
                 ' LastDllError holds the Win32 code because the import sets SetLastError. On this
                 ' timeout code, the handles stay open and the read can be repeated.
-                If Err.LastDllError = 121 Then
+                If Err.LastDllError = ERROR_SEM_TIMEOUT Then
                     'A period of time has expired, but there is no error. This value is returned or expected from a system call.
                     ReadViaBulkTransfer = 1  'success
                     Exit Function
