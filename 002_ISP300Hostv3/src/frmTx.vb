@@ -157,20 +157,20 @@ Friend Class frmTx
             If curtUnusedByte = 0 Then
                 Dim nvt As New FunctionsNuvoton
                 Select Case DAT(infoCPU.IndexCPU).Ispkind
-                    Case 71
+                    Case CPU_KIND_STM8
                         ufilelen = ufilelen
-                    Case 91
+                    Case CPU_KIND_SPIFlash2
                         If DAT(infoCPU.IndexCPU).size < 128 Then
                             ufilelen = 127
                         Else
                             ufilelen = DAT(infoCPU.IndexCPU).size - 1
                         End If
-                    Case 110
+                    Case CPU_KIND_Nuvoton
                         ufilelen = nvt.DFBAToEndAdr(DAT(infoCPU.IndexCPU))
-                    Case 112
+                    Case CPU_KIND_NV_M4xx
                         gNuvDFBA = frmMain.NuvotonM4xxEvent.DFBA
                         ufilelen = nvt.DFBAToEndAdr(DAT(infoCPU.IndexCPU))
-                    Case 111
+                    Case CPU_KIND_N8051
                         Select Case sLeft(DAT(infoCPU.IndexCPU).Name_A, 1)
                             Case "L"
                                 ' With gN8051LDSIZE 4096 and size 16384, an "L" part gets 4095 and
@@ -318,29 +318,29 @@ Friend Class frmTx
             ' 1500 gives 1.47, which becomes 1.
             blkcnt = (endblk + 1) / 1024
             Select Case CpuSeries
-                Case 2, 3, 8
+                Case CPU_SERIES_M16_R8C, CPU_SERIES_RX, CPU_SERIES_RenesasGenericBOOT
                     If (DAT(infoCPU.IndexCPU).offsetROM <> 0) Then
                         ' The gap between offsetROM and offsetDATA is added in 1024-byte blocks.
                         ' offsetROM &H8000 with offsetDATA 0 adds 32. Series 9, 14 and 17 add one
                         ' block more.
                         blkcnt = blkcnt + (DAT(infoCPU.IndexCPU).offsetROM - DAT(infoCPU.IndexCPU).offsetDATA) / 1024
                     End If
-                Case 9, 14, 17
+                Case CPU_SERIES_ST, CPU_SERIES_RV40F, CPU_SERIES_RA
                     If (DAT(infoCPU.IndexCPU).offsetROM <> 0) Then
                         blkcnt = blkcnt + ((DAT(infoCPU.IndexCPU).offsetROM - DAT(infoCPU.IndexCPU).offsetDATA) / 1024 + 1)
                     End If
-                Case 11
+                Case CPU_SERIES_SPIFlash
                     blkcnt = blkcnt + (DAT(infoCPU.IndexCPU).offsetROM - DAT(infoCPU.IndexCPU).offsetDATA) / 1024
-                Case 15
+                Case CPU_SERIES_Nuvoton
                     Dim nvt As New FunctionsNuvoton
                     Select Case DAT(infoCPU.IndexCPU).Ispkind
-                        Case 110
+                        Case CPU_KIND_Nuvoton
                             blkcnt = nvt.DFBAToMemNeed(blkcnt, DAT(infoCPU.IndexCPU))
-                        Case 112
+                        Case CPU_KIND_NV_M4xx
                             gNuvDFBA = frmMain.NuvotonM4xxEvent.DFBA
                             blkcnt = nvt.DFBAToMemNeed(blkcnt, DAT(infoCPU.IndexCPU))
                             blkcnt = blkcnt + 1
-                        Case 111
+                        Case CPU_KIND_N8051
                             Select Case sLeft(DAT(infoCPU.IndexCPU).Name_A, 1)
                                 Case "L"
                                     blkcnt = blkcnt + _
@@ -569,11 +569,11 @@ MONI_THRU_PROC:
 		If curtUnusedByte = 0 Then
 			Dim nvt As New FunctionsNuvoton
 			Select Case DAT(infoCPU.IndexCPU).Ispkind
-				Case 71
+				Case CPU_KIND_STM8
 					ufilelen = ufilelen
-				Case 110
+				Case CPU_KIND_Nuvoton
 					ufilelen = nvt.DFBAToEndAdr(DAT(infoCPU.IndexCPU))
-				Case 111
+				Case CPU_KIND_N8051
 					Select Case sLeft(DAT(infoCPU.IndexCPU).Name_A, 1)
 						Case "L"
 							ufilelen = gN8051LDSIZE - 1
@@ -658,7 +658,7 @@ MONI_THRU_PROC:
 		' give wk_i &H4000 and 49152 bytes to read.
 		VerifySendByteNum = endblk + 1
 		Select Case CpuSeries
-            Case 1, 2, 3, 7, 8, 14
+            Case CPU_SERIES_H8_SH_SX, CPU_SERIES_M16_R8C, CPU_SERIES_RX, CPU_SERIES_PANA, CPU_SERIES_RenesasGenericBOOT, CPU_SERIES_RV40F
                 ' Any non-zero offsetROM counts as true here.
                 If (DAT(infoCPU.IndexCPU).offsetROM) Then
                     wk_i = DAT(infoCPU.IndexCPU).offsetDATA - DAT(infoCPU.IndexCPU).offsetROM
@@ -666,39 +666,39 @@ MONI_THRU_PROC:
                 Else
                     wk_i = 0
                 End If
-            Case 9
+            Case CPU_SERIES_ST
                 wk_i = 1024 / 4
                 VerifySendByteNum = VerifySendByteNum - wk_i
-            Case 5
+            Case CPU_SERIES_uPD
                 Select Case DAT(infoCPU.IndexCPU).Ispkind
-                    Case 45
+                    Case CPU_KIND_nec_FlowE
                         wk_i = 256
                         VerifySendByteNum = VerifySendByteNum - wk_i
                     Case Else
                         wk_i = 0
                 End Select
             ' Series 13 and 17 move the start index without shortening the byte count.
-            Case 13
+            Case CPU_SERIES_ML74xx
                 If g2BankMode = 1 Then
                     wk_i = g2BankOffset - DAT(infoCPU.IndexCPU).offsetDATA
                 Else
                     wk_i = g2BankOffset - DAT(infoCPU.IndexCPU).offsetROM
                 End If
-            Case 11
+            Case CPU_SERIES_SPIFlash
                 wk_i = DAT(infoCPU.IndexCPU).offsetDATA - DAT(infoCPU.IndexCPU).offsetROM
                 VerifySendByteNum = VerifySendByteNum - wk_i
-            Case 15
+            Case CPU_SERIES_Nuvoton
                 Dim nvt As New FunctionsNuvoton
                 Select Case DAT(infoCPU.IndexCPU).Ispkind
-                    Case 110
+                    Case CPU_KIND_Nuvoton
                         wk_i = nvt.DFBAToDatCnt(DAT(infoCPU.IndexCPU), 0)
-                    Case 112
+                    Case CPU_KIND_NV_M4xx
                         Dim iws As Integer
                         iws = 0
                         iws = &H100
                         gNuvDFBA = frmMain.NuvotonM4xxEvent.DFBA
                         wk_i = nvt.DFBAToDatCnt(DAT(infoCPU.IndexCPU), iws)
-                    Case 111
+                    Case CPU_KIND_N8051
                         Select Case sLeft(DAT(infoCPU.IndexCPU).Name_A, 1)
                             Case "L"
                                 wk_i = (DAT(infoCPU.IndexCPU).offsetDATA - (DAT(infoCPU.IndexCPU).start_adr - gN8051LDSIZE))
@@ -707,7 +707,7 @@ MONI_THRU_PROC:
                         End Select
                 End Select
                 VerifySendByteNum = VerifySendByteNum - wk_i
-            Case 17
+            Case CPU_SERIES_RA
                 wk_i = &H100
 			Case Else
 				wk_i = 0
@@ -715,7 +715,7 @@ MONI_THRU_PROC:
 
         ' Type 194 skips another &H100 bytes. OptionBytes keeps its default 0 unless the checkbox
         ' is set, and the Pgmadr range below is ignored only while it is 0.
-        If (CpuSeries = 14) Then
+        If (CpuSeries = CPU_SERIES_RV40F) Then
             If (DAT(infoCPU.IndexCPU).Type = 194) Then
                 If (frmMain.MainForm.chkRXv2Cfg.Checked = True) Then
                     Dim e8CfgCmd As RXv2ConfigClass
@@ -730,20 +730,20 @@ MONI_THRU_PROC:
 
         ' These devices skip the host-side byte compare. Verify_main_exec sends the data again
         ' after the verify command and goes by the device's response to each packet.
-        If (CpuSeries = 5) OrElse (CpuSeries = 14) Then
+        If (CpuSeries = CPU_SERIES_uPD) OrElse (CpuSeries = CPU_SERIES_RV40F) Then
             If (DAT(infoCPU.IndexCPU).Type <> 194) Then
                 GoTo Verify_main_exec
             End If
         End If
 
         Select Case DAT(infoCPU.IndexCPU).Ispkind
-            Case 36, 37, 84, 86, 130
+            Case CPU_KIND_RA, CPU_KIND_RA_M33, CPU_KIND_Lps_ML62Q1000, CPU_KIND_Lps_ML62Q2000, CPU_KIND_MSPM0
                 GoTo Verify_main_exec
         End Select
 
         ' The ranges set here are addresses whose mismatches are ignored, where the address is
         ' wk_i + offsetROM.
-        If DAT(infoCPU.IndexCPU).Ispkind = 22 Then
+        If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_New8FX Then
 
             Select Case DAT(infoCPU.IndexCPU).hisuu
                 Case 0
@@ -753,12 +753,12 @@ MONI_THRU_PROC:
                     start_addr = &HFFBB
                     end_addr = &HFFBD
             End Select
-        ElseIf DAT(infoCPU.IndexCPU).Ispkind = 81 Then
+        ElseIf DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_Lps_ML610Q Then
             ' Pgmadr holds the start in its upper 16 bits and the length in its lower 16.
             ' &H12340008 gives &H1234 through &H123B.
             start_addr = ((DAT(infoCPU.IndexCPU).Pgmadr And &HFFFFFFFFFFFF0000L) >> 16)
             end_addr = start_addr + (DAT(infoCPU.IndexCPU).Pgmadr And 65535) - 1
-        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 72) And (isSTM_LOCK_BYTE()) Then
+        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_STM_SWD) And (isSTM_LOCK_BYTE()) Then
             ' For "#L" families every address from offsetROM + size upward is ignored.
             start_addr = DAT(infoCPU.IndexCPU).offsetROM + DAT(infoCPU.IndexCPU).size
         End If
@@ -843,17 +843,17 @@ MONI_THRU_PROC:
             ' &H100 is shown as 001000h.
             VerifySendByteNum_SHIFT1 = 0
             Select Case CpuSeries
-                Case 9
+                Case CPU_SERIES_ST
                     VerifySendByteNum_SHIFT1 = &H100
-                Case 5
-                    If DAT(infoCPU.IndexCPU).Ispkind = 45 Then
+                Case CPU_SERIES_uPD
+                    If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_nec_FlowE Then
                         VerifySendByteNum_SHIFT1 = &H100
                     End If
-                Case 15
-                    If DAT(infoCPU.IndexCPU).Ispkind = 112 Then
+                Case CPU_SERIES_Nuvoton
+                    If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_NV_M4xx Then
                         VerifySendByteNum_SHIFT1 = &H100
                     End If
-                Case 17
+                Case CPU_SERIES_RA
                     VerifySendByteNum_SHIFT1 = &H100
             End Select
 
@@ -865,7 +865,7 @@ MONI_THRU_PROC:
                     If gbRxbuf1(iTT) <> gbDataBuf(wk_i) Then
                         VerifySendByteNum_FLG1 = True
 
-                        If (DAT(infoCPU.IndexCPU).Ispkind = 22) Then
+                        If (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_New8FX) Then
 
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
                                 VerifySendByteNum_FLG1 = False
@@ -874,15 +874,15 @@ MONI_THRU_PROC:
                                 VerifySendByteNum_FLG1 = False
                             End If
 
-                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 81) Then
+                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_Lps_ML610Q) Then
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
                                 VerifySendByteNum_FLG1 = False
                             End If
-                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 72 And isSTM_LOCK_BYTE()) Then
+                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_STM_SWD And isSTM_LOCK_BYTE()) Then
                             If (wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr Then
                                 VerifySendByteNum_FLG1 = False
                             End If
-                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 34) Then
+                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RXv2) Then
                             If (DAT(infoCPU.IndexCPU).Type = 194) Then
                                 ' The range end adds 256, and both sides are masked to 20 bits
                                 ' (1048575 is &HFFFFF), so comparison wraps within that span.
@@ -911,7 +911,7 @@ MONI_THRU_PROC:
                     If gbRxbuf2(iTT) <> gbDataBuf(wk_i) Then
                         VerifySendByteNum_FLG1 = True
 
-                        If (DAT(infoCPU.IndexCPU).Ispkind = 22) Then
+                        If (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_New8FX) Then
 
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
                                 VerifySendByteNum_FLG1 = False
@@ -920,15 +920,15 @@ MONI_THRU_PROC:
                                 VerifySendByteNum_FLG1 = False
                             End If
 
-                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 81) Then
+                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_Lps_ML610Q) Then
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
                                 VerifySendByteNum_FLG1 = False
                             End If
-                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 72 And isSTM_LOCK_BYTE()) Then
+                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_STM_SWD And isSTM_LOCK_BYTE()) Then
                             If (wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr Then
                                 VerifySendByteNum_FLG1 = False
                             End If
-                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 34) Then
+                        ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RXv2) Then
                             If (DAT(infoCPU.IndexCPU).Type = 194) Then
                                 If (OptionBytes = 0 AndAlso (wk_i And 1048575) >= (DAT(infoCPU.IndexCPU).Pgmadr And 1048575)) And _
                                    (wk_i And 1048575) <= ((DAT(infoCPU.IndexCPU).Pgmadr + DAT(infoCPU.IndexCPU).PgmLen - 1 + 256) And 1048575) Then
@@ -977,7 +977,7 @@ MONI_THRU_PROC:
         End While
 
         ' Only these devices get the end command after the THRU verify.
-        If (CpuSeries = 7) Or (DAT(infoCPU.IndexCPU).Ispkind = 30) Or (DAT(infoCPU.IndexCPU).Ispkind = 31) Or (DAT(infoCPU.IndexCPU).Ispkind = 34 AndAlso DAT(infoCPU.IndexCPU).Type = 194) Then
+        If (CpuSeries = CPU_SERIES_PANA) Or (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_GEN_NOR) Or (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_GEN_018) Or (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RXv2 AndAlso DAT(infoCPU.IndexCPU).Type = 194) Then
             If (TxRxSetEND(USB_Device(currentDevIndex).USB_DevInfo, currentBasic.Page) <> 0) Then
                 gshSerialErr = 1
                 GoTo End_
@@ -1067,24 +1067,24 @@ MONI_THRU_PROC:
         Select Case series
             Case CPU_TYPE.CPU_TYPE_OKI8,
                 CPU_TYPE.CPU_TYPE_ML610Q4XX
-                Return &H42 'VER_DMA_CMD
+                Return cmd_VerifyOnIspOrTarget 'VER_DMA_CMD
             Case CPU_TYPE.CPU_TYPE_OKI412
                 Select Case kind
                     Case ISPKIND_ML610332,
                          ISPKIND_ML62Q1400
-                        Return &H42 'VER_DMA_CMD
+                        Return cmd_VerifyOnIspOrTarget 'VER_DMA_CMD
                     Case Else
-                        Return &H40 'VER_NORMAL_CMD
+                        Return cmd_VerifyOnPC 'VER_NORMAL_CMD
                 End Select
             Case CPU_TYPE.CPU_TIPE_NXP_XA '2004/08/06
-                Return &H42 'VER_DMA_CMD
+                Return cmd_VerifyOnIspOrTarget 'VER_DMA_CMD
             Case Else
                 Select Case kind
                     Case ISPKIND_ML62Q2000,
                          ISPKIND_ML62Q1000
-                        Return &H42 'VER_DMA_CMD
+                        Return cmd_VerifyOnIspOrTarget 'VER_DMA_CMD
                     Case Else
-                        Return &H40 'VER_NORMAL_CMD
+                        Return cmd_VerifyOnPC 'VER_NORMAL_CMD
                 End Select
             End Select
     End Function
@@ -1115,7 +1115,7 @@ MONI_THRU_PROC:
             Label2.Text = "Verify"
 
             ' Transmit VERIFY command to Program Executive(V3)/Bootloader(V2)
-            gbTxbuf(0) = &H40
+            gbTxbuf(0) = cmd_VerifyOnPC
             gbTxbuf(1) = 0
             gbTxbuf(2) = CByte(currentBasic.Page)
             gbTxbuf(3) = 0
