@@ -86,7 +86,7 @@ Friend Class frmTx
         Dim freq_l As Integer
         Dim ID As Short
         Dim endblk As Long
-        Dim OptionBytes_file As System.IO.FileStream
+        Dim cmpOutFile As System.IO.FileStream
         Dim Num As Short
         Dim OptionBytes As Byte
         Dim start_addr As Integer
@@ -462,7 +462,7 @@ End_:
             System.Windows.Forms.Application.DoEvents()
         Loop
         CloseHandles_WinUSB()
-        If OptionBytes_file IsNot Nothing Then OptionBytes_file.Close()
+        If cmpOutFile IsNot Nothing Then cmpOutFile.Close()
         wk_i2 = timeGetTime()
         Do While timeGetTime() < wk_i2 + 3
         Loop
@@ -610,7 +610,7 @@ MONI_THRU_PROC:
 		' With gTVFlg = 1 the read-back blocks are written to a file and the byte compare below is
 		' skipped, so no mismatch is reported.
 		If gTVFlg = 1 Then
-			OptionBytes_file = New System.IO.FileStream("C:\IspCmpOut.bin", IO.FileMode.Create, IO.FileAccess.Write)
+			cmpOutFile = New System.IO.FileStream("C:\IspCmpOut.bin", IO.FileMode.Create, IO.FileAccess.Write)
 		End If
 			
 		If gshAbortFlg = 0 Then
@@ -693,11 +693,8 @@ MONI_THRU_PROC:
                     Case CPU_KIND_Nuvoton
                         wk_i = nvt.DFBAToDatCnt(DAT(infoCPU.IndexCPU), 0)
                     Case CPU_KIND_NV_M4xx
-                        Dim iws As Integer
-                        iws = 0
-                        iws = &H100
                         gNuvDFBA = frmMain.NuvotonM4xxEvent.DFBA
-                        wk_i = nvt.DFBAToDatCnt(DAT(infoCPU.IndexCPU), iws)
+                        wk_i = nvt.DFBAToDatCnt(DAT(infoCPU.IndexCPU), &H100)
                     Case CPU_KIND_N8051
                         Select Case sLeft(DAT(infoCPU.IndexCPU).Name_A, 1)
                             Case "L"
@@ -830,11 +827,11 @@ MONI_THRU_PROC:
 
             If gTVFlg = 1 Then
                 For iTT = 0 To (usb_data_count - 1)
-                    OptionBytes_file.WriteByte(gbRxbuf1(iTT))
+                    cmpOutFile.WriteByte(gbRxbuf1(iTT))
                     wr_cnt = wr_cnt + 1
                 Next
                 For iTT = 0 To (usb_data_count - 1)
-                    OptionBytes_file.WriteByte(gbRxbuf2(iTT))
+                    cmpOutFile.WriteByte(gbRxbuf2(iTT))
                     wr_cnt = wr_cnt + 1
                 Next
             End If
@@ -1150,7 +1147,7 @@ MONI_THRU_PROC:
                 ' through to the compare loop below, and anything else is a communication error.
                 If usb_data_count < 5 Then
 
-                    Select Case CByte(gbRxbuf(0))
+                    Select Case gbRxbuf(0)
                         Case &HE0
                             ' If &HE0 arrives while idx is still at or below endblk, the device
                             ' sent fewer bytes than the buffer range, which is reported as "Large
@@ -1252,14 +1249,11 @@ MONI_THRU_PROC:
                             ByRef devI As devInfo,
                             ByVal page As Short
                         ) As Integer
-        Dim retval As Integer = 3
         If TxSetEND(devI, page) <> 0 Then
-            retval = 2
-            Return retval
+            Return 2
         End If
         If RespRcvs() <> 0 Then
-            retval = 1
-            Return retval
+            Return 1
         End If
         Return 0
     End Function
@@ -1271,13 +1265,11 @@ MONI_THRU_PROC:
                             ByRef devI As devInfo,
                             ByVal page As Short
                         ) As Integer
-        Dim retval As Integer
         gbTxbuf(0) = &HE0
         gbTxbuf(1) = 0
         gbTxbuf(2) = CByte(page)
         gbTxbuf(3) = 0
-        retval = Usb_tx_cmd_WinUSB(devI, gbTxbuf, 4)
-        Return retval
+        Return Usb_tx_cmd_WinUSB(devI, gbTxbuf, 4)
     End Function
     Private Sub frmTx_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
 		CloseHandles_WinUSB()
