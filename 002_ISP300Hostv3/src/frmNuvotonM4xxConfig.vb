@@ -179,7 +179,7 @@ Friend Class frmNuvotonM4xxConfig
 
     Private Sub TextBoxBaseAddr_KeyPress(sender As Object, e As KeyPressEventArgs)
 
-        frmMain.TextBox1_KeyPress(sender, e)
+        frmMain.HexTextBox_KeyPress(sender, e)
         Return
 
     End Sub

@@ -191,7 +191,7 @@ Friend Class frmRH850Config
     Private Sub OPBTTextBox_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
     OPBT0TextBox.KeyPress, OPBT1TextBox.KeyPress, OPBT2TextBox.KeyPress, OPBT3TextBox.KeyPress, OPBT4TextBox.KeyPress, _
     OPBT5TextBox.KeyPress, OPBT6TextBox.KeyPress, OPBT7TextBox.KeyPress, IDCodeTextBox.KeyPress
-        frmMain.TextBox1_KeyPress(sender, e)
+        frmMain.HexTextBox_KeyPress(sender, e)
     End Sub
 
     Private Sub OPBTTextBox_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles _

@@ -295,7 +295,7 @@ Friend Class frmRL78ProtocolC_Config
     End Sub
 
     Private Sub txtEXOP_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtEXOP.KeyPress
-        frmMain.TextBox1_KeyPress(sender, e) 'フォームMainのTextBox1_KeyPress()を呼び出す
+        frmMain.HexTextBox_KeyPress(sender, e) 'フォームMainのHexTextBox_KeyPress()を呼び出す
     End Sub
 
     Private Sub txtEXOP_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEXOP.KeyDown
