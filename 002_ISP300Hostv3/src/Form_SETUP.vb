@@ -3,7 +3,7 @@ Option Explicit On
 Public Class Form_SETUP
     Dim InfoLength As Integer
 
-    Private Sub Button1_Click(sender As Object, e As System.EventArgs) Handles Button_Write.Click
+    Private Sub Button_Write_Click(sender As Object, e As System.EventArgs) Handles Button_Write.Click
         ' A runtime error skips to the next statement instead of leaving the loop. It is cleared
         ' at the end.
         On Error Resume Next
@@ -252,7 +252,7 @@ Public Class Form_SETUP
     End Sub
 
 
-    Private Sub Button2_Click(sender As Object, e As System.EventArgs) Handles Button_Read.Click
+    Private Sub Button_Read_Click(sender As Object, e As System.EventArgs) Handles Button_Read.Click
 
         Call ReadSetup()
     End Sub

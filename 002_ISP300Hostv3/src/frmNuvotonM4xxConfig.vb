@@ -25,13 +25,13 @@ Friend Class frmNuvotonM4xxConfig
 
     Property XOMStartAddr(ByVal index As Integer) As UInt32
         Get
-            Return GetXOMSatartAddr(index)
+            Return GetXOMStartAddr(index)
         End Get
         Set(ByVal value As UInt32)
             SetXOMStartAddr(index, value)
         End Set
     End Property
-    Private Function GetXOMSatartAddr(ByVal index As Integer) As UInt32
+    Private Function GetXOMStartAddr(ByVal index As Integer) As UInt32
         Return CType(NumericUpdownStartAddrs(index).Value, UInt32)
     End Function
     Private Sub SetXOMStartAddr(ByVal index As Integer, ByVal value As UInt32)
@@ -322,7 +322,7 @@ Friend Class frmNuvotonM4xxConfig
     ''' <summary>
     ''' This one handler serves all four page controls and is also committed on Leave.
     ''' </summary>
-    Private Sub NumericUpDownPage0_Leave(sender As Object, e As EventArgs) Handles NumericUpDownPage0.Leave, NumericUpDownPage1.Leave, NumericUpDownPage2.Leave, NumericUpDownPage3.Leave
+    Private Sub NumericUpDownPage_Leave(sender As Object, e As EventArgs) Handles NumericUpDownPage0.Leave, NumericUpDownPage1.Leave, NumericUpDownPage2.Leave, NumericUpDownPage3.Leave
 
         SizeReflector(TryCast(sender, NumericUpDown))
 

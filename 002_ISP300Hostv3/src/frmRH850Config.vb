@@ -130,7 +130,7 @@ Friend Class frmRH850Config
         Param.OTPFlg = OTPCheckBox.Checked
     End Sub
 
-    Private Sub SecuritSettingsCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SecuritySettingsCheckBox.CheckedChanged
+    Private Sub SecuritySettingsCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SecuritySettingsCheckBox.CheckedChanged
         Param.SecurityFlg = SecuritySettingsCheckBox.Checked
     End Sub
 
@@ -159,7 +159,7 @@ Friend Class frmRH850Config
         Param.CommandProtect.Erasure = EraseProtectCheckBox.Checked
     End Sub
 
-    Private Sub WiteProtectCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteProtectCheckBox.CheckedChanged
+    Private Sub WriteProtectCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteProtectCheckBox.CheckedChanged
         Param.CommandProtect.Write = WriteProtectCheckBox.Checked
     End Sub
 

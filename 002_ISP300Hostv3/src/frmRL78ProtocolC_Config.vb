@@ -152,7 +152,7 @@ Friend Class frmRL78ProtocolC_Config
         Me.Param.AllErase = chkAllErase.Checked
     End Sub
 
-    Private Sub EchkFSW_CheckedChanged(sender As Object, e As EventArgs) Handles chkFSW.CheckedChanged
+    Private Sub chkFSW_CheckedChanged(sender As Object, e As EventArgs) Handles chkFSW.CheckedChanged
         Me.Param.FSWFlg = chkFSW.Checked
     End Sub
 

@@ -166,7 +166,7 @@ Public Class frmSetGeneric
     ''' Rebuilds both pin panels from gbEne and gbOut, using the bit layout of Button1_Click. Resets
     ''' gRet so that closing without OK reads as cancel.
     ''' </summary>
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSetGeneric_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         gRet = 0
 
         If (gbEne And &H20) = 0 Then
