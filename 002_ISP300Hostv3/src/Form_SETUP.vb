@@ -353,8 +353,6 @@ Public Class Form_SETUP
 
     Private Function ReadVersion() As Integer
         Dim ret As Integer
-        Dim Buf(16) As Byte
-        Dim Encount As Integer
         On Error Resume Next
         gshSerialErr = 0
         'USBチェック
@@ -368,8 +366,7 @@ Public Class Form_SETUP
                 gshSerialErr = 1
             Case Else 'open 成功
                 'USBが検出された場合
-                Encount = GetVersionInfo(0)
-                ReadVersion = Encount
+                ReadVersion = GetVersionInfo(0)
         End Select
 
 

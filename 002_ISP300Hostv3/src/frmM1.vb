@@ -1,6 +1,5 @@
 Public Class frmM1
     Dim Mpage As Short ''massage no
-    Const bufsize As Integer = 63 ' one USB packet
 
     Private Sub frmM1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call GetNowSerialNoList()
@@ -10,8 +9,6 @@ Public Class frmM1
     Private Sub GetNowSerialNoList()
 
         Dim iRet As Integer
-        Dim NowSerialList(bufsize) As Byte
-        Dim bytesRead As Integer
         Dim Acttimer As Integer
 
 
@@ -45,7 +42,6 @@ Public Class frmM1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim bytesWritten As Integer
         Dim Acttimer As Integer
 
         ''from maintenance dao take serial no

@@ -64,12 +64,10 @@ Public Class frmMSPM0Config
             ' Normalise to exactly 32 characters first, because stringToBytes reads two characters
             ' per byte.
             Dim result As String = validationFactoryResetPassword(str)
-            Dim bytes As Byte()
             ' Write the padded or truncated text back so the box shows the value that is actually
             ' used.
             tbPwFR.Text = result
-            bytes = stringToBytes(result)
-            Return bytes
+            Return stringToBytes(result)
         Catch ex As Exception
             Throw ex
         End Try
@@ -80,14 +78,12 @@ Public Class frmMSPM0Config
     ''' stay 0. Non-hex text, an odd length or more than 32 characters makes it throw.
     ''' </summary>
     Private Function stringToBytes(ByVal str As String) As Byte()
-        Dim b As Byte
         ' Upper bound 15 gives 16 elements.
         Dim bytes(15) As Byte
         Dim index As Integer = 0
         Dim work As String = str
         While work.Length > 0
-            b = Convert.ToByte(work.Substring(0, 2), 16)
-            bytes(index) = b
+            bytes(index) = Convert.ToByte(work.Substring(0, 2), 16)
             work = work.Substring(2)
             index = index + 1
         End While

@@ -6,7 +6,6 @@ Friend Class frmNuvotonM4xxConfig
     Private NumericUpdownPageNums As NumericUpDown()
     Private CheckBoxDebugModes As CheckBox()
     Private tmpConfig As New NuvotonM4xxClass
-    Private rslt As DialogResult
 
     Default Property XOMEnables(ByVal index As Integer) As Boolean
         Get
@@ -240,8 +239,7 @@ Friend Class frmNuvotonM4xxConfig
             Try
                 ' The text is read as hexadecimal; for example, "0000ABCD" gives 0xABCD. Non-hex
                 ' text makes Convert throw, which is reported below.
-                Dim tmp As UInt32 = Convert.ToUInt32(str, 16)
-                Me.Param.SecurityKeys(number) = tmp
+                Me.Param.SecurityKeys(number) = Convert.ToUInt32(str, 16)
             Catch ex As Exception
                 MessageBox.Show("Input string is invalid.")
             End Try
