@@ -264,13 +264,13 @@ Friend Class frmRH850Config
             Try
                 ' A fresh list is filled and assigned only after all four bytes parse, so a bad
                 ' hex pair leaves Param.OPBT(number) unchanged.
-                Dim OPBT0 As New List(Of Byte) From {&HFF, &HFF, &HFF, &HFF}
+                Dim opbtBytes As New List(Of Byte) From {&HFF, &HFF, &HFF, &HFF}
                 ' The rightmost pair is byte 0: "12345678" gives 78 56 34 12.
-                OPBT0(0) = Convert.ToByte(str.Substring(6, 2), 16)
-                OPBT0(1) = Convert.ToByte(str.Substring(4, 2), 16)
-                OPBT0(2) = Convert.ToByte(str.Substring(2, 2), 16)
-                OPBT0(3) = Convert.ToByte(str.Substring(0, 2), 16)
-                Param.OPBT(number) = OPBT0
+                opbtBytes(0) = Convert.ToByte(str.Substring(6, 2), 16)
+                opbtBytes(1) = Convert.ToByte(str.Substring(4, 2), 16)
+                opbtBytes(2) = Convert.ToByte(str.Substring(2, 2), 16)
+                opbtBytes(3) = Convert.ToByte(str.Substring(0, 2), 16)
+                Param.OPBT(number) = opbtBytes
             Catch ex As Exception
                 MessageBox.Show("Input string is invalid.")
             End Try
