@@ -104,7 +104,7 @@ Friend Class frmTx
         Dim wr_cnt As Integer = 0
         Dim maxregs As Integer
         Dim blkcnt As Integer
-        Dim cnt_byte As Integer
+        Dim ignore_addr As Integer
         Dim VerifySendByteNum_SHIFT1 As Integer
         Dim VerifySendByteNum_FLG1 As Boolean
 
@@ -761,7 +761,7 @@ MONI_THRU_PROC:
         End If
 
         ' For Ispkind 22 the single address 65532 (&HFFFC) is ignored as well.
-        cnt_byte = 65532
+        ignore_addr = 65532
         While VerifySendByteNum > 0
 
             System.Windows.Forms.Application.DoEvents()
@@ -867,7 +867,7 @@ MONI_THRU_PROC:
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
                                 VerifySendByteNum_FLG1 = False
                             End If
-                            If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= cnt_byte And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= cnt_byte) Then
+                            If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= ignore_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= ignore_addr) Then
                                 VerifySendByteNum_FLG1 = False
                             End If
 
@@ -913,7 +913,7 @@ MONI_THRU_PROC:
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
                                 VerifySendByteNum_FLG1 = False
                             End If
-                            If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= cnt_byte And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= cnt_byte) Then
+                            If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= ignore_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= ignore_addr) Then
                                 VerifySendByteNum_FLG1 = False
                             End If
 
