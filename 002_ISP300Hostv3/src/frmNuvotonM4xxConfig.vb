@@ -6,7 +6,6 @@ Friend Class frmNuvotonM4xxConfig
     Private NumericUpdownPageNums As NumericUpDown()
     Private CheckBoxDebugModes As CheckBox()
     Private tmpConfig As New NuvotonM4xxClass
-    Private rslt As DialogResult
 
     Default Property XOMEnables(ByVal index As Integer) As Boolean
         Get
@@ -25,13 +24,13 @@ Friend Class frmNuvotonM4xxConfig
 
     Property XOMStartAddr(ByVal index As Integer) As UInt32
         Get
-            Return GetXOMSatartAddr(index)
+            Return GetXOMStartAddr(index)
         End Get
         Set(ByVal value As UInt32)
             SetXOMStartAddr(index, value)
         End Set
     End Property
-    Private Function GetXOMSatartAddr(ByVal index As Integer) As UInt32
+    Private Function GetXOMStartAddr(ByVal index As Integer) As UInt32
         Return CType(NumericUpdownStartAddrs(index).Value, UInt32)
     End Function
     Private Sub SetXOMStartAddr(ByVal index As Integer, ByVal value As UInt32)
@@ -179,7 +178,7 @@ Friend Class frmNuvotonM4xxConfig
 
     Private Sub TextBoxBaseAddr_KeyPress(sender As Object, e As KeyPressEventArgs)
 
-        frmMain.TextBox1_KeyPress(sender, e)
+        frmMain.HexTextBox_KeyPress(sender, e)
         Return
 
     End Sub
@@ -240,8 +239,7 @@ Friend Class frmNuvotonM4xxConfig
             Try
                 ' The text is read as hexadecimal; for example, "0000ABCD" gives 0xABCD. Non-hex
                 ' text makes Convert throw, which is reported below.
-                Dim tmp As UInt32 = Convert.ToUInt32(str, 16)
-                Me.Param.SecurityKeys(number) = tmp
+                Me.Param.SecurityKeys(number) = Convert.ToUInt32(str, 16)
             Catch ex As Exception
                 MessageBox.Show("Input string is invalid.")
             End Try
@@ -322,7 +320,7 @@ Friend Class frmNuvotonM4xxConfig
     ''' <summary>
     ''' This one handler serves all four page controls and is also committed on Leave.
     ''' </summary>
-    Private Sub NumericUpDownPage0_Leave(sender As Object, e As EventArgs) Handles NumericUpDownPage0.Leave, NumericUpDownPage1.Leave, NumericUpDownPage2.Leave, NumericUpDownPage3.Leave
+    Private Sub NumericUpDownPage_Leave(sender As Object, e As EventArgs) Handles NumericUpDownPage0.Leave, NumericUpDownPage1.Leave, NumericUpDownPage2.Leave, NumericUpDownPage3.Leave
 
         SizeReflector(TryCast(sender, NumericUpDown))
 

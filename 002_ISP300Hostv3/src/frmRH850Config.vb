@@ -130,7 +130,7 @@ Friend Class frmRH850Config
         Param.OTPFlg = OTPCheckBox.Checked
     End Sub
 
-    Private Sub SecuritSettingsCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SecuritySettingsCheckBox.CheckedChanged
+    Private Sub SecuritySettingsCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SecuritySettingsCheckBox.CheckedChanged
         Param.SecurityFlg = SecuritySettingsCheckBox.Checked
     End Sub
 
@@ -159,7 +159,7 @@ Friend Class frmRH850Config
         Param.CommandProtect.Erasure = EraseProtectCheckBox.Checked
     End Sub
 
-    Private Sub WiteProtectCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteProtectCheckBox.CheckedChanged
+    Private Sub WriteProtectCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteProtectCheckBox.CheckedChanged
         Param.CommandProtect.Write = WriteProtectCheckBox.Checked
     End Sub
 
@@ -191,7 +191,7 @@ Friend Class frmRH850Config
     Private Sub OPBTTextBox_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
     OPBT0TextBox.KeyPress, OPBT1TextBox.KeyPress, OPBT2TextBox.KeyPress, OPBT3TextBox.KeyPress, OPBT4TextBox.KeyPress, _
     OPBT5TextBox.KeyPress, OPBT6TextBox.KeyPress, OPBT7TextBox.KeyPress, IDCodeTextBox.KeyPress
-        frmMain.TextBox1_KeyPress(sender, e)
+        frmMain.HexTextBox_KeyPress(sender, e)
     End Sub
 
     Private Sub OPBTTextBox_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles _
@@ -264,13 +264,13 @@ Friend Class frmRH850Config
             Try
                 ' A fresh list is filled and assigned only after all four bytes parse, so a bad
                 ' hex pair leaves Param.OPBT(number) unchanged.
-                Dim OPBT0 As New List(Of Byte) From {&HFF, &HFF, &HFF, &HFF}
+                Dim opbtBytes As New List(Of Byte) From {&HFF, &HFF, &HFF, &HFF}
                 ' The rightmost pair is byte 0: "12345678" gives 78 56 34 12.
-                OPBT0(0) = Convert.ToByte(str.Substring(6, 2), 16)
-                OPBT0(1) = Convert.ToByte(str.Substring(4, 2), 16)
-                OPBT0(2) = Convert.ToByte(str.Substring(2, 2), 16)
-                OPBT0(3) = Convert.ToByte(str.Substring(0, 2), 16)
-                Param.OPBT(number) = OPBT0
+                opbtBytes(0) = Convert.ToByte(str.Substring(6, 2), 16)
+                opbtBytes(1) = Convert.ToByte(str.Substring(4, 2), 16)
+                opbtBytes(2) = Convert.ToByte(str.Substring(2, 2), 16)
+                opbtBytes(3) = Convert.ToByte(str.Substring(0, 2), 16)
+                Param.OPBT(number) = opbtBytes
             Catch ex As Exception
                 MessageBox.Show("Input string is invalid.")
             End Try
