@@ -1727,7 +1727,7 @@ ErrOut:
     ''' kind 20 with gSecuFlg set.
     ''' </summary>
     Public Sub overWriteSecurity()
-        If CpuSeries = 4 Then
+        If CpuSeries = CPU_SERIES_FUJITSU Then
             Select Case DAT(infoCPU.IndexCPU).Ispkind
                 Case 20
                     If gSecuFlg Then
@@ -2306,26 +2306,26 @@ ErrOut:
         ' transfer size. For series 1, 2, 3, 7, 8, 14 and 17 a zero offsetROM means no such area.
         ' offsetROM &H100000 with offsetDATA &H100100 gives &H100. Series 5, 10 and any unlisted
         ' series give 0.
-        If CpuSeries = 1 Or _
-        CpuSeries = 2 Or _
-        CpuSeries = 3 Or _
-        CpuSeries = 14 Or _
-        CpuSeries = 7 Or _
-        CpuSeries = 8 Or _
-        CpuSeries = 17 _
+        If CpuSeries = CPU_SERIES_H8_SH_SX Or _
+        CpuSeries = CPU_SERIES_M16_R8C Or _
+        CpuSeries = CPU_SERIES_RX Or _
+        CpuSeries = CPU_SERIES_RV40F Or _
+        CpuSeries = CPU_SERIES_PANA Or _
+        CpuSeries = CPU_SERIES_RenesasGenericBOOT Or _
+        CpuSeries = CPU_SERIES_RA _
         Then
             If DAT(infoCPU.IndexCPU).offsetROM <> 0 Then
                 DatCnt = DAT(infoCPU.IndexCPU).offsetDATA - DAT(infoCPU.IndexCPU).offsetROM
             Else
                 DatCnt = 0
             End If
-        ElseIf CpuSeries = 10 Or CpuSeries = 5 Then
+        ElseIf CpuSeries = CPU_SERIES_Lapis Or CpuSeries = CPU_SERIES_uPD Then
             DatCnt = 0
-        ElseIf CpuSeries = 11 Then
+        ElseIf CpuSeries = CPU_SERIES_SPIFlash Then
             DatCnt = DAT(infoCPU.IndexCPU).offsetDATA - DAT(infoCPU.IndexCPU).offsetROM
-        ElseIf CpuSeries = 12 Then
+        ElseIf CpuSeries = CPU_SERIES_IICFlash Then
             DatCnt = DAT(infoCPU.IndexCPU).offsetDATA - DAT(infoCPU.IndexCPU).offsetROM
-        ElseIf CpuSeries = 13 Then
+        ElseIf CpuSeries = CPU_SERIES_ML74xx Then
             ' Bank mode measures from offsetDATA and non-bank mode from offsetROM, in both cases
             ' to the g2BankOffset that MakeBuf may have updated.
             If g2BankMode = 1 Then
@@ -2333,7 +2333,7 @@ ErrOut:
             Else
                 DatCnt = g2BankOffset - DAT(infoCPU.IndexCPU).offsetROM
             End If
-        ElseIf CpuSeries = 15 Then
+        ElseIf CpuSeries = CPU_SERIES_Nuvoton Then
             Dim nuv As New FunctionsNuvoton
             Dim s As String
             Select Case DAT(infoCPU.IndexCPU).Ispkind
@@ -2406,7 +2406,7 @@ ErrOut:
         Next
 
         Select Case CpuSeries
-            Case 4
+            Case CPU_SERIES_FUJITSU
                 gbTxbuf(40) = 1
             Case Else
                 gbTxbuf(40) = infoCPU.Pdiv
@@ -2619,18 +2619,18 @@ ErrOut:
             gbTxbuf(15 + P) = DAT(infoCPU.IndexCPU).Loop_Type
 
             Select Case CpuSeries
-                Case 12
+                Case CPU_SERIES_IICFlash
                     bytx = frmMain.getSlaveAddress()
-                Case 11
+                Case CPU_SERIES_SPIFlash
                     bytx = frmMain.MainForm.SPIFlashConfig.ASP.NVLB
-                Case 17
+                Case CPU_SERIES_RA
                     If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RA Then
                         bytx = RAConfig.Flags()
                     Else
                         bytx = RA_M33Config.Flags()
                     End If
 
-                Case 18
+                Case CPU_SERIES_MSP
                     bytx = MSPConfig.Flags()
                 Case Else
                     bytx = DAT(infoCPU.IndexCPU).Pwait_Type
@@ -2641,7 +2641,7 @@ ErrOut:
             gbTxbuf(16 + P) = bytx
             '
             Select Case CpuSeries
-                Case 9
+                Case CPU_SERIES_ST
                     flg = 0
                     If gEnOptionBytes Then
                         flg = flg & 1
@@ -2811,7 +2811,7 @@ ErrOut:
                 ' Voltage Mode
                 '
                 Select Case CpuSeries
-                    Case 5
+                    Case CPU_SERIES_uPD
                         gbTxbuf(30 + P) = DAT(infoCPU.IndexCPU).mode
                         If gbWideVoltMode = 1 Then
                             ' Bit 7 marks wide voltage mode. The mode must be below &H80, or the
@@ -2825,7 +2825,7 @@ ErrOut:
                         If gSecuFlg Then
                             gbTxbuf(30 + P) = 1
                         End If
-                    Case 13
+                    Case CPU_SERIES_ML74xx
                         gbTxbuf(30 + P) = gProtectUse  ' Mode, Closing
                     Case Else
                         gbTxbuf(30 + P) = DAT(infoCPU.IndexCPU).mode ' Mode, Closing
@@ -2833,15 +2833,15 @@ ErrOut:
                 '
                 ' Type, Division
                 Select Case CpuSeries
-                    Case 5
+                    Case CPU_SERIES_uPD
                         flg = gbSecurFlg
                     Case CPU_SERIES_TX03
                         ' Bit 0 is gbSecurtyTS and bit 1 is gbSecurityTXZ. Values other than 0 or
                         ' 1 make the two fields overlap.
                         flg = gbSecurtyTS Or (gbSecurityTXZ << 1)
-                    Case 16
+                    Case CPU_SERIES_ACTIVSEMI
                         flg = gbProtectPAC
-                    Case 4
+                    Case CPU_SERIES_FUJITSU
                         If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_FM4 Then
                             ' Bit 4 of hisuu is replaced by gHTMcode. hisuu &H13 sends &H03, or
                             ' &H13 when gHTMcode is 1.
@@ -2885,9 +2885,9 @@ ErrOut:
                         gbTxbuf(33 + P) = DAT(infoCPU.IndexCPU).teibai1
                 End Select
                 Select Case CpuSeries
-                    Case 5
+                    Case CPU_SERIES_uPD
                         bufx = gbResetVect
-                    Case 13
+                    Case CPU_SERIES_ML74xx
                         bufx = gProtectSet
                     Case Else
                         bufx = DAT(infoCPU.IndexCPU).start_adr
