@@ -40,7 +40,7 @@ Public Class ConfigSaveClass : Implements IConfig
                 RXConfig.Reload()
             Case &H11 'RA
                 ' Ispkind 36 selects RA; every other Ispkind in this family goes to RA_M33.
-                If (DAT(infoCPU.IndexCPU).Ispkind = 36) Then
+                If (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RA) Then
                     RAConfigData.Reload()
                 Else
                     RA_M33ConfigData.Reload()
@@ -49,7 +49,7 @@ Public Class ConfigSaveClass : Implements IConfig
                 MBConfig.Reload()
             Case &H5 '16F
                 ' &H2E selects RL78ProtC; any other Ispkind here uses uP.
-                If (DAT(infoCPU.IndexCPU).Ispkind = &H2E) Then 'Rev.4.40 uPD78f054対応
+                If (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RL78_ProtC) Then 'Rev.4.40 uPD78f054対応
                     RL78ProtCConfig.Reload()
                 Else
                     uPConfig.Reload()
@@ -69,29 +69,29 @@ Public Class ConfigSaveClass : Implements IConfig
                 IICConfig.Reload()
             ' Only Ispkind 90, 91 and 92 reload anything; 90 and 92 both use MBConfig.
             Case &HB 'MB/SPI FLASH
-                If (DAT(infoCPU.IndexCPU).Ispkind = 90) Then 'Rev5.50 971用に追加
+                If (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_SPIFlash) Then 'Rev5.50 971用に追加
                     MBConfig.Reload()
-                ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 91) Then 'ASP
+                ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_SPIFlash2) Then 'ASP
                     SPIFlashConfig.Reload()
-                ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 92) Then '990用（2013.11.13 Rev5.55）
+                ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_SPIFlash3) Then '990用（2013.11.13 Rev5.55）
                     MBConfig.Reload()
                 End If
             Case &HD 'ML74Class 03.19追加 Rev4.20
                 ML74Config.Reload()
             Case &HE 'RXv2，RH850
                 ' An Ispkind other than 34 or 35 reloads nothing.
-                If (DAT(infoCPU.IndexCPU).Ispkind = 34) Then
+                If (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RXv2) Then
                     RXv2Config.Reload()
-                ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 35) Then
+                ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RH850) Then
                     RH850ConfigData.Reload()
                 End If
             Case &HF 'Nuvoton
                 ' Only Ispkind 110, 111 and 112 are handled; any other reloads nothing.
-                If (DAT(infoCPU.IndexCPU).Ispkind = 110) Then
+                If (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_Nuvoton) Then
                     NuvotonConfig.Reload()
-                ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 112) Then
+                ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_NV_M4xx) Then
                     NuvotonM4xxConfigData.Reload()
-                ElseIf (DAT(infoCPU.IndexCPU).Ispkind = 111) Then
+                ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_N8051) Then
                     N8051Config.Reload()
                 End If
             Case &H10

@@ -1687,7 +1687,7 @@ ErrOut:
     ''' </summary>
     Public Function SecuProc() As Boolean
         Select Case DAT(infoCPU.IndexCPU).Ispkind
-            Case 21, 24, 26, 90, 92
+            Case CPU_KIND_FM3_NOR, CPU_KIND_FM4, CPU_KIND_FM0P, CPU_KIND_SPIFlash, CPU_KIND_SPIFlash3
                 Exit Select
             Case Else
                 If gSecuFlg Then
@@ -1729,7 +1729,7 @@ ErrOut:
     Public Sub overWriteSecurity()
         If CpuSeries = CPU_SERIES_FUJITSU Then
             Select Case DAT(infoCPU.IndexCPU).Ispkind
-                Case 20
+                Case CPU_KIND_FJT_NOR
                     If gSecuFlg Then
                         gbDataBuf(1) = 1
                     End If
@@ -3089,9 +3089,9 @@ ErrOut:
         With cpuDat
 
             Select Case .Ispkind
-                Case 20, 21, 24, 26
+                Case CPU_KIND_FJT_NOR, CPU_KIND_FM3_NOR, CPU_KIND_FM4, CPU_KIND_FM0P
                     resp = MakeBuf(gbDataBuf(0), sfilename, endadr, .byte_type, giLineNo, giSize, giOffset, 0, 1)
-                Case 25 'SSCG
+                Case CPU_KIND_SCG_NOR 'SSCG
                     On Error GoTo 0
                     If Left(.Name_A, 2) = "SS" Then
                         resp = SSCG_data_make(gbDataBuf, sfilename, endadr, infoCPU.IndexCPU, giLineNo, giSize, giOffset)
@@ -3099,7 +3099,7 @@ ErrOut:
                         resp = SSCG_16byte_data_make(gbDataBuf, sfilename, endadr, infoCPU.IndexCPU, giLineNo, giSize, giOffset)
                     End If
                     On Error Resume Next
-                Case 34, 35, 45, 46, 71, 72
+                Case CPU_KIND_RXv2, CPU_KIND_RH850, CPU_KIND_nec_FlowE, CPU_KIND_RL78_ProtC, CPU_KIND_STM8, CPU_KIND_STM_SWD
                     .offsetDATA = .offsetROM
                     ' The image starts at gbDataBuf(256) to leave room for the area written by
                     ' overWriteOptionBytes. MakeBuf takes startadr ByRef, so it can change
@@ -3111,7 +3111,7 @@ ErrOut:
                         .offsetDATA = .offsetROM + .size - &H100
                     End If
 
-                Case 36, 37
+                Case CPU_KIND_RA, CPU_KIND_RA_M33
                     '
                     .offsetDATA = .offsetROM
                     '
@@ -3121,7 +3121,7 @@ ErrOut:
                         .offsetDATA = .offsetROM + .size - &H100
                     End If
 
-                Case 83
+                Case CPU_KIND_Lps_ML74xx
 
                     ' MakeBuf can update g2BankOffset through its ByRef startadr. DatCnt and
                     ' TransData_P2 read that value later.
@@ -3135,7 +3135,7 @@ ErrOut:
                                        giSize, .offsetROM, g2BankOffset, 1)
                     End If
 
-                Case 91
+                Case CPU_KIND_SPIFlash2
                     .offsetDATA = .offsetROM
                     ' If the file is less than 128 bytes, fill the unused area with FFh.
                     If .PgmLen < &H80 Then
@@ -3148,16 +3148,16 @@ ErrOut:
 
                 ' Kind 90 here, and kinds 44, 55, 56, 81 and 92 below, always load with byte type
                 ' 1 whatever byte_type says.
-                Case 90
+                Case CPU_KIND_SPIFlash
                     .offsetDATA = .offsetROM
                     resp = MakeBuf(gbDataBuf(0), sfilename, endadr, 1, giLineNo, giSize, giOffset, .offsetDATA, 1)
 
-                Case 44, 55, 56, 81, 92
+                Case CPU_KIND_RL78, CPU_KIND_TXZSWD, CPU_KIND_TXZpSWD, CPU_KIND_Lps_ML610Q, CPU_KIND_SPIFlash3
                     .offsetDATA = .offsetROM
                     resp = MakeBuf(gbDataBuf(0), sfilename, endadr, 1, _
                                giLineNo, giSize, giOffset, 0, 1)
 
-                Case 110
+                Case CPU_KIND_Nuvoton
                     ' The first character of Name_A picks the region. "#" loads .size - gNuvDFBA
                     ' bytes starting at gNuvDFBA. A space loads gNuvDFBA bytes at giOffset.
                     ' Anything else loads giSize bytes.
@@ -3173,7 +3173,7 @@ ErrOut:
                                            giLineNo, giSize, giOffset, .offsetDATA, 1)
                     End Select
 
-                Case 112
+                Case CPU_KIND_NV_M4xx
                     Dim offset As Integer = 0
                     .offsetDATA = .offsetROM
                     offset = 256
@@ -3203,7 +3203,7 @@ ErrOut:
                     End If
 
 
-                Case 111
+                Case CPU_KIND_N8051
                     Select Case Left(.Name_A, 1)
                         ' Names starting with "L" load gN8051LDSIZE bytes at start_adr -
                         ' gN8051LDSIZE. Other names load .size - gN8051LDSIZE bytes at giOffset.

@@ -11,7 +11,7 @@ Class RV40FPageClass
         Dim pgmLen As Int64
         Dim pgmad As Int64
 
-        If DAT(infoCPU.IndexCPU).Ispkind = 34 Then
+        If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RXv2 Then
             If DAT(infoCPU.IndexCPU).Type = &HC1 Then
                 'R7F701503の場合
                 gbTxbuf(index + 0) = &HC1
