@@ -2371,7 +2371,7 @@ ErrOut:
         Dim str As String
         Dim ans As Integer
         Dim ID_flg As Boolean
-        Dim paraam As Integer
+        Dim transferSize As Integer
 
         gbTxbuf(0) = Command
         gbTxbuf(1) = gbIFSelect
@@ -2414,13 +2414,13 @@ ErrOut:
 
         ' The transfer size is endblk minus DatCnt. endblk &H1FFFF with DatCnt &H100 sends
         ' &H1FEFF.
-        paraam = endblk - DatCnt()   ' program transfer size
-        gbTxbuf(41) = paraam \ &H1000000
-        paraam = paraam Mod &H1000000
-        gbTxbuf(42) = paraam \ &H10000
-        paraam = paraam Mod &H10000
-        gbTxbuf(43) = paraam \ &H100
-        gbTxbuf(44) = paraam Mod &H100
+        transferSize = endblk - DatCnt()   ' program transfer size
+        gbTxbuf(41) = transferSize \ &H1000000
+        transferSize = transferSize Mod &H1000000
+        gbTxbuf(42) = transferSize \ &H10000
+        transferSize = transferSize Mod &H10000
+        gbTxbuf(43) = transferSize \ &H100
+        gbTxbuf(44) = transferSize Mod &H100
 
         ' A non-empty Name_A must encode to at least two bytes, or strb(1) is out of range. An
         ' empty name leaves bytes 45 and 46 as they already were in gbTxbuf.
@@ -2468,7 +2468,7 @@ ErrOut:
         Dim bytx As Byte
         Dim flg As Byte
         Dim str As String
-        Dim paraam(4) As Integer
+        Dim protectBytes(4) As Integer
         Dim x As Object
         ' Commands 128 and 48 go out as 129 and 49 in this block. Any other command is copied
         ' unchanged.
@@ -2704,21 +2704,21 @@ ErrOut:
 
             'H8SX DATA FLASH
             bufx = glProtectData
-            ' glProtectData is split high byte first into paraam(0) to paraam(3). CByte needs each
-            ' part in 0 to 255, so a negative glProtectData throws here.
-            paraam(0) = CByte(bufx \ &H1000000)
+            ' glProtectData is split high byte first into protectBytes(0) to protectBytes(3). CByte
+            ' needs each part in 0 to 255, so a negative glProtectData throws here.
+            protectBytes(0) = CByte(bufx \ &H1000000)
             bufx = bufx Mod &H1000000
-            paraam(1) = CByte(bufx \ &H10000)
+            protectBytes(1) = CByte(bufx \ &H10000)
             bufx = bufx Mod &H10000
-            paraam(2) = CByte(bufx \ &H100)
-            paraam(3) = CByte(bufx Mod &H100)
+            protectBytes(2) = CByte(bufx \ &H100)
+            protectBytes(3) = CByte(bufx Mod &H100)
             ' uPD sends gbFswStart in bytes 26-27 and gbFswEnd in bytes 28-29, high byte first.
-            ' PANA fills these four bytes from the glProtectData parts in paraam.
+            ' PANA fills these four bytes from the glProtectData parts in protectBytes.
             Select Case CpuSeries
                 Case CPU_SERIES_uPD
                     gbTxbuf(26 + P) = gbFswStart \ &H100S
                 Case CPU_SERIES_PANA
-                    gbTxbuf(26 + P) = paraam(0)
+                    gbTxbuf(26 + P) = protectBytes(0)
                 Case Else
                     ' A non-numeric code sends the character code of its first non-blank
                     ' character. A plain decimal code comes back from Convert0x as a Long, and Asc
@@ -2740,7 +2740,7 @@ ErrOut:
                 Case CPU_SERIES_uPD
                     gbTxbuf(27 + P) = gbFswStart Mod &H100S
                 Case CPU_SERIES_PANA
-                    gbTxbuf(27 + P) = paraam(1)
+                    gbTxbuf(27 + P) = protectBytes(1)
                 Case Else
                     x = Convert0x(DAT(infoCPU.IndexCPU).dev_code1)
                     If System.Type.GetTypeCode(x.GetType()) = TypeCode.String Then
@@ -2757,7 +2757,7 @@ ErrOut:
                 Case CPU_SERIES_uPD
                     gbTxbuf(28 + P) = gbFswEnd \ &H100S
                 Case CPU_SERIES_PANA
-                    gbTxbuf(28 + P) = paraam(2)
+                    gbTxbuf(28 + P) = protectBytes(2)
                 Case Else
                     x = Convert0x(DAT(infoCPU.IndexCPU).dev_code2)
                     If System.Type.GetTypeCode(x.GetType()) = TypeCode.String Then
@@ -2775,7 +2775,7 @@ ErrOut:
                 Case CPU_SERIES_uPD
                     gbTxbuf(29 + P) = gbFswEnd Mod &H100S
                 Case CPU_SERIES_PANA
-                    gbTxbuf(29 + P) = paraam(3)
+                    gbTxbuf(29 + P) = protectBytes(3)
                 Case Else
                     x = Convert0x(DAT(infoCPU.IndexCPU).dev_code3)
                     If System.Type.GetTypeCode(x.GetType()) = TypeCode.String Then
