@@ -6,7 +6,7 @@ Friend Class RH850ConfigClass
     Inherits RV40FOptByteClass
 
     Friend Sub New()
-        MyBase.New(65)
+        MyBase.New(CPUTypeRV40FEnum.RH850)
         Try
             '現在設定されているコンフィグ状態を取得します
             Me.GetConfigurationData()
@@ -27,13 +27,13 @@ Friend Class RH850ConfigClass
         ' Flags are stored inverted in this block: 0 means set, 1 means unset.
         If RH850Config.Param.ConfigFlg Then
             'Lock Bit
-            data(58) = CByte(If(conf.LockBitFlg, 0, 1))
+            data(ConfigAreaEnum.LB) = CByte(If(conf.LockBitFlg, 0, 1))
 
             'OTP
-            data(57) = CByte(If(conf.OTPFlg, 0, 1))
+            data(ConfigAreaEnum.OTP) = CByte(If(conf.OTPFlg, 0, 1))
 
             'OPBT
-            data(74) = CByte(If(conf.OPBTFlg, 0, 1))
+            data(ConfigAreaEnum.OPTBF) = CByte(If(conf.OPBTFlg, 0, 1))
 
             Dim idx As Integer = 0
 
@@ -41,7 +41,7 @@ Friend Class RH850ConfigClass
             ' into the ID area at 40.
             For Each itemx As List(Of Byte) In conf.OPBT
                 For Each itemy As Byte In itemx
-                    data(8 + idx) = itemy
+                    data(ConfigAreaEnum.OPB + idx) = itemy
                     idx += 1
                 Next
             Next
@@ -49,52 +49,52 @@ Friend Class RH850ConfigClass
             idx = 0
             ' Sixteen ID bytes fill data(40) to data(55).
             For Each itemx As Byte In conf.ID
-                data(40 + idx) = itemx
+                data(ConfigAreaEnum.OCDID + idx) = itemx
                 idx += 1
             Next
 
             If conf.SecurityFlg Then
                 If conf.ProtectionMode = RH850ConfigParameterClass.ProtectionModeEnum.CommandProtectionMode Then
-                    data(3) = 1
-                    data(0) = CByte(If(conf.CommandProtect.Erasure, 0, 1))
-                    data(1) = CByte(If(conf.CommandProtect.Write, 0, 1))
-                    data(2) = CByte(If(conf.CommandProtect.Read, 0, 1))
+                    data(ConfigAreaEnum.SPIE_or_IDE) = 1
+                    data(ConfigAreaEnum.SEPR) = CByte(If(conf.CommandProtect.Erasure, 0, 1))
+                    data(ConfigAreaEnum.WRPR) = CByte(If(conf.CommandProtect.Write, 0, 1))
+                    data(ConfigAreaEnum.RDPR) = CByte(If(conf.CommandProtect.Read, 0, 1))
                 Else
                     ' ID authentication clears all four protection bytes.
-                    data(3) = 0
-                    data(0) = 0
-                    data(1) = 0
-                    data(2) = 0
+                    data(ConfigAreaEnum.SPIE_or_IDE) = 0
+                    data(ConfigAreaEnum.SEPR) = 0
+                    data(ConfigAreaEnum.WRPR) = 0
+                    data(ConfigAreaEnum.RDPR) = 0
                 End If
 
                 If conf.IDFlg Then
-                    data(75) = 0
+                    data(ConfigAreaEnum.IDF) = 0
                 Else
-                    data(75) = 1
+                    data(ConfigAreaEnum.IDF) = 1
                 End If
 
             Else
                 ' Without security every protection byte and the ID flag read as unset.
-                data(3) = 1
-                data(0) = 1
-                data(1) = 1
-                data(2) = 1
-                data(75) = 1
+                data(ConfigAreaEnum.SPIE_or_IDE) = 1
+                data(ConfigAreaEnum.SEPR) = 1
+                data(ConfigAreaEnum.WRPR) = 1
+                data(ConfigAreaEnum.RDPR) = 1
+                data(ConfigAreaEnum.IDF) = 1
             End If
 
-            data(4) = CByte(If(conf.Inhibition, 0, 1))
+            data(ConfigAreaEnum.SPD_or_SPE) = CByte(If(conf.Inhibition, 0, 1))
 
         Else
-            data(0) = 1
-            data(1) = 1
-            data(2) = 1
-            data(3) = 1
-            data(4) = 1
+            data(ConfigAreaEnum.SEPR) = 1
+            data(ConfigAreaEnum.WRPR) = 1
+            data(ConfigAreaEnum.RDPR) = 1
+            data(ConfigAreaEnum.SPIE_or_IDE) = 1
+            data(ConfigAreaEnum.SPD_or_SPE) = 1
 
-            data(57) = 1
-            data(58) = 1
-            data(74) = 1
-            data(75) = 1
+            data(ConfigAreaEnum.OTP) = 1
+            data(ConfigAreaEnum.LB) = 1
+            data(ConfigAreaEnum.OPTBF) = 1
+            data(ConfigAreaEnum.IDF) = 1
 
         End If
 

@@ -85,7 +85,7 @@ Friend MustInherit Class RV40FOptByteClass
 
         ' Only type RXv2 (&HC1) selects an RX family. Any other value yields RH850.
         If type = CPUTypeRV40FEnum.RXv2 Then
-            If DAT(infoCPU.IndexCPU).Type = &HC2 Then
+            If DAT(infoCPU.IndexCPU).Type = CPUTypeRV40FEnum.Rx651 Then
                 _CPUType = CPUTypeRV40FEnum.Rx651
             Else
                 _CPUType = CPUTypeRV40FEnum.RXv2
@@ -167,10 +167,10 @@ Class RXv2ConfigClass
     End Enum
 
     Public Sub New()
-        MyBase.New(&HC1)
+        MyBase.New(CPUTypeRV40FEnum.RXv2)
 
         ' Only type &HC2 parts other than 26T read from &HFE80A000. All others read from &H120000.
-        If DAT(infoCPU.IndexCPU).Type = &HC2 Then
+        If DAT(infoCPU.IndexCPU).Type = CPUTypeRV40FEnum.Rx651 Then
             If DAT(infoCPU.IndexCPU).Fam_Name.Contains("26T") Then
                 RXv2ConfigAddress = &H120000 ' Configuration Area                 
             Else
@@ -190,7 +190,7 @@ Class RXv2ConfigClass
     End Sub
 
     Private Sub GetConfigurationData()
-        Dim Config(&HFF) As Byte
+        Dim Config() As Byte
         ' 64 words of 4 bytes each cover the whole 256-byte buffer.
         Dim cnf(&H3F) As ULong
         Dim J As Integer
@@ -208,7 +208,7 @@ Class RXv2ConfigClass
         Next
 
         'ファイル以外から得たメモリイメージを整形
-        If DAT(infoCPU.IndexCPU).Type = &HC2 Then
+        If DAT(infoCPU.IndexCPU).Type = CPUTypeRV40FEnum.Rx651 Then
             If DAT(infoCPU.IndexCPU).Fam_Name.Contains("26T") Then
                 data = RX26TConfigurationFromData(cnf)
             Else
@@ -228,10 +228,10 @@ Class RXv2ConfigClass
     Private Function GetConfigurationFromMot() As Byte()
         Dim Config(&HFF) As Byte, Address As Long
 
-        Dim filenum As Integer, recnum As Integer
+        Dim endadr As Integer, lineno As Integer
 
         Address = 0
-        filenum = 0 : recnum = 0
+        endadr = 0 : lineno = 0
 
         With DAT(infoCPU.IndexCPU)
 
@@ -249,15 +249,15 @@ Class RXv2ConfigClass
 
             Dim retval As Int32 = MakeBuf(Config(0), _
                                           cnf_file, _
-                                          filenum, _
+                                          endadr, _
                                           1, _
-                                          recnum, _
+                                          lineno, _
                                           &H100, _
                                           RXv2ConfigAddress, _
                                           Address, _
                                           0)
-            ' A zero file count or a nonzero return is treated as a read failure.
-            If (filenum = 0) OrElse (retval <> 0) Then
+            ' A zero endadr or a nonzero return is treated as a read failure.
+            If (endadr = 0) OrElse (retval <> 0) Then
                 Throw New System.Exception
             End If
 
@@ -278,18 +278,18 @@ Class RXv2ConfigClass
         ClrBuf(conf(0), 256, &HFF)
 
         buf = Data(16)
-        conf(2) = If((buf And ((&H1UL << 31))) = 0, &H0, &H1)
-        conf(1) = If((buf And ((&H1UL << 30))) = 0, &H0, &H1)
-        conf(0) = If((buf And ((&H1UL << 29))) = 0, &H0, &H1)
-        conf(4) = If((buf And ((&H1UL << 27))) = 0, &H0, &H1)
-        conf(3) = If((buf And ((&H1UL << 24))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.RDPR) = If((buf And ((&H1UL << 31))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.WRPR) = If((buf And ((&H1UL << 30))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.SEPR) = If((buf And ((&H1UL << 29))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.SPD_or_SPE) = If((buf And ((&H1UL << 27))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.SPIE_or_IDE) = If((buf And ((&H1UL << 24))) = 0, &H0, &H1)
 
         ' Always 1 for this family. The other two families read it from bit 17 of word 16.
         conf(ConfigAreaEnum.OCDE) = &H1
 
         buf = Data(18)
         ' Any of bits 24-26 set gives 1.
-        conf(7) = If((buf And ((&H7UL << 24))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.TMEF) = If((buf And ((&H7UL << 24))) = 0, &H0, &H1)
 
         ' Words 20-23 form the 16 OCDID bytes. Each word is stored low byte first whatever the
         ' radio button says, so &H12345678 becomes 78 56 34 12.
@@ -370,16 +370,16 @@ Class RXv2ConfigClass
         buf = Data(16)
         ' Flags 0, 1 and 2 are forced to 1 and flag 3 to 0 regardless of the file. Only bit 27 is
         ' read.
-        config(2) = &H1
-        config(1) = &H1
-        config(0) = &H1
-        config(4) = If((buf And ((&H1UL << 27))) = 0, &H0, &H1)
-        config(3) = 0
+        config(ConfigAreaEnum.RDPR) = &H1
+        config(ConfigAreaEnum.WRPR) = &H1
+        config(ConfigAreaEnum.SEPR) = &H1
+        config(ConfigAreaEnum.SPD_or_SPE) = If((buf And ((&H1UL << 27))) = 0, &H0, &H1)
+        config(ConfigAreaEnum.SPIE_or_IDE) = 0
         config(ConfigAreaEnum.OCDE) = If((buf And ((&H1UL << 17))) = 0, &H0, &H1)
 
 
         buf = Data(18)
-        config(7) = If((buf And ((&H7UL << 24))) = 0, &H0, &H1)
+        config(ConfigAreaEnum.TMEF) = If((buf And ((&H7UL << 24))) = 0, &H0, &H1)
         ' Any of bits 28-30 in the TMEF word sets TMEFDB.
         config(ConfigAreaEnum.TMEFDB) = If((buf And ((&H7UL << 28))) = 0, &H0, &H1)
         buf = Data(20)
@@ -435,7 +435,7 @@ Class RXv2ConfigClass
         buf = Data(8)
         ' &H56 is the BANKSWP slot, taken from the low three bits of the BANKSEL word at offset
         ' &H20.
-        config(&H56) = If((buf And &H7UL) = 0, &H0, &H1)
+        config(ConfigAreaEnum.BANKSWP) = If((buf And &H7UL) = 0, &H0, &H1)
 
         Return config
     End Function
@@ -451,16 +451,16 @@ Class RXv2ConfigClass
         ClrBuf(conf(0), 256, &HFF)
 
         buf = Data(16)
-        conf(2) = If((buf And ((&H1UL << 31))) = 0, &H0, &H1)
-        conf(1) = If((buf And ((&H1UL << 30))) = 0, &H0, &H1)
-        conf(0) = If((buf And ((&H1UL << 29))) = 0, &H0, &H1)
-        conf(4) = If((buf And ((&H1UL << 27))) = 0, &H0, &H1)
-        conf(3) = If((buf And ((&H1UL << 24))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.RDPR) = If((buf And ((&H1UL << 31))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.WRPR) = If((buf And ((&H1UL << 30))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.SEPR) = If((buf And ((&H1UL << 29))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.SPD_or_SPE) = If((buf And ((&H1UL << 27))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.SPIE_or_IDE) = If((buf And ((&H1UL << 24))) = 0, &H0, &H1)
         conf(ConfigAreaEnum.OCDE) = If((buf And ((&H1UL << 17))) = 0, &H0, &H1)
 
 
         buf = Data(18)
-        conf(7) = If((buf And ((&H7UL << 24))) = 0, &H0, &H1)
+        conf(ConfigAreaEnum.TMEF) = If((buf And ((&H7UL << 24))) = 0, &H0, &H1)
         conf(ConfigAreaEnum.TMEFDB) = If((buf And ((&H7UL << 28))) = 0, &H0, &H1)
 
         buf = Data(20)
