@@ -74,24 +74,24 @@ Friend MustInherit Class RAOptByteClass
           Dim BufConfig(255) As Byte
           Dim adrsConfig As Long = 0
           Dim bufferIndex As Integer = 0
-          Dim skipBinCode As Integer = 0
+          Dim lineNo As Integer = 0
 
           Dim cpuInfo = DAT(infoCPU.IndexCPU)
           ' Pre-filled with FFh, so bytes not covered by the file stay FFh.
           ClrBuf(BufConfig(0), 256, &HFF)
 
-          Dim m As String = ParentClass.txtRAConfigFileName.Text
+          Dim confFile As String = ParentClass.txtRAConfigFileName.Text
 
-          If System.IO.File.Exists(m) = False Then
+          If System.IO.File.Exists(confFile) = False Then
               Throw New Exception()
           End If
 
           ' Set configuration file name for CONFIG command
-          frmMain.RAEvent.ConfFileName = m
+          frmMain.RAEvent.ConfFileName = confFile
 
-          Dim sum As Integer = MakeBuf(BufConfig(0), m, bufferIndex, _
+          Dim result As Integer = MakeBuf(BufConfig(0), confFile, bufferIndex, _
                                        1, _
-                                       skipBinCode, _
+                                       lineNo, _
                                        256, _
                                        RAConfigAddress, _
                                        adrsConfig, _
@@ -99,7 +99,7 @@ Friend MustInherit Class RAOptByteClass
 
           ' Rejected when nothing was placed (bufferIndex 0) or the value MakeBuf returns is
           ' nonzero.
-          If bufferIndex = 0 OrElse sum <> 0 Then
+          If bufferIndex = 0 OrElse result <> 0 Then
               Throw New Exception()
           End If
 
