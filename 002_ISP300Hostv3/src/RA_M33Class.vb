@@ -90,43 +90,43 @@ Public Class RA_M33Class
 
               ' A disabled key leaves the RKey arrays at zero, so its 80-byte area is sent
               ' zero-filled.
-              Array.Copy(secKey.ESKY, 0, data, 0, 32)
-              Array.Copy(secKey.IVEC, 0, data, 32, 16)
-              Array.Copy(secKey.EOKY, 0, data, 48, 32)
+              Array.Copy(secKey.ESKY, 0, data, ConfigAreaEnum.SECDBG_ESKY, 32)
+              Array.Copy(secKey.IVEC, 0, data, ConfigAreaEnum.SECDBG_IVEC, 16)
+              Array.Copy(secKey.EOKY, 0, data, ConfigAreaEnum.SECDBG_EOKY, 32)
 
-              Array.Copy(nrkey.ESKY, 0, data, 80, 32)
-              Array.Copy(nrkey.IVEC, 0, data, 112, 16)
-              Array.Copy(nrkey.EOKY, 0, data, 128, 32)
+              Array.Copy(nrkey.ESKY, 0, data, ConfigAreaEnum.NONSECDBG_ESKY, 32)
+              Array.Copy(nrkey.IVEC, 0, data, ConfigAreaEnum.NONSECDBG_IVEC, 16)
+              Array.Copy(nrkey.EOKY, 0, data, ConfigAreaEnum.NONSECDBG_EOKY, 32)
 
               Dim bufCFG_SEC(2) As Byte
               ' Boundary sizes are in KB, written as two bytes, most significant first on a
               ' little-endian host.
               Dim CFG_SEC() As Byte = BitConverter.GetBytes(boundary.CODE_SEC)
               Array.Reverse(CFG_SEC)
-              Array.Copy(CFG_SEC, 0, data, 160, 2)
+              Array.Copy(CFG_SEC, 0, data, ConfigAreaEnum.CODE_SEC, 2)
 
               ' CODE is written as the total of non-secure plus secure. Example: CODE 64 and
               ' CODE_SEC 32 give 96, written as 00h 60h. A total over 65535 overflows and
               ' throws.
               Dim CFG() As Byte = BitConverter.GetBytes(CUShort(boundary.CODE + boundary.CODE_SEC))
               Array.Reverse(CFG)
-              Array.Copy(CFG, 0, data, 162, 2)
+              Array.Copy(CFG, 0, data, ConfigAreaEnum.CODE, 2)
 
               Dim DFG_SEC() As Byte = BitConverter.GetBytes(boundary.DATA_SEC)
               Array.Reverse(DFG_SEC)
-              Array.Copy(DFG_SEC, 0, data, 164, 2)
+              Array.Copy(DFG_SEC, 0, data, ConfigAreaEnum.DATA_SEC, 2)
 
               Dim SRG_SEC() As Byte = BitConverter.GetBytes(boundary.SRAM_SEC)
               Array.Reverse(SRG_SEC)
-              Array.Copy(SRG_SEC, 0, data, 166, 2)
+              Array.Copy(SRG_SEC, 0, data, ConfigAreaEnum.SRAM_SEC, 2)
 
               Dim SRG() As Byte = BitConverter.GetBytes(CUShort(boundary.SRAM + boundary.SRAM_SEC))
               Array.Reverse(SRG)
-              Array.Copy(SRG, 0, data, 168, 2)
+              Array.Copy(SRG, 0, data, ConfigAreaEnum.SRAM, 2)
 
-              data(170) = CByte(r.DLMDestination)
+              data(ConfigAreaEnum.DLM) = CByte(r.DLMDestination)
               ' 0 when the initialize command is disabled, otherwise 7.
-              data(171) = CByte(If(r.InitializeCommandDisable, 0, 7))
+              data(ConfigAreaEnum.PARAM) = CByte(If(r.InitializeCommandDisable, 0, 7))
 
               r = Nothing
 
