@@ -106,7 +106,7 @@ Public Class NuvotonM4xxClass
 
       Sub IdInit() Implements IIdInit.IdInit
           '_Data Initialization
-          For Each FileBuff As UInt32 In Configs
+          For Each word As UInt32 In Configs
           Next
       End Sub
 
@@ -120,19 +120,19 @@ Public Class NuvotonM4xxClass
 
       Public ReadOnly Property DFBA As UInt32
           Get
-              Dim AddressMask = DFBA_MASK
+              Dim address = DFBA_MASK
 
               ' Example: DFEN on with word 1 = 0003F000h gives 3F000h; with the default FFFFFFFF
               ' words DFEN is off and 40000h is returned.
               If DFEN Then
                   'read data from configuration memory
-                  AddressMask = (Configs(1) >> DFBA_OFFSET_1) And DFBA_MASK
+                  address = (Configs(1) >> DFBA_OFFSET_1) And DFBA_MASK
               Else
                   'return default/max value
-                  AddressMask = DFBA_MAX
+                  address = DFBA_MAX
               End If
 
-              Return AddressMask
+              Return address
 
           End Get
       End Property
@@ -148,10 +148,10 @@ Public Class NuvotonM4xxClass
           Dim ba As Byte()
           Dim position As Integer = 128
 
-          For Each FileBuff In Disp.SecurityKeys
+          For Each key In Disp.SecurityKeys
               ' BitConverter follows host byte order; on a little-endian host the reverse puts
               ' the most significant byte first.
-              ba = BitConverter.GetBytes(FileBuff)
+              ba = BitConverter.GetBytes(key)
               Array.Reverse(ba) 'reverse to get right-to-left ordered bytes
               Array.Copy(ba, 0, buf, position, ba.Length)
               position += 4

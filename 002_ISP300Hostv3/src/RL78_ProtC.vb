@@ -176,15 +176,14 @@ Friend Class RL78ProtCConfigParameterClass
 
     Friend Property FRPFlg As Boolean ' Flash shield Window Protect setting data
         Get
-            ' FRPFlg stores into _RDPFlg; no other member reads or writes that field.
-            Return _RDPFlg
+            Return _FRPFlg
         End Get
         Set(ByVal Value As Boolean)
-            _RDPFlg = Value
+            _FRPFlg = Value
             OnChangeConfiguration()
         End Set
     End Property
-    Private _RDPFlg As Boolean = False
+    Private _FRPFlg As Boolean = False
 
     Friend Property FRPS As List(Of Byte)        ' Flash shield Window Protect Start Address
         Get
