@@ -263,8 +263,6 @@ Namespace WinUsbDemo
                 winusb_handle = IntPtr.Zero
                 ' Progress
                 lresult = 0
-                ' Output
-                lresult = lresult
             Catch ex As Exception
                 winusb_handle = IntPtr.Zero
                 lresult = 1
@@ -445,19 +443,19 @@ L0:     ' ::::: anything else
             Next
 
             ' Disable Auto Suspend for the Le loader.
-            SetPowerPolicy_64(dev_info, &H81, 0)
+            SetPowerPolicy_64(dev_info, POLICY_TYPE.AUTO_SUSPEND, 0)
 
             ' set the ID and direction of the incoming pipe
             dev_info.cmd_InPipe = lPipes(1).PipeId
 
             ' do not automatically handle short packets
-            SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, 4, Convert.ToByte(False))
+            SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.IGNORE_SHORT_PACKETS, Convert.ToByte(False))
 
             'set the read timeout of the pipe
             SetPipeTimeout_64(dev_info, dev_info.cmd_InPipe, lTimeout)
 
             'verifying that set pipe timeout value was set correctly to read back argument
-            GetPipePolicy(dev_info, dev_info.cmd_InPipe, 2 + 1, setValue)
+            GetPipePolicy(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, setValue)
             If lTimeout <> setValue Then
                 setValue = 0
             End If
@@ -466,13 +464,13 @@ L0:     ' ::::: anything else
             dev_info.cmd_OutPipe = lPipes(0).PipeId
 
             ' do not automatically handle short packets
-            SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, 4, Convert.ToByte(False))
+            SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, POLICY_TYPE.IGNORE_SHORT_PACKETS, Convert.ToByte(False))
 
             'set the write timeout of the pipe
             SetPipeTimeout_64(dev_info, dev_info.cmd_OutPipe, lTimeout)
 
             'verifying that set pipe timeout value was set correctly to read back argument
-            GetPipePolicy(dev_info, dev_info.cmd_OutPipe, 2 + 1, setValue)
+            GetPipePolicy(dev_info, dev_info.cmd_OutPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, setValue)
             If lTimeout <> setValue Then
                 setValue = 0
             End If
@@ -533,19 +531,19 @@ L0:
             Next
 
             ' Disable Auto Suspend for the Le loader.
-            SetPowerPolicy_64(dev_info, &H81, 0)
+            SetPowerPolicy_64(dev_info, POLICY_TYPE.AUTO_SUSPEND, 0)
 
             ' set the ID and direction of the incoming pipe
             dev_info.cmd_InPipe = lPipes(1).PipeId
 
             ' do not automatically handle short packets
-            SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, 4, Convert.ToByte(False))
+            SetPipePolicy_64(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.IGNORE_SHORT_PACKETS, Convert.ToByte(False))
 
             'set the read timeout of the pipe
             SetPipeTimeout_64(dev_info, dev_info.cmd_InPipe, timeout)
 
             'verifying that set pipe timeout value was set correctly to read back argument
-            GetPipePolicy(dev_info, dev_info.cmd_InPipe, 2 + 1, setValue)
+            GetPipePolicy(dev_info, dev_info.cmd_InPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, setValue)
             If timeout <> setValue Then
                 setValue = 0
             End If
@@ -554,13 +552,13 @@ L0:
             dev_info.cmd_OutPipe = lPipes(0).PipeId
 
             ' do not automatically handle short packets
-            SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, 4, Convert.ToByte(False))
+            SetPipePolicy_64(dev_info, dev_info.cmd_OutPipe, POLICY_TYPE.IGNORE_SHORT_PACKETS, Convert.ToByte(False))
 
             'set the write timeout of the pipe
             SetPipeTimeout_64(dev_info, dev_info.cmd_OutPipe, timeout)
 
             'verifying that set pipe timeout value was set correctly to read back argument
-            GetPipePolicy(dev_info, dev_info.cmd_OutPipe, 2 + 1, setValue)
+            GetPipePolicy(dev_info, dev_info.cmd_OutPipe, POLICY_TYPE.PIPE_TRANSFER_TIMEOUT, setValue)
             If timeout <> setValue Then
                 setValue = 0
             End If
@@ -664,7 +662,7 @@ L0:
                 ' 121 is the Win32 semaphore-timeout code, which WinUSB reports when the pipe
                 ' transfer timeout expires. On this path both handles stay open so the caller can
                 ' simply retry the read.
-                If Err.LastDllError = 121 Then ' Timeout expiration.
+                If Err.LastDllError = ERROR_SEM_TIMEOUT Then ' Timeout expiration.
                     ' exception condition
                     Return 1
                 Else
