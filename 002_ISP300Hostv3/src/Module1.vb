@@ -2507,12 +2507,12 @@ ErrOut:
         End Select
         ' Size is split high byte first, so &H00012345 gives 00 01 23 45. Nuvoton kinds other than
         ' the three handled above leave SizeCan at 0, so they send a size of 0.
-        gbTxbuf(2 + P) = SizeCan \ CLng(&H1000000)
-        SizeCan = SizeCan Mod CLng(&H1000000)
-        gbTxbuf(3 + P) = SizeCan \ CLng(&H10000)
-        SizeCan = SizeCan Mod CLng(&H10000)
-        gbTxbuf(4 + P) = SizeCan \ CLng(&H100)
-        gbTxbuf(5 + P) = SizeCan Mod CLng(&H100)
+        gbTxbuf(2 + P) = SizeCan \ &H1000000
+        SizeCan = SizeCan Mod &H1000000
+        gbTxbuf(3 + P) = SizeCan \ &H10000
+        SizeCan = SizeCan Mod &H10000
+        gbTxbuf(4 + P) = SizeCan \ &H100
+        gbTxbuf(5 + P) = SizeCan Mod &H100
 
         '
         'pgm start_adr
@@ -2545,21 +2545,21 @@ ErrOut:
                         'for other series
                 End Select
 
-                gbTxbuf(6 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(7 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(8 + P) = bufx \ CLng(&H100)
-                gbTxbuf(9 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(6 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(7 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(8 + P) = bufx \ &H100
+                gbTxbuf(9 + P) = bufx Mod &H100
             Case Else
                 'for other series
                 bufx = DAT(infoCPU.IndexCPU).Pgmadr
-                gbTxbuf(6 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(7 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(8 + P) = bufx \ CLng(&H100)
-                gbTxbuf(9 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(6 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(7 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(8 + P) = bufx \ &H100
+                gbTxbuf(9 + P) = bufx Mod &H100
         End Select
 
         'sfr to 10-13byte
@@ -2585,22 +2585,22 @@ ErrOut:
                     End If
                     '
                 End If
-                gbTxbuf(10 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(11 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(12 + P) = bufx \ CLng(&H100)
-                gbTxbuf(13 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(10 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(11 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(12 + P) = bufx \ &H100
+                gbTxbuf(13 + P) = bufx Mod &H100
 
             Case Else
                 'SProg_pgmDAT_Len
                 bufx = DAT(infoCPU.IndexCPU).PgmLen
-                gbTxbuf(10 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(11 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(12 + P) = bufx \ CLng(&H100)
-                gbTxbuf(13 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(10 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(11 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(12 + P) = bufx \ &H100
+                gbTxbuf(13 + P) = bufx Mod &H100
 
         End Select
         '
@@ -2680,12 +2680,12 @@ ErrOut:
                 Case Else
                     bufx = DAT(infoCPU.IndexCPU).H8DF_G
             End Select
-            gbTxbuf(18 + P) = bufx \ CLng(&H1000000)
-            bufx = bufx Mod CLng(&H1000000)
-            gbTxbuf(19 + P) = bufx \ CLng(&H10000)
-            bufx = bufx Mod CLng(&H10000)
-            gbTxbuf(20 + P) = bufx \ CLng(&H100)
-            gbTxbuf(21 + P) = bufx Mod CLng(&H100)
+            gbTxbuf(18 + P) = bufx \ &H1000000
+            bufx = bufx Mod &H1000000
+            gbTxbuf(19 + P) = bufx \ &H10000
+            bufx = bufx Mod &H10000
+            gbTxbuf(20 + P) = bufx \ &H100
+            gbTxbuf(21 + P) = bufx Mod &H100
             '
             If sLeft(DAT(infoCPU.IndexCPU).BaudRate, 3) = "slc" Then
                 bufx = Get_baudrate()  ' get baud rate..
@@ -2697,8 +2697,8 @@ ErrOut:
                 End If
             End If
             '
-            gbTxbuf(22 + P) = bufx \ CLng(&H100)
-            gbTxbuf(23 + P) = bufx Mod CLng(&H100)
+            gbTxbuf(22 + P) = bufx \ &H100
+            gbTxbuf(23 + P) = bufx Mod &H100
             gbTxbuf(24 + P) = DAT(infoCPU.IndexCPU).Ispkind
             gbTxbuf(25 + P) = DAT(infoCPU.IndexCPU).MRomPattern
 
@@ -2794,12 +2794,12 @@ ErrOut:
                 ' If big endian, load the data offset address into device code lines
                 bfstr = Split(SplitBuff(infoCPU.IndexCPU), ",")
                 bufx = Convert0x(Trim(bfstr(31)))
-                gbTxbuf(26 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(27 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(28 + P) = bufx \ CLng(&H100)
-                gbTxbuf(29 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(26 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(27 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(28 + P) = bufx \ &H100
+                gbTxbuf(29 + P) = bufx Mod &H100
             End If
 
             If CpuSeries = CPU_SERIES_RV40F Then
@@ -2894,12 +2894,12 @@ ErrOut:
                 End Select
 
                 '
-                gbTxbuf(34 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(35 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(36 + P) = bufx \ CLng(&H100)
-                gbTxbuf(37 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(34 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(35 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(36 + P) = bufx \ &H100
+                gbTxbuf(37 + P) = bufx Mod &H100
                 ' Start Adr
                 ' Data Adr -----------------------------------------------------
                 Select Case CpuSeries
@@ -2921,12 +2921,12 @@ ErrOut:
                             bufx = bufx + &H100000000L
                         End If
                 End Select
-                gbTxbuf(38 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(39 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(40 + P) = bufx \ CLng(&H100)
-                gbTxbuf(41 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(38 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(39 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(40 + P) = bufx \ &H100
+                gbTxbuf(41 + P) = bufx Mod &H100
                 gbTxbuf(42 + P) = 0   'Lock Flag
             End If
         End If
