@@ -2093,12 +2093,11 @@ ErrOut:
     ''' <summary>
     ''' Parses the selected CSV row into DAT(infoCPU.IndexCPU), using the V2 table when flgModeV2 is
     ''' set and V3 otherwise. readdata = 1 makes later calls skip the row. The row needs at least 33
-    ''' fields because tmpnum(32) is read; Split replaces the declared size. Columns 0, 1 and 6 to 8
-    ''' are not read here.
+    ''' fields because tmpnum(32) is read. Columns 0, 1 and 6 to 8 are not read here.
     ''' </summary>
     Public Sub GetPageParam()
         Dim tmp0 As Object
-        Dim tmpnum(31) As String
+        Dim tmpnum() As String
 
         If flgModeV2 Then
             tmpnum = Split(SplitBuffV2(infoCPU.IndexCPU), ",")
@@ -2356,7 +2355,6 @@ ErrOut:
         Else
             DatCnt = 0
         End If
-        DatCnt = 0 + DatCnt
     End Function
 
     ''' <summary>
@@ -2790,7 +2788,7 @@ ErrOut:
             End Select
             '
             If CpuSeries = CPU_SERIES_RX AndAlso (gbEndian And &H80) AndAlso gbEndian = &H81 Then
-                Dim bfstr(31) As String
+                Dim bfstr() As String
                 ' If big endian, load the data offset address into device code lines
                 bfstr = Split(SplitBuff(infoCPU.IndexCPU), ",")
                 bufx = Convert0x(Trim(bfstr(31)))
