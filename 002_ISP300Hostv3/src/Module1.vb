@@ -740,7 +740,7 @@ Module Module1
             giHandleNum = giTempHandleNum
             Exit Function
         End If
-        If gbRxbuf(0) = &H6 Then
+        If gbRxbuf(0) = ACK Then
             If gbRxbuf(1) = 11 Then
                 GetVersionInfo = 11
             ElseIf gbRxbuf(1) = 12 Then
@@ -2445,9 +2445,9 @@ ErrOut:
         End If
 
 
-        ' The literal 5 equals PageFormat_V5 but is not tied to PageFormat_Version, so changing
-        ' one does not change the other.
-        gbTxbuf(63) = 5
+        ' This sends PageFormat_V5, not PageFormat_Version, so changing PageFormat_Version does
+        ' not change this byte.
+        gbTxbuf(63) = PageFormat_V5
         TransData_P1 = 0
     End Function
 
