@@ -438,7 +438,7 @@ Module Module1
     Public fMainForm As frmMain
 
 
-    Public Sub Main_Renamed()
+    Public Sub Main()
         fMainForm = New frmMain
         fMainForm.Show()
     End Sub
