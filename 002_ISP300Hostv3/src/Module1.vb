@@ -107,7 +107,7 @@ Module Module1
         CPU_TYPE_OKI8 = 101
         CPU_TYPE_ML610Q4XX = 102
         CPU_TYPE_OKI412 = 103
-        CPU_TIPE_NXP_XA = 104
+        CPU_TYPE_NXP_XA = 104
     End Enum
     Public Const ISPKIND_ML610332 As Integer = CPU_KIND_Lps_ML610Q
     Public Const ISPKIND_ML62Q1400 As Integer = CPU_KIND_Lps_ML62Q1000

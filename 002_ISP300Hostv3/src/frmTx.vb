@@ -1076,7 +1076,7 @@ MONI_THRU_PROC:
                     Case Else
                         Return &H40 'VER_NORMAL_CMD
                 End Select
-            Case CPU_TYPE.CPU_TIPE_NXP_XA '2004/08/06
+            Case CPU_TYPE.CPU_TYPE_NXP_XA '2004/08/06
                 Return &H42 'VER_DMA_CMD
             Case Else
                 Select Case kind
