@@ -941,8 +941,8 @@ Module Module1
 
     End Function
 
-    Public Function SendAllErace(ByVal iHandleNum As Integer) As Integer
-        SendAllErace = SendOneCommand(iHandleNum, &HDE)
+    Public Function SendAllErase(ByVal iHandleNum As Integer) As Integer
+        SendAllErase = SendOneCommand(iHandleNum, &HDE)
     End Function
 
     '-------------------------------------------------------
@@ -1746,7 +1746,7 @@ ErrOut:
 
     Public gbResetVect As Long
 
-    Public gbSecurtyTS As Integer
+    Public gbSecurityTS As Integer
     Public gbSecurityTXZ As Integer
 
     Public gbSecurityPANA As Integer
@@ -2834,9 +2834,9 @@ ErrOut:
                     Case CPU_SERIES_uPD
                         flg = gbSecurFlg
                     Case CPU_SERIES_TX03
-                        ' Bit 0 is gbSecurtyTS and bit 1 is gbSecurityTXZ. Values other than 0 or
+                        ' Bit 0 is gbSecurityTS and bit 1 is gbSecurityTXZ. Values other than 0 or
                         ' 1 make the two fields overlap.
-                        flg = gbSecurtyTS Or (gbSecurityTXZ << 1)
+                        flg = gbSecurityTS Or (gbSecurityTXZ << 1)
                     Case CPU_SERIES_ACTIVSEMI
                         flg = gbProtectPAC
                     Case CPU_SERIES_FUJITSU
@@ -2877,7 +2877,7 @@ ErrOut:
                         End If
                     Case CPU_SERIES_Lapis
                         gbTxbuf(32 + P) = DAT(infoCPU.IndexCPU).teibai0
-                        gbTxbuf(33 + P) = gbSecurtyTS
+                        gbTxbuf(33 + P) = gbSecurityTS
                     Case Else
                         gbTxbuf(32 + P) = DAT(infoCPU.IndexCPU).teibai0
                         gbTxbuf(33 + P) = DAT(infoCPU.IndexCPU).teibai1
