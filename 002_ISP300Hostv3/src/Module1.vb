@@ -1073,12 +1073,12 @@ usberr:
     ''' Returns the number of device paths found for the interface GUID, or 0 on an exception.
     ''' Callers size PathNames for 128 entries.
     ''' </summary>
-    Private Function GUID2DevicePath(ByRef dmy_PathName() As String) As Integer
+    Private Function GUID2DevicePath(ByRef pathNames() As String) As Integer
         Dim tmpGUID As New System.Guid(WINUSB_DEMO_GUID_STRING)
 
         On Error GoTo GUID2DevicePath_err
 
-        Return myDeviceManagement.FindDeviceFromGuid_64(dmy_PathName, tmpGUID)
+        Return myDeviceManagement.FindDeviceFromGuid_64(pathNames, tmpGUID)
 
 GUID2DevicePath_err:
 
@@ -1286,7 +1286,7 @@ ErrOut:
     Public Function OpenHandle_WinUSB(ByRef device As Device, ByVal timeout As UInteger) As Integer
 
         Dim dev_handle As New Microsoft.Win32.SafeHandles.SafeFileHandle(Nothing, Nothing)
-        Dim dir_info As New devInfo
+        Dim dev_info As New devInfo
         Dim PathNames(127) As String
 
         Dim PathCnt As Integer = 0
@@ -1305,12 +1305,12 @@ ErrOut:
         ' results of these calls are not checked.
         Path2DevHandle(PathNames(0), dev_handle)
 
-        dir_info.devicepathname = PathNames(0)
-        dir_info.deviceHandle = dev_handle
+        dev_info.devicepathname = PathNames(0)
+        dev_info.deviceHandle = dev_handle
 
-        InitializeWinUSBDevice(dir_info)
-        TxRxGetSN(dir_info)
-        CloseHandle_WinUSB(dir_info)
+        InitializeWinUSBDevice(dev_info)
+        TxRxGetSN(dev_info)
+        CloseHandle_WinUSB(dev_info)
 
         '探す
         Dim i As Integer = 0
@@ -1318,26 +1318,26 @@ ErrOut:
 
         For i = 0 To PathCnt - 1
             If Path2DevHandle(PathNames(i), dev_handle) = 0 Then
-                dir_info.devicepathname = PathNames(i)
-                dir_info.deviceHandle = dev_handle
+                dev_info.devicepathname = PathNames(i)
+                dev_info.deviceHandle = dev_handle
 
                 ' This pass initialises with timeout. The pass above uses the overload without
                 ' one.
-                Dim ret As Integer = InitializeWinUSBDevice(dir_info, timeout)
+                Dim ret As Integer = InitializeWinUSBDevice(dev_info, timeout)
 
                 If ret <> 0 Then
-                    CloseHandle_WinUSB(dir_info)
+                    CloseHandle_WinUSB(dev_info)
                     Continue For
                 End If
 
-                Dim sno As String = TxRxGetSN(dir_info)
+                Dim sno As String = TxRxGetSN(dev_info)
 
                 If sno <> device.SerialNo Then
-                    CloseHandle_WinUSB(dir_info)
+                    CloseHandle_WinUSB(dev_info)
                     Continue For
                 End If
 
-                device.USB_DevInfo = dir_info
+                device.USB_DevInfo = dev_info
                 hitCnt += 1
                 Exit For
 
