@@ -107,7 +107,7 @@ Module Module1
         CPU_TYPE_OKI8 = 101
         CPU_TYPE_ML610Q4XX = 102
         CPU_TYPE_OKI412 = 103
-        CPU_TIPE_NXP_XA = 104
+        CPU_TYPE_NXP_XA = 104
     End Enum
     Public Const ISPKIND_ML610332 As Integer = CPU_KIND_Lps_ML610Q
     Public Const ISPKIND_ML62Q1400 As Integer = CPU_KIND_Lps_ML62Q1000
@@ -438,7 +438,7 @@ Module Module1
     Public fMainForm As frmMain
 
 
-    Public Sub Main_Renamed()
+    Public Sub Main()
         fMainForm = New frmMain
         fMainForm.Show()
     End Sub
@@ -740,7 +740,7 @@ Module Module1
             giHandleNum = giTempHandleNum
             Exit Function
         End If
-        If gbRxbuf(0) = &H6 Then
+        If gbRxbuf(0) = ACK Then
             If gbRxbuf(1) = 11 Then
                 GetVersionInfo = 11
             ElseIf gbRxbuf(1) = 12 Then
@@ -941,8 +941,8 @@ Module Module1
 
     End Function
 
-    Public Function SendAllErace(ByVal iHandleNum As Integer) As Integer
-        SendAllErace = SendOneCommand(iHandleNum, &HDE)
+    Public Function SendAllErase(ByVal iHandleNum As Integer) As Integer
+        SendAllErase = SendOneCommand(iHandleNum, &HDE)
     End Function
 
     '-------------------------------------------------------
@@ -1073,12 +1073,12 @@ usberr:
     ''' Returns the number of device paths found for the interface GUID, or 0 on an exception.
     ''' Callers size PathNames for 128 entries.
     ''' </summary>
-    Private Function GUID2DevicePath(ByRef dmy_PathName() As String) As Integer
+    Private Function GUID2DevicePath(ByRef pathNames() As String) As Integer
         Dim tmpGUID As New System.Guid(WINUSB_DEMO_GUID_STRING)
 
         On Error GoTo GUID2DevicePath_err
 
-        Return myDeviceManagement.FindDeviceFromGuid_64(dmy_PathName, tmpGUID)
+        Return myDeviceManagement.FindDeviceFromGuid_64(pathNames, tmpGUID)
 
 GUID2DevicePath_err:
 
@@ -1286,7 +1286,7 @@ ErrOut:
     Public Function OpenHandle_WinUSB(ByRef device As Device, ByVal timeout As UInteger) As Integer
 
         Dim dev_handle As New Microsoft.Win32.SafeHandles.SafeFileHandle(Nothing, Nothing)
-        Dim dir_info As New devInfo
+        Dim dev_info As New devInfo
         Dim PathNames(127) As String
 
         Dim PathCnt As Integer = 0
@@ -1305,12 +1305,12 @@ ErrOut:
         ' results of these calls are not checked.
         Path2DevHandle(PathNames(0), dev_handle)
 
-        dir_info.devicepathname = PathNames(0)
-        dir_info.deviceHandle = dev_handle
+        dev_info.devicepathname = PathNames(0)
+        dev_info.deviceHandle = dev_handle
 
-        InitializeWinUSBDevice(dir_info)
-        TxRxGetSN(dir_info)
-        CloseHandle_WinUSB(dir_info)
+        InitializeWinUSBDevice(dev_info)
+        TxRxGetSN(dev_info)
+        CloseHandle_WinUSB(dev_info)
 
         '探す
         Dim i As Integer = 0
@@ -1318,26 +1318,26 @@ ErrOut:
 
         For i = 0 To PathCnt - 1
             If Path2DevHandle(PathNames(i), dev_handle) = 0 Then
-                dir_info.devicepathname = PathNames(i)
-                dir_info.deviceHandle = dev_handle
+                dev_info.devicepathname = PathNames(i)
+                dev_info.deviceHandle = dev_handle
 
                 ' This pass initialises with timeout. The pass above uses the overload without
                 ' one.
-                Dim ret As Integer = InitializeWinUSBDevice(dir_info, timeout)
+                Dim ret As Integer = InitializeWinUSBDevice(dev_info, timeout)
 
                 If ret <> 0 Then
-                    CloseHandle_WinUSB(dir_info)
+                    CloseHandle_WinUSB(dev_info)
                     Continue For
                 End If
 
-                Dim sno As String = TxRxGetSN(dir_info)
+                Dim sno As String = TxRxGetSN(dev_info)
 
                 If sno <> device.SerialNo Then
-                    CloseHandle_WinUSB(dir_info)
+                    CloseHandle_WinUSB(dev_info)
                     Continue For
                 End If
 
-                device.USB_DevInfo = dir_info
+                device.USB_DevInfo = dev_info
                 hitCnt += 1
                 Exit For
 
@@ -1687,7 +1687,7 @@ ErrOut:
     ''' </summary>
     Public Function SecuProc() As Boolean
         Select Case DAT(infoCPU.IndexCPU).Ispkind
-            Case 21, 24, 26, 90, 92
+            Case CPU_KIND_FM3_NOR, CPU_KIND_FM4, CPU_KIND_FM0P, CPU_KIND_SPIFlash, CPU_KIND_SPIFlash3
                 Exit Select
             Case Else
                 If gSecuFlg Then
@@ -1727,9 +1727,9 @@ ErrOut:
     ''' kind 20 with gSecuFlg set.
     ''' </summary>
     Public Sub overWriteSecurity()
-        If CpuSeries = 4 Then
+        If CpuSeries = CPU_SERIES_FUJITSU Then
             Select Case DAT(infoCPU.IndexCPU).Ispkind
-                Case 20
+                Case CPU_KIND_FJT_NOR
                     If gSecuFlg Then
                         gbDataBuf(1) = 1
                     End If
@@ -1746,7 +1746,7 @@ ErrOut:
 
     Public gbResetVect As Long
 
-    Public gbSecurtyTS As Integer
+    Public gbSecurityTS As Integer
     Public gbSecurityTXZ As Integer
 
     Public gbSecurityPANA As Integer
@@ -2093,12 +2093,11 @@ ErrOut:
     ''' <summary>
     ''' Parses the selected CSV row into DAT(infoCPU.IndexCPU), using the V2 table when flgModeV2 is
     ''' set and V3 otherwise. readdata = 1 makes later calls skip the row. The row needs at least 33
-    ''' fields because tmpnum(32) is read; Split replaces the declared size. Columns 0, 1 and 6 to 8
-    ''' are not read here.
+    ''' fields because tmpnum(32) is read. Columns 0, 1 and 6 to 8 are not read here.
     ''' </summary>
     Public Sub GetPageParam()
         Dim tmp0 As Object
-        Dim tmpnum(31) As String
+        Dim tmpnum() As String
 
         If flgModeV2 Then
             tmpnum = Split(SplitBuffV2(infoCPU.IndexCPU), ",")
@@ -2306,26 +2305,26 @@ ErrOut:
         ' transfer size. For series 1, 2, 3, 7, 8, 14 and 17 a zero offsetROM means no such area.
         ' offsetROM &H100000 with offsetDATA &H100100 gives &H100. Series 5, 10 and any unlisted
         ' series give 0.
-        If CpuSeries = 1 Or _
-        CpuSeries = 2 Or _
-        CpuSeries = 3 Or _
-        CpuSeries = 14 Or _
-        CpuSeries = 7 Or _
-        CpuSeries = 8 Or _
-        CpuSeries = 17 _
+        If CpuSeries = CPU_SERIES_H8_SH_SX Or _
+        CpuSeries = CPU_SERIES_M16_R8C Or _
+        CpuSeries = CPU_SERIES_RX Or _
+        CpuSeries = CPU_SERIES_RV40F Or _
+        CpuSeries = CPU_SERIES_PANA Or _
+        CpuSeries = CPU_SERIES_RenesasGenericBOOT Or _
+        CpuSeries = CPU_SERIES_RA _
         Then
             If DAT(infoCPU.IndexCPU).offsetROM <> 0 Then
                 DatCnt = DAT(infoCPU.IndexCPU).offsetDATA - DAT(infoCPU.IndexCPU).offsetROM
             Else
                 DatCnt = 0
             End If
-        ElseIf CpuSeries = 10 Or CpuSeries = 5 Then
+        ElseIf CpuSeries = CPU_SERIES_Lapis Or CpuSeries = CPU_SERIES_uPD Then
             DatCnt = 0
-        ElseIf CpuSeries = 11 Then
+        ElseIf CpuSeries = CPU_SERIES_SPIFlash Then
             DatCnt = DAT(infoCPU.IndexCPU).offsetDATA - DAT(infoCPU.IndexCPU).offsetROM
-        ElseIf CpuSeries = 12 Then
+        ElseIf CpuSeries = CPU_SERIES_IICFlash Then
             DatCnt = DAT(infoCPU.IndexCPU).offsetDATA - DAT(infoCPU.IndexCPU).offsetROM
-        ElseIf CpuSeries = 13 Then
+        ElseIf CpuSeries = CPU_SERIES_ML74xx Then
             ' Bank mode measures from offsetDATA and non-bank mode from offsetROM, in both cases
             ' to the g2BankOffset that MakeBuf may have updated.
             If g2BankMode = 1 Then
@@ -2333,7 +2332,7 @@ ErrOut:
             Else
                 DatCnt = g2BankOffset - DAT(infoCPU.IndexCPU).offsetROM
             End If
-        ElseIf CpuSeries = 15 Then
+        ElseIf CpuSeries = CPU_SERIES_Nuvoton Then
             Dim nuv As New FunctionsNuvoton
             Dim s As String
             Select Case DAT(infoCPU.IndexCPU).Ispkind
@@ -2356,7 +2355,6 @@ ErrOut:
         Else
             DatCnt = 0
         End If
-        DatCnt = 0 + DatCnt
     End Function
 
     ''' <summary>
@@ -2371,7 +2369,7 @@ ErrOut:
         Dim str As String
         Dim ans As Integer
         Dim ID_flg As Boolean
-        Dim paraam As Integer
+        Dim transferSize As Integer
 
         gbTxbuf(0) = Command
         gbTxbuf(1) = gbIFSelect
@@ -2406,7 +2404,7 @@ ErrOut:
         Next
 
         Select Case CpuSeries
-            Case 4
+            Case CPU_SERIES_FUJITSU
                 gbTxbuf(40) = 1
             Case Else
                 gbTxbuf(40) = infoCPU.Pdiv
@@ -2414,13 +2412,13 @@ ErrOut:
 
         ' The transfer size is endblk minus DatCnt. endblk &H1FFFF with DatCnt &H100 sends
         ' &H1FEFF.
-        paraam = endblk - DatCnt()   ' program transfer size
-        gbTxbuf(41) = paraam \ &H1000000
-        paraam = paraam Mod &H1000000
-        gbTxbuf(42) = paraam \ &H10000
-        paraam = paraam Mod &H10000
-        gbTxbuf(43) = paraam \ &H100
-        gbTxbuf(44) = paraam Mod &H100
+        transferSize = endblk - DatCnt()   ' program transfer size
+        gbTxbuf(41) = transferSize \ &H1000000
+        transferSize = transferSize Mod &H1000000
+        gbTxbuf(42) = transferSize \ &H10000
+        transferSize = transferSize Mod &H10000
+        gbTxbuf(43) = transferSize \ &H100
+        gbTxbuf(44) = transferSize Mod &H100
 
         ' A non-empty Name_A must encode to at least two bytes, or strb(1) is out of range. An
         ' empty name leaves bytes 45 and 46 as they already were in gbTxbuf.
@@ -2447,9 +2445,9 @@ ErrOut:
         End If
 
 
-        ' The literal 5 equals PageFormat_V5 but is not tied to PageFormat_Version, so changing
-        ' one does not change the other.
-        gbTxbuf(63) = 5
+        ' This sends PageFormat_V5, not PageFormat_Version, so changing PageFormat_Version does
+        ' not change this byte.
+        gbTxbuf(63) = PageFormat_V5
         TransData_P1 = 0
     End Function
 
@@ -2468,7 +2466,7 @@ ErrOut:
         Dim bytx As Byte
         Dim flg As Byte
         Dim str As String
-        Dim paraam(4) As Integer
+        Dim protectBytes(4) As Integer
         Dim x As Object
         ' Commands 128 and 48 go out as 129 and 49 in this block. Any other command is copied
         ' unchanged.
@@ -2507,12 +2505,12 @@ ErrOut:
         End Select
         ' Size is split high byte first, so &H00012345 gives 00 01 23 45. Nuvoton kinds other than
         ' the three handled above leave SizeCan at 0, so they send a size of 0.
-        gbTxbuf(2 + P) = SizeCan \ CLng(&H1000000)
-        SizeCan = SizeCan Mod CLng(&H1000000)
-        gbTxbuf(3 + P) = SizeCan \ CLng(&H10000)
-        SizeCan = SizeCan Mod CLng(&H10000)
-        gbTxbuf(4 + P) = SizeCan \ CLng(&H100)
-        gbTxbuf(5 + P) = SizeCan Mod CLng(&H100)
+        gbTxbuf(2 + P) = SizeCan \ &H1000000
+        SizeCan = SizeCan Mod &H1000000
+        gbTxbuf(3 + P) = SizeCan \ &H10000
+        SizeCan = SizeCan Mod &H10000
+        gbTxbuf(4 + P) = SizeCan \ &H100
+        gbTxbuf(5 + P) = SizeCan Mod &H100
 
         '
         'pgm start_adr
@@ -2545,21 +2543,21 @@ ErrOut:
                         'for other series
                 End Select
 
-                gbTxbuf(6 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(7 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(8 + P) = bufx \ CLng(&H100)
-                gbTxbuf(9 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(6 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(7 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(8 + P) = bufx \ &H100
+                gbTxbuf(9 + P) = bufx Mod &H100
             Case Else
                 'for other series
                 bufx = DAT(infoCPU.IndexCPU).Pgmadr
-                gbTxbuf(6 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(7 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(8 + P) = bufx \ CLng(&H100)
-                gbTxbuf(9 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(6 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(7 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(8 + P) = bufx \ &H100
+                gbTxbuf(9 + P) = bufx Mod &H100
         End Select
 
         'sfr to 10-13byte
@@ -2585,22 +2583,22 @@ ErrOut:
                     End If
                     '
                 End If
-                gbTxbuf(10 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(11 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(12 + P) = bufx \ CLng(&H100)
-                gbTxbuf(13 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(10 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(11 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(12 + P) = bufx \ &H100
+                gbTxbuf(13 + P) = bufx Mod &H100
 
             Case Else
                 'SProg_pgmDAT_Len
                 bufx = DAT(infoCPU.IndexCPU).PgmLen
-                gbTxbuf(10 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(11 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(12 + P) = bufx \ CLng(&H100)
-                gbTxbuf(13 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(10 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(11 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(12 + P) = bufx \ &H100
+                gbTxbuf(13 + P) = bufx Mod &H100
 
         End Select
         '
@@ -2619,18 +2617,18 @@ ErrOut:
             gbTxbuf(15 + P) = DAT(infoCPU.IndexCPU).Loop_Type
 
             Select Case CpuSeries
-                Case 12
+                Case CPU_SERIES_IICFlash
                     bytx = frmMain.getSlaveAddress()
-                Case 11
+                Case CPU_SERIES_SPIFlash
                     bytx = frmMain.MainForm.SPIFlashConfig.ASP.NVLB
-                Case 17
+                Case CPU_SERIES_RA
                     If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RA Then
                         bytx = RAConfig.Flags()
                     Else
                         bytx = RA_M33Config.Flags()
                     End If
 
-                Case 18
+                Case CPU_SERIES_MSP
                     bytx = MSPConfig.Flags()
                 Case Else
                     bytx = DAT(infoCPU.IndexCPU).Pwait_Type
@@ -2641,7 +2639,7 @@ ErrOut:
             gbTxbuf(16 + P) = bytx
             '
             Select Case CpuSeries
-                Case 9
+                Case CPU_SERIES_ST
                     flg = 0
                     If gEnOptionBytes Then
                         flg = flg & 1
@@ -2680,12 +2678,12 @@ ErrOut:
                 Case Else
                     bufx = DAT(infoCPU.IndexCPU).H8DF_G
             End Select
-            gbTxbuf(18 + P) = bufx \ CLng(&H1000000)
-            bufx = bufx Mod CLng(&H1000000)
-            gbTxbuf(19 + P) = bufx \ CLng(&H10000)
-            bufx = bufx Mod CLng(&H10000)
-            gbTxbuf(20 + P) = bufx \ CLng(&H100)
-            gbTxbuf(21 + P) = bufx Mod CLng(&H100)
+            gbTxbuf(18 + P) = bufx \ &H1000000
+            bufx = bufx Mod &H1000000
+            gbTxbuf(19 + P) = bufx \ &H10000
+            bufx = bufx Mod &H10000
+            gbTxbuf(20 + P) = bufx \ &H100
+            gbTxbuf(21 + P) = bufx Mod &H100
             '
             If sLeft(DAT(infoCPU.IndexCPU).BaudRate, 3) = "slc" Then
                 bufx = Get_baudrate()  ' get baud rate..
@@ -2697,28 +2695,28 @@ ErrOut:
                 End If
             End If
             '
-            gbTxbuf(22 + P) = bufx \ CLng(&H100)
-            gbTxbuf(23 + P) = bufx Mod CLng(&H100)
+            gbTxbuf(22 + P) = bufx \ &H100
+            gbTxbuf(23 + P) = bufx Mod &H100
             gbTxbuf(24 + P) = DAT(infoCPU.IndexCPU).Ispkind
             gbTxbuf(25 + P) = DAT(infoCPU.IndexCPU).MRomPattern
 
             'H8SX DATA FLASH
             bufx = glProtectData
-            ' glProtectData is split high byte first into paraam(0) to paraam(3). CByte needs each
-            ' part in 0 to 255, so a negative glProtectData throws here.
-            paraam(0) = CByte(bufx \ &H1000000)
+            ' glProtectData is split high byte first into protectBytes(0) to protectBytes(3). CByte
+            ' needs each part in 0 to 255, so a negative glProtectData throws here.
+            protectBytes(0) = CByte(bufx \ &H1000000)
             bufx = bufx Mod &H1000000
-            paraam(1) = CByte(bufx \ &H10000)
+            protectBytes(1) = CByte(bufx \ &H10000)
             bufx = bufx Mod &H10000
-            paraam(2) = CByte(bufx \ &H100)
-            paraam(3) = CByte(bufx Mod &H100)
+            protectBytes(2) = CByte(bufx \ &H100)
+            protectBytes(3) = CByte(bufx Mod &H100)
             ' uPD sends gbFswStart in bytes 26-27 and gbFswEnd in bytes 28-29, high byte first.
-            ' PANA fills these four bytes from the glProtectData parts in paraam.
+            ' PANA fills these four bytes from the glProtectData parts in protectBytes.
             Select Case CpuSeries
                 Case CPU_SERIES_uPD
                     gbTxbuf(26 + P) = gbFswStart \ &H100S
                 Case CPU_SERIES_PANA
-                    gbTxbuf(26 + P) = paraam(0)
+                    gbTxbuf(26 + P) = protectBytes(0)
                 Case Else
                     ' A non-numeric code sends the character code of its first non-blank
                     ' character. A plain decimal code comes back from Convert0x as a Long, and Asc
@@ -2740,7 +2738,7 @@ ErrOut:
                 Case CPU_SERIES_uPD
                     gbTxbuf(27 + P) = gbFswStart Mod &H100S
                 Case CPU_SERIES_PANA
-                    gbTxbuf(27 + P) = paraam(1)
+                    gbTxbuf(27 + P) = protectBytes(1)
                 Case Else
                     x = Convert0x(DAT(infoCPU.IndexCPU).dev_code1)
                     If System.Type.GetTypeCode(x.GetType()) = TypeCode.String Then
@@ -2757,7 +2755,7 @@ ErrOut:
                 Case CPU_SERIES_uPD
                     gbTxbuf(28 + P) = gbFswEnd \ &H100S
                 Case CPU_SERIES_PANA
-                    gbTxbuf(28 + P) = paraam(2)
+                    gbTxbuf(28 + P) = protectBytes(2)
                 Case Else
                     x = Convert0x(DAT(infoCPU.IndexCPU).dev_code2)
                     If System.Type.GetTypeCode(x.GetType()) = TypeCode.String Then
@@ -2775,7 +2773,7 @@ ErrOut:
                 Case CPU_SERIES_uPD
                     gbTxbuf(29 + P) = gbFswEnd Mod &H100S
                 Case CPU_SERIES_PANA
-                    gbTxbuf(29 + P) = paraam(3)
+                    gbTxbuf(29 + P) = protectBytes(3)
                 Case Else
                     x = Convert0x(DAT(infoCPU.IndexCPU).dev_code3)
                     If System.Type.GetTypeCode(x.GetType()) = TypeCode.String Then
@@ -2790,16 +2788,16 @@ ErrOut:
             End Select
             '
             If CpuSeries = CPU_SERIES_RX AndAlso (gbEndian And &H80) AndAlso gbEndian = &H81 Then
-                Dim bfstr(31) As String
+                Dim bfstr() As String
                 ' If big endian, load the data offset address into device code lines
                 bfstr = Split(SplitBuff(infoCPU.IndexCPU), ",")
                 bufx = Convert0x(Trim(bfstr(31)))
-                gbTxbuf(26 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(27 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(28 + P) = bufx \ CLng(&H100)
-                gbTxbuf(29 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(26 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(27 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(28 + P) = bufx \ &H100
+                gbTxbuf(29 + P) = bufx Mod &H100
             End If
 
             If CpuSeries = CPU_SERIES_RV40F Then
@@ -2811,7 +2809,7 @@ ErrOut:
                 ' Voltage Mode
                 '
                 Select Case CpuSeries
-                    Case 5
+                    Case CPU_SERIES_uPD
                         gbTxbuf(30 + P) = DAT(infoCPU.IndexCPU).mode
                         If gbWideVoltMode = 1 Then
                             ' Bit 7 marks wide voltage mode. The mode must be below &H80, or the
@@ -2825,7 +2823,7 @@ ErrOut:
                         If gSecuFlg Then
                             gbTxbuf(30 + P) = 1
                         End If
-                    Case 13
+                    Case CPU_SERIES_ML74xx
                         gbTxbuf(30 + P) = gProtectUse  ' Mode, Closing
                     Case Else
                         gbTxbuf(30 + P) = DAT(infoCPU.IndexCPU).mode ' Mode, Closing
@@ -2833,15 +2831,15 @@ ErrOut:
                 '
                 ' Type, Division
                 Select Case CpuSeries
-                    Case 5
+                    Case CPU_SERIES_uPD
                         flg = gbSecurFlg
                     Case CPU_SERIES_TX03
-                        ' Bit 0 is gbSecurtyTS and bit 1 is gbSecurityTXZ. Values other than 0 or
+                        ' Bit 0 is gbSecurityTS and bit 1 is gbSecurityTXZ. Values other than 0 or
                         ' 1 make the two fields overlap.
-                        flg = gbSecurtyTS Or (gbSecurityTXZ << 1)
-                    Case 16
+                        flg = gbSecurityTS Or (gbSecurityTXZ << 1)
+                    Case CPU_SERIES_ACTIVSEMI
                         flg = gbProtectPAC
-                    Case 4
+                    Case CPU_SERIES_FUJITSU
                         If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_FM4 Then
                             ' Bit 4 of hisuu is replaced by gHTMcode. hisuu &H13 sends &H03, or
                             ' &H13 when gHTMcode is 1.
@@ -2879,27 +2877,27 @@ ErrOut:
                         End If
                     Case CPU_SERIES_Lapis
                         gbTxbuf(32 + P) = DAT(infoCPU.IndexCPU).teibai0
-                        gbTxbuf(33 + P) = gbSecurtyTS
+                        gbTxbuf(33 + P) = gbSecurityTS
                     Case Else
                         gbTxbuf(32 + P) = DAT(infoCPU.IndexCPU).teibai0
                         gbTxbuf(33 + P) = DAT(infoCPU.IndexCPU).teibai1
                 End Select
                 Select Case CpuSeries
-                    Case 5
+                    Case CPU_SERIES_uPD
                         bufx = gbResetVect
-                    Case 13
+                    Case CPU_SERIES_ML74xx
                         bufx = gProtectSet
                     Case Else
                         bufx = DAT(infoCPU.IndexCPU).start_adr
                 End Select
 
                 '
-                gbTxbuf(34 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(35 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(36 + P) = bufx \ CLng(&H100)
-                gbTxbuf(37 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(34 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(35 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(36 + P) = bufx \ &H100
+                gbTxbuf(37 + P) = bufx Mod &H100
                 ' Start Adr
                 ' Data Adr -----------------------------------------------------
                 Select Case CpuSeries
@@ -2921,12 +2919,12 @@ ErrOut:
                             bufx = bufx + &H100000000L
                         End If
                 End Select
-                gbTxbuf(38 + P) = bufx \ CLng(&H1000000)
-                bufx = bufx Mod CLng(&H1000000)
-                gbTxbuf(39 + P) = bufx \ CLng(&H10000)
-                bufx = bufx Mod CLng(&H10000)
-                gbTxbuf(40 + P) = bufx \ CLng(&H100)
-                gbTxbuf(41 + P) = bufx Mod CLng(&H100)
+                gbTxbuf(38 + P) = bufx \ &H1000000
+                bufx = bufx Mod &H1000000
+                gbTxbuf(39 + P) = bufx \ &H10000
+                bufx = bufx Mod &H10000
+                gbTxbuf(40 + P) = bufx \ &H100
+                gbTxbuf(41 + P) = bufx Mod &H100
                 gbTxbuf(42 + P) = 0   'Lock Flag
             End If
         End If
@@ -3089,9 +3087,9 @@ ErrOut:
         With cpuDat
 
             Select Case .Ispkind
-                Case 20, 21, 24, 26
+                Case CPU_KIND_FJT_NOR, CPU_KIND_FM3_NOR, CPU_KIND_FM4, CPU_KIND_FM0P
                     resp = MakeBuf(gbDataBuf(0), sfilename, endadr, .byte_type, giLineNo, giSize, giOffset, 0, 1)
-                Case 25 'SSCG
+                Case CPU_KIND_SCG_NOR 'SSCG
                     On Error GoTo 0
                     If Left(.Name_A, 2) = "SS" Then
                         resp = SSCG_data_make(gbDataBuf, sfilename, endadr, infoCPU.IndexCPU, giLineNo, giSize, giOffset)
@@ -3099,7 +3097,7 @@ ErrOut:
                         resp = SSCG_16byte_data_make(gbDataBuf, sfilename, endadr, infoCPU.IndexCPU, giLineNo, giSize, giOffset)
                     End If
                     On Error Resume Next
-                Case 34, 35, 45, 46, 71, 72
+                Case CPU_KIND_RXv2, CPU_KIND_RH850, CPU_KIND_nec_FlowE, CPU_KIND_RL78_ProtC, CPU_KIND_STM8, CPU_KIND_STM_SWD
                     .offsetDATA = .offsetROM
                     ' The image starts at gbDataBuf(256) to leave room for the area written by
                     ' overWriteOptionBytes. MakeBuf takes startadr ByRef, so it can change
@@ -3111,7 +3109,7 @@ ErrOut:
                         .offsetDATA = .offsetROM + .size - &H100
                     End If
 
-                Case 36, 37
+                Case CPU_KIND_RA, CPU_KIND_RA_M33
                     '
                     .offsetDATA = .offsetROM
                     '
@@ -3121,7 +3119,7 @@ ErrOut:
                         .offsetDATA = .offsetROM + .size - &H100
                     End If
 
-                Case 83
+                Case CPU_KIND_Lps_ML74xx
 
                     ' MakeBuf can update g2BankOffset through its ByRef startadr. DatCnt and
                     ' TransData_P2 read that value later.
@@ -3135,7 +3133,7 @@ ErrOut:
                                        giSize, .offsetROM, g2BankOffset, 1)
                     End If
 
-                Case 91
+                Case CPU_KIND_SPIFlash2
                     .offsetDATA = .offsetROM
                     ' If the file is less than 128 bytes, fill the unused area with FFh.
                     If .PgmLen < &H80 Then
@@ -3148,16 +3146,16 @@ ErrOut:
 
                 ' Kind 90 here, and kinds 44, 55, 56, 81 and 92 below, always load with byte type
                 ' 1 whatever byte_type says.
-                Case 90
+                Case CPU_KIND_SPIFlash
                     .offsetDATA = .offsetROM
                     resp = MakeBuf(gbDataBuf(0), sfilename, endadr, 1, giLineNo, giSize, giOffset, .offsetDATA, 1)
 
-                Case 44, 55, 56, 81, 92
+                Case CPU_KIND_RL78, CPU_KIND_TXZSWD, CPU_KIND_TXZpSWD, CPU_KIND_Lps_ML610Q, CPU_KIND_SPIFlash3
                     .offsetDATA = .offsetROM
                     resp = MakeBuf(gbDataBuf(0), sfilename, endadr, 1, _
                                giLineNo, giSize, giOffset, 0, 1)
 
-                Case 110
+                Case CPU_KIND_Nuvoton
                     ' The first character of Name_A picks the region. "#" loads .size - gNuvDFBA
                     ' bytes starting at gNuvDFBA. A space loads gNuvDFBA bytes at giOffset.
                     ' Anything else loads giSize bytes.
@@ -3173,7 +3171,7 @@ ErrOut:
                                            giLineNo, giSize, giOffset, .offsetDATA, 1)
                     End Select
 
-                Case 112
+                Case CPU_KIND_NV_M4xx
                     Dim offset As Integer = 0
                     .offsetDATA = .offsetROM
                     offset = 256
@@ -3203,7 +3201,7 @@ ErrOut:
                     End If
 
 
-                Case 111
+                Case CPU_KIND_N8051
                     Select Case Left(.Name_A, 1)
                         ' Names starting with "L" load gN8051LDSIZE bytes at start_adr -
                         ' gN8051LDSIZE. Other names load .size - gN8051LDSIZE bytes at giOffset.

@@ -1073,7 +1073,7 @@ MONI_THRU_PROC:
                     Case Else
                         Return cmd_VerifyOnPC 'VER_NORMAL_CMD
                 End Select
-            Case CPU_TYPE.CPU_TIPE_NXP_XA '2004/08/06
+            Case CPU_TYPE.CPU_TYPE_NXP_XA '2004/08/06
                 Return cmd_VerifyOnIspOrTarget 'VER_DMA_CMD
             Case Else
                 Select Case kind
