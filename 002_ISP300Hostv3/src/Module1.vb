@@ -1855,7 +1855,7 @@ ErrOut:
             Case CPU_SERIES_Nuvoton
                 If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_NV_M4xx Then
                     '
-                    frmMain.NuvotonM4xxEvent.MeToByteArray(gbDataBuf)
+                    frmMain.NuvotonM4xxConfigData.MeToByteArray(gbDataBuf)
                     '
                 Else
 
@@ -2339,7 +2339,7 @@ ErrOut:
                 Case CPU_KIND_Nuvoton
                     DatCnt = nuv.DFBAToDatCnt(DAT(infoCPU.IndexCPU), 0)
                 Case CPU_KIND_NV_M4xx
-                    gNuvDFBA = frmMain.NuvotonM4xxEvent.DFBA
+                    gNuvDFBA = frmMain.NuvotonM4xxConfigData.DFBA
                     DatCnt = nuv.DFBAToDatCnt(DAT(infoCPU.IndexCPU), 0)
                 Case CPU_KIND_N8051
                     ' Correct nuvoton start address
@@ -2487,7 +2487,7 @@ ErrOut:
                     Case CPU_KIND_Nuvoton
                         SizeCan = nuv.DFBAToDatNum(DAT(infoCPU.IndexCPU))
                     Case CPU_KIND_NV_M4xx
-                        gNuvDFBA = frmMain.NuvotonM4xxEvent.DFBA
+                        gNuvDFBA = frmMain.NuvotonM4xxConfigData.DFBA
                         SizeCan = nuv.DFBAToDatNum(DAT(infoCPU.IndexCPU))
                     Case CPU_KIND_N8051
                         Dim s As String = sLeft(DAT(infoCPU.IndexCPU).Name_A, 1)
@@ -2528,7 +2528,7 @@ ErrOut:
                     Case CPU_KIND_Nuvoton
                         bufx = nuv.DFBAToStartAdr(DAT(infoCPU.IndexCPU))
                     Case CPU_KIND_NV_M4xx
-                        gNuvDFBA = frmMain.NuvotonM4xxEvent.DFBA
+                        gNuvDFBA = frmMain.NuvotonM4xxConfigData.DFBA
                         bufx = nuv.DFBAToStartAdr(DAT(infoCPU.IndexCPU))
                     Case CPU_KIND_N8051
                         Dim s As String = sLeft(DAT(infoCPU.IndexCPU).Name_A, 1)
@@ -3177,7 +3177,7 @@ ErrOut:
                     offset = 256
                     ' gNuvDFBA is refreshed from the form before loading, so the split follows the
                     ' current setting.
-                    gNuvDFBA = frmMain.NuvotonM4xxEvent.DFBA
+                    gNuvDFBA = frmMain.NuvotonM4xxConfigData.DFBA
                     Select Case Left(.Name_A, 1)
                         Case "#" ' from DFBA
                             resp = MakeBuf(gbDataBuf(offset), sfilename, endadr, .byte_type, _

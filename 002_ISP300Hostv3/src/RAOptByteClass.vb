@@ -87,7 +87,7 @@ Friend MustInherit Class RAOptByteClass
           End If
 
           ' Set configuration file name for CONFIG command
-          frmMain.RAEvent.ConfFileName = confFile
+          frmMain.RAConfigData.ConfFileName = confFile
 
           Dim result As Integer = MakeBuf(BufConfig(0), confFile, bufferIndex, _
                                        1, _

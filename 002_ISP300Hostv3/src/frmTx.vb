@@ -168,7 +168,7 @@ Friend Class frmTx
                     Case CPU_KIND_Nuvoton
                         ufilelen = nvt.DFBAToEndAdr(DAT(infoCPU.IndexCPU))
                     Case CPU_KIND_NV_M4xx
-                        gNuvDFBA = frmMain.NuvotonM4xxEvent.DFBA
+                        gNuvDFBA = frmMain.NuvotonM4xxConfigData.DFBA
                         ufilelen = nvt.DFBAToEndAdr(DAT(infoCPU.IndexCPU))
                     Case CPU_KIND_N8051
                         Select Case sLeft(DAT(infoCPU.IndexCPU).Name_A, 1)
@@ -337,7 +337,7 @@ Friend Class frmTx
                         Case CPU_KIND_Nuvoton
                             blkcnt = nvt.DFBAToMemNeed(blkcnt, DAT(infoCPU.IndexCPU))
                         Case CPU_KIND_NV_M4xx
-                            gNuvDFBA = frmMain.NuvotonM4xxEvent.DFBA
+                            gNuvDFBA = frmMain.NuvotonM4xxConfigData.DFBA
                             blkcnt = nvt.DFBAToMemNeed(blkcnt, DAT(infoCPU.IndexCPU))
                             blkcnt = blkcnt + 1
                         Case CPU_KIND_N8051
@@ -693,7 +693,7 @@ MONI_THRU_PROC:
                     Case CPU_KIND_Nuvoton
                         wk_i = nvt.DFBAToDatCnt(DAT(infoCPU.IndexCPU), 0)
                     Case CPU_KIND_NV_M4xx
-                        gNuvDFBA = frmMain.NuvotonM4xxEvent.DFBA
+                        gNuvDFBA = frmMain.NuvotonM4xxConfigData.DFBA
                         wk_i = nvt.DFBAToDatCnt(DAT(infoCPU.IndexCPU), &H100)
                     Case CPU_KIND_N8051
                         Select Case sLeft(DAT(infoCPU.IndexCPU).Name_A, 1)
