@@ -545,7 +545,6 @@ Module Module1
     ''' </summary>
     Public Function GetSetup(ByVal iHandleNum As Integer, ByVal ReadLength As Integer) As Integer
 
-        Dim rxbuf(16) As Byte
         Dim i As Integer
 
         Dim giTempHandleNum As Integer
@@ -711,9 +710,6 @@ Module Module1
     ''' 5.
     ''' </summary>
     Public Function GetVersionInfo(ByVal iHandleNum As Integer) As Integer
-        Dim i As Integer
-        Dim size As Integer
-        Dim rxbuf(15) As Byte
         Dim resp As Short
 
         Dim giTempHandleNum As Integer
@@ -910,7 +906,6 @@ Module Module1
     ''' fails.
     ''' </summary>
     Public Function SendOneCommand(ByVal iHandleNum As Integer, ByVal Command As Byte) As Integer
-        Dim Status(15) As Byte
 
         Dim giTempHandleNum As Integer
 
@@ -1029,7 +1024,6 @@ usberr:
     Public Sub CloseHandles_WinUSB()
 
         Dim i As Integer
-        Dim n As Integer
 
         Dim c As Integer = 0
         On Error Resume Next
@@ -1362,8 +1356,6 @@ ErrOut:
     Public Function USB_cmd_WinUSB(ByVal dev_info As devInfo, ByVal cmd As Byte) As Integer
 
         Dim bytes_transferred As Integer
-        Dim ErrorString As String = ""
-        Dim tmpAttributes(10) As String
 
         ' Only &HC0 sends anything; any other command returns 0 without touching the device. A
         ' receive result of 1 closes every handle before 2 is returned.
@@ -1442,12 +1434,6 @@ ErrOut:
     'error 0 = sucsess
     Public Function Usb_tx_cmd_WinUSB(ByRef dev_info As devInfo, ByRef buf() As Byte, ByRef cnt As Integer) As Integer
 
-
-        Dim AttribString() As String
-        Dim OutPipeID As Byte
-        Dim StackIsBusy As Boolean
-        Dim Attributes As UInteger
-        Dim Status As Boolean
 
         ' Returns 0 only when SendViaBulkTransfer returns 0. Any other result or an exception
         ' gives 1.
@@ -1922,7 +1908,6 @@ ErrOut:
         Dim ssp() As String
         Dim SPBUF(64) As Integer
         Dim ret As Integer
-        Dim ok As Integer
         Dim i As Integer
 
         On Error Resume Next
@@ -2010,12 +1995,10 @@ ErrOut:
     ''' </summary>
     Public Function SSCG_16byte_data_make(ByVal buf As Byte(), ByVal filename As String, ByRef endadr As Integer, ByVal cpu As Short, ByRef lineno As Integer, ByVal size As Integer, ByVal offset As Integer) As Integer
 
-        Dim spbuf(64) As Byte
         Dim fileNo As Integer
         Dim readStr As String
         Dim ssp() As String
         Dim ret As Integer
-        Dim ok As Integer
         Dim ii As Integer
         Dim i As Integer
 
@@ -2465,7 +2448,6 @@ ErrOut:
         Dim bufx As Long
         Dim bytx As Byte
         Dim flg As Byte
-        Dim str As String
         Dim protectBytes(4) As Integer
         Dim x As Object
         ' Commands 128 and 48 go out as 129 and 49 in this block. Any other command is copied
