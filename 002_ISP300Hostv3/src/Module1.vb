@@ -885,7 +885,7 @@ Module Module1
         gbTxbuf(16) = Date_str(15)
         Dim resp As Short
 
-        If CShort(Usb_tx_cmd_WinUSB(USB_Device(currentDevIndex).USB_DevInfo, gbTxbuf, 17)) <> 0 Then
+        If Usb_tx_cmd_WinUSB(USB_Device(currentDevIndex).USB_DevInfo, gbTxbuf, 17) <> 0 Then
             DateSend = 2
             giHandleNum = giTempHandleNum
             Exit Function
@@ -1412,8 +1412,7 @@ ErrOut:
         On Error GoTo ErrOut
 
         For device_number = 0 To 3
-            Dim tmp_dev_info As New devInfo
-            USB_Device(device_number).USB_DevInfo = tmp_dev_info
+            USB_Device(device_number).USB_DevInfo = New devInfo
         Next
 
         currentDevIndex = -1
