@@ -1448,13 +1448,13 @@ ErrUsb_tx_cmd:
     End Function
 
     'Sends a bulk in data request.
-    Public Function Usb_RxBulk_WinUSB(ByRef dev_info As devInfo, ByVal Pipe As Byte, ByVal buf() As Byte, ByVal cnt As Integer, ByRef getdata As Integer) As Integer
+    Public Function Usb_RxBulk_WinUSB(ByRef dev_info As devInfo, ByVal Pipe As Byte, ByVal buf() As Byte, ByVal cnt As Integer, ByRef bytesRead As Integer) As Integer
 
         ' buf is ByVal, but an array is a reference, so the reply lands in the caller's array.
         ' Only rebinding buf would stay local. An exception returns 10.
         On Error GoTo ErrOut
 
-        Return myWinUSBDevice.ReadViaBulkTransfer(dev_info, Pipe, cnt, buf, getdata)
+        Return myWinUSBDevice.ReadViaBulkTransfer(dev_info, Pipe, cnt, buf, bytesRead)
 
 ErrOut:
 
