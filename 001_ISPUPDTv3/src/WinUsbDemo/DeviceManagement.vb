@@ -284,24 +284,23 @@ Namespace WinUsbDemo
 
                         ' Skip over cbsize (4 bytes) to get the address of the devicePathName.
 
-                        Dim pd As New IntPtr(detailDataBuffer.ToInt64 + 4)
+                        Dim pDevicePathName As New IntPtr(detailDataBuffer.ToInt64 + 4)
 
 
                         ' Get the String containing the devicePathName.
-                        Dim mystr As String
+                        Dim devicePathName As String
                         ' PtrToStringAuto uses the same character width as the CharSet.Auto import
                         ' and stops at the null terminator. The path starts at offset 4 on both
                         ' 32-bit and 64-bit, while cbSize is 6 on 32-bit Unicode (4 + 2) and 8 on
                         ' 64-bit because of padding.
-                        If success Then mystr = Marshal.PtrToStringAuto(pd)
+                        If success Then devicePathName = Marshal.PtrToStringAuto(pDevicePathName)
 
 
                         ' The first path is stored without a duplicate check because the list is
                         ' still empty. A failed second call (the device went away) leaves no path.
                         If Not success Then
                         ElseIf chk < 1 Then
-                            If mystr = "\\?\usb#vid_2801&pid_c005#5&33dc01fa&0&2#{86e9b3e3-6230-483c-80fc-668fb57fb306}" Then mystr = "\\?\usb#vid_2801&pid_c005#5&33dc01fa&0&2#{86e9b3e3-6230-483c-80fc-668fb57fb306}"
-                            pathname(chk) = mystr
+                            pathname(chk) = devicePathName
                             chk = chk + 1
                         Else
                             Dim i As Integer = 0
@@ -314,7 +313,7 @@ Namespace WinUsbDemo
 
                                 ' A path already in the list is skipped, so a device reported
                                 ' under several interface entries is counted once.
-                                If (pathname(i) = mystr) Then
+                                If (pathname(i) = devicePathName) Then
 
                                     isthere = True
                                     Exit For
@@ -325,7 +324,7 @@ Namespace WinUsbDemo
                                 isthere = True
 
                             Else
-                                pathname(chk) = mystr
+                                pathname(chk) = devicePathName
                                 chk = chk + 1
                             End If
 
