@@ -244,13 +244,13 @@ ErrExit:
     End Sub
 
     ''' <summary>
-    ''' Returns the number of device paths written to dmy_PathName, or 0 on an exception.
+    ''' Returns the number of device paths written to pathNames, or 0 on an exception.
     ''' </summary>
-    Private Function GUID2DevicePath(ByRef dmy_PathName() As String) As Int32
+    Private Function GUID2DevicePath(ByRef pathNames() As String) As Int32
         Dim usbdemoGuid As New System.Guid(WINUSB_DEMO_GUID_STRING)
 
         On Error GoTo Error0
-        Return (myDeviceManagement.FindDeviceFromGuid_64(dmy_PathName, usbdemoGuid))
+        Return (myDeviceManagement.FindDeviceFromGuid_64(pathNames, usbdemoGuid))
 Error0:
         Return (0)
     End Function
