@@ -334,7 +334,6 @@ Error0:
     ''' device path is found, 3 when none initializes, and 10 on an exception.
     ''' </summary>
     Public Function OpenAnyHandles_WinUSB(ByRef found_device As Int32) As Int32
-        Dim Handles_Open As Int32
         Dim result, i, j As Int32
         Dim deviceHandle As New SafeFileHandle(IntPtr.Zero, False)
         Dim d_info As New devInfo()
@@ -383,13 +382,12 @@ Error0:
         '
         found_device = j
         number_of_ISP310 = found_device
-        Handles_Open = 0 '' do
         '
         current_Target = 0
         ' -1 in gOpen is the open marker that USBcheck tests.
         gOpen = -1
         '
-        Return (Handles_Open)
+        Return (0)
 Error0:
         MsgBox("OpenAnyHandles_WinUSB ErrNo:" & Err.Number & ", " & Err.Description)
         Return (10)
@@ -502,11 +500,9 @@ ExitTx:
                 ByVal buf() As Byte, _
                 ByVal cnt As Int32, _
                 ByRef getdata As Int32) As Int32
-        Dim ret_code As Int32
         On Error GoTo ExitRx
 
-        ret_code = myWinUSBDevice.ReadViaBulkTransfer(dev_info, Pipe, cnt, buf, getdata)
-        Usb_RxBulk_WinUSB = ret_code
+        Usb_RxBulk_WinUSB = myWinUSBDevice.ReadViaBulkTransfer(dev_info, Pipe, cnt, buf, getdata)
         Exit Function
 
 ExitRx:
