@@ -1407,7 +1407,7 @@ okurikaeri:
 		Dim ret As Integer
 		Dim usb_data_count As Integer
 
-		Dim IsCheckOK As Boolean
+		Dim IsVerifyError As Boolean
 		Dim errorAdr As Long
 		Dim errorPos As Long
 		Dim percent As Short
@@ -1500,7 +1500,7 @@ okurikaeri:
 		ii = 0
 		dsum = 0
 		sum = 0
-		IsCheckOK = False
+		IsVerifyError = False
 		percent = 0
 		Do
 			lblIndicator.Text = "Firmware Program : " & sRight("    " & CStr(percent), 3) & "%"
@@ -1672,7 +1672,7 @@ okurikaeri:
 
 		j = 0    '転送数
 		verifyIdx = 0
-		IsCheckOK = False
+		IsVerifyError = False
 		txbuf(1) = 0
 		txbuf(2) = 0
 		txbuf(3) = 0
@@ -1706,11 +1706,11 @@ okurikaeri:
 			ii = 1
 			Do
                 ' Only the first mismatch is recorded; the index still advances through the block.
-                If IsCheckOK = False Then
+                If IsVerifyError = False Then
                     If rxbuf(ii - 1) <> MOTdat(verifyIdx) Then
                         errorPos = ii
                         errorAdr = verifyIdx
-                        IsCheckOK = True
+                        IsVerifyError = True
                     End If
 				End If
 				verifyIdx = verifyIdx + 1
@@ -1719,7 +1719,7 @@ okurikaeri:
 
 
 			' Reply 6 asks for the next block, and &HD0 stops the device after a mismatch.
-			If IsCheckOK = False Then
+			If IsVerifyError = False Then
 				txbuf(0) = 6
 				' Select Case
 				Select Case flg_USBDriver
@@ -1752,7 +1752,7 @@ okurikaeri:
 			ProgressBar1.Value = 8 + percent * 8 / 100
 		Loop While (j < size)
 
-		If IsCheckOK = True Then
+		If IsVerifyError = True Then
 			Dim errStr As String = "Verify Error " _
 			& " ADR:" & errorAdr.ToString("X6") & "h " _
 			& "FILE=" & MOTdat(errorAdr).ToString("X2") & "h," _
