@@ -414,7 +414,7 @@ ExitProc:
         Dim filelist() As String
 
         Dim lastFile As String = ""
-        Dim ftypeSoft As Integer
+        Dim fileCount As Integer
         Dim stmp As String
         Dim iii As Integer
 
@@ -431,8 +431,8 @@ ExitProc:
             Exit Function
         End Try
 
-        ftypeSoft = filelist.Length
-        If ftypeSoft < 1 Then
+        fileCount = filelist.Length
+        If fileCount < 1 Then
             Exit Function
         Else
 
@@ -1275,7 +1275,7 @@ Err1:
 		Dim nameType As String = ""
 
 		Dim filelist() As String
-		Dim ftypeSoft As Integer
+		Dim fileCount As Integer
 		Dim stmp As String
 
 		Dim iii As Integer   'count
@@ -1325,8 +1325,8 @@ Err1:
 
 		filelist = Directory.GetFiles(PathLocal, nameType, System.IO.SearchOption.AllDirectories)
 
-		ftypeSoft = filelist.Length
-		If ftypeSoft < 1 Then
+		fileCount = filelist.Length
+		If fileCount < 1 Then
 			result = engetFilenameFirmRes.NO_RDP_FILE
 		Else
 
