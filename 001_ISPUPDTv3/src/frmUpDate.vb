@@ -1086,7 +1086,7 @@ Err1:
 		txbuf(4) = updater_size Mod &H100
 
 		Dim bret As Boolean
-		Dim sec As Integer
+		Dim ret As Integer
 
 		' The input pipe is cleared and the buffer zeroed so a stale reply of 6 from an earlier
 		' exchange cannot pass for the answer to this "U" command.
@@ -1109,17 +1109,17 @@ Err1:
 			Case USBDriver4103
 
 				'(2009/10/16)
-				sec = SetPipeTimeout_WinUSB(USB_Device(current_Target).USB_DevInfo, _
+				ret = SetPipeTimeout_WinUSB(USB_Device(current_Target).USB_DevInfo, _
 										  USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
 										  2000)
 
                 ' A 2000 ms timeout is set just before this read so that draining a leftover reply
                 ' cannot hang. It is set back to 0 right after, before the real command.
-                sec = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
+                ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                           USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                           rxbuf, 4, usb_data_count)
 
-                sec = SetPipeTimeout_WinUSB(USB_Device(current_Target).USB_DevInfo, _
+                ret = SetPipeTimeout_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                           USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                           0)
 
