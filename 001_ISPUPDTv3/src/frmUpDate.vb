@@ -555,10 +555,10 @@ ExitProc:
 		Dim closeRet As Integer
 
 		'DATA
-		Dim addr As Object
+		Dim fileErr As Object
 		Dim dat As Object
 		Dim prot As Short
-		Dim serial_data As Object
+		Dim modEndAdr As Object
 
 		Dim i As Integer
 		Dim ip As Integer
@@ -625,7 +625,7 @@ ExitProc:
 		'**** Update Main Software ********************
 		' A. fileread
 
-		addr = Nothing
+		fileErr = Nothing
 		dat = 0
 		i = 0
 		' Upper bound 524287 gives 524288 elements, the same 512 KB as DIVDAT(0).siz0.
@@ -635,7 +635,7 @@ ExitProc:
 
 		' showErrDialog accepts prot 0; -1, 1 and values above 1 end the update.
 		prot = FILEread2(tmpfile0, MOTmain, dat, i, DIVDAT(0).adr0)
-		If showErrDialog(prot, i, addr) = False Then GoTo Err1
+		If showErrDialog(prot, i, fileErr) = False Then GoTo Err1
 
 		' B. write
 		serialblock = adr2blk(dat)
@@ -649,7 +649,7 @@ ExitProc:
 		'---mod-----
 
 		' A.
-		serial_data = 0
+		modEndAdr = 0
 
 		'   読み飛ばせるよう、すべてに&HFFを充填する。
 		ip = 0
@@ -659,12 +659,12 @@ ExitProc:
 			MOTmod(iii) = &HFF
 		Next
 
-		prot = FILEread2(tmpfile1, MOTmod, serial_data, ip, DIVDAT(0).adr1)
-		If showErrDialog(prot, ip, addr) = False Then GoTo Err1
+		prot = FILEread2(tmpfile1, MOTmod, modEndAdr, ip, DIVDAT(0).adr1)
+		If showErrDialog(prot, ip, fileErr) = False Then GoTo Err1
 
 
 		' B.
-		modblock = adr2blk(serial_data)
+		modblock = adr2blk(modEndAdr)
 
 		ret = OBprogram(DIVDAT(0).adr1, modblock, enUpdateMode.FROM)
 		If ret = 0 Then
