@@ -414,7 +414,7 @@ ExitProc:
         Dim filelist() As String
 
         Dim lastFile As String = ""
-        Dim ftypeSoft As Integer
+        Dim fileCount As Integer
         Dim stmp As String
         Dim iii As Integer
 
@@ -431,8 +431,8 @@ ExitProc:
             Exit Function
         End Try
 
-        ftypeSoft = filelist.Length
-        If ftypeSoft < 1 Then
+        fileCount = filelist.Length
+        If fileCount < 1 Then
             Exit Function
         Else
 
@@ -555,10 +555,10 @@ ExitProc:
 		Dim closeRet As Integer
 
 		'DATA
-		Dim addr As Object
+		Dim fileErr As Object
 		Dim dat As Object
 		Dim prot As Short
-		Dim serial_data As Object
+		Dim modEndAdr As Object
 
 		Dim i As Integer
 		Dim ip As Integer
@@ -625,7 +625,7 @@ ExitProc:
 		'**** Update Main Software ********************
 		' A. fileread
 
-		addr = Nothing
+		fileErr = Nothing
 		dat = 0
 		i = 0
 		' Upper bound 524287 gives 524288 elements, the same 512 KB as DIVDAT(0).siz0.
@@ -635,7 +635,7 @@ ExitProc:
 
 		' showErrDialog accepts prot 0; -1, 1 and values above 1 end the update.
 		prot = FILEread2(tmpfile0, MOTmain, dat, i, DIVDAT(0).adr0)
-		If showErrDialog(prot, i, addr) = False Then GoTo Err1
+		If showErrDialog(prot, i, fileErr) = False Then GoTo Err1
 
 		' B. write
 		serialblock = adr2blk(dat)
@@ -649,7 +649,7 @@ ExitProc:
 		'---mod-----
 
 		' A.
-		serial_data = 0
+		modEndAdr = 0
 
 		'   読み飛ばせるよう、すべてに&HFFを充填する。
 		ip = 0
@@ -659,12 +659,12 @@ ExitProc:
 			MOTmod(iii) = &HFF
 		Next
 
-		prot = FILEread2(tmpfile1, MOTmod, serial_data, ip, DIVDAT(0).adr1)
-		If showErrDialog(prot, ip, addr) = False Then GoTo Err1
+		prot = FILEread2(tmpfile1, MOTmod, modEndAdr, ip, DIVDAT(0).adr1)
+		If showErrDialog(prot, ip, fileErr) = False Then GoTo Err1
 
 
 		' B.
-		modblock = adr2blk(serial_data)
+		modblock = adr2blk(modEndAdr)
 
 		ret = OBprogram(DIVDAT(0).adr1, modblock, enUpdateMode.FROM)
 		If ret = 0 Then
@@ -1086,7 +1086,7 @@ Err1:
 		txbuf(4) = updater_size Mod &H100
 
 		Dim bret As Boolean
-		Dim sec As Integer
+		Dim ret As Integer
 
 		' The input pipe is cleared and the buffer zeroed so a stale reply of 6 from an earlier
 		' exchange cannot pass for the answer to this "U" command.
@@ -1109,17 +1109,17 @@ Err1:
 			Case USBDriver4103
 
 				'(2009/10/16)
-				sec = SetPipeTimeout_WinUSB(USB_Device(current_Target).USB_DevInfo, _
+				ret = SetPipeTimeout_WinUSB(USB_Device(current_Target).USB_DevInfo, _
 										  USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
 										  2000)
 
                 ' A 2000 ms timeout is set just before this read so that draining a leftover reply
                 ' cannot hang. It is set back to 0 right after, before the real command.
-                sec = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
+                ret = Usb_RxBulk_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                           USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                           rxbuf, 4, usb_data_count)
 
-                sec = SetPipeTimeout_WinUSB(USB_Device(current_Target).USB_DevInfo, _
+                ret = SetPipeTimeout_WinUSB(USB_Device(current_Target).USB_DevInfo, _
                                           USB_Device(current_Target).USB_DevInfo.cmd_InPipe, _
                                           0)
 
@@ -1275,7 +1275,7 @@ Err1:
 		Dim nameType As String = ""
 
 		Dim filelist() As String
-		Dim ftypeSoft As Integer
+		Dim fileCount As Integer
 		Dim stmp As String
 
 		Dim iii As Integer   'count
@@ -1325,8 +1325,8 @@ Err1:
 
 		filelist = Directory.GetFiles(PathLocal, nameType, System.IO.SearchOption.AllDirectories)
 
-		ftypeSoft = filelist.Length
-		If ftypeSoft < 1 Then
+		fileCount = filelist.Length
+		If fileCount < 1 Then
 			result = engetFilenameFirmRes.NO_RDP_FILE
 		Else
 
@@ -1407,7 +1407,7 @@ okurikaeri:
 		Dim ret As Integer
 		Dim usb_data_count As Integer
 
-		Dim IsCheckOK As Boolean
+		Dim IsVerifyError As Boolean
 		Dim errorAdr As Long
 		Dim errorPos As Long
 		Dim percent As Short
@@ -1500,7 +1500,7 @@ okurikaeri:
 		ii = 0
 		dsum = 0
 		sum = 0
-		IsCheckOK = False
+		IsVerifyError = False
 		percent = 0
 		Do
 			lblIndicator.Text = "Firmware Program : " & sRight("    " & CStr(percent), 3) & "%"
@@ -1672,7 +1672,7 @@ okurikaeri:
 
 		j = 0    '転送数
 		verifyIdx = 0
-		IsCheckOK = False
+		IsVerifyError = False
 		txbuf(1) = 0
 		txbuf(2) = 0
 		txbuf(3) = 0
@@ -1706,11 +1706,11 @@ okurikaeri:
 			ii = 1
 			Do
                 ' Only the first mismatch is recorded; the index still advances through the block.
-                If IsCheckOK = False Then
+                If IsVerifyError = False Then
                     If rxbuf(ii - 1) <> MOTdat(verifyIdx) Then
                         errorPos = ii
                         errorAdr = verifyIdx
-                        IsCheckOK = True
+                        IsVerifyError = True
                     End If
 				End If
 				verifyIdx = verifyIdx + 1
@@ -1719,7 +1719,7 @@ okurikaeri:
 
 
 			' Reply 6 asks for the next block, and &HD0 stops the device after a mismatch.
-			If IsCheckOK = False Then
+			If IsVerifyError = False Then
 				txbuf(0) = 6
 				' Select Case
 				Select Case flg_USBDriver
@@ -1752,7 +1752,7 @@ okurikaeri:
 			ProgressBar1.Value = 8 + percent * 8 / 100
 		Loop While (j < size)
 
-		If IsCheckOK = True Then
+		If IsVerifyError = True Then
 			Dim errStr As String = "Verify Error " _
 			& " ADR:" & errorAdr.ToString("X6") & "h " _
 			& "FILE=" & MOTdat(errorAdr).ToString("X2") & "h," _
