@@ -46,11 +46,11 @@ Public Class Dialog3
                 cpuname = ""
                 ' The version byte at offset 63 is checked before the v2 signature bytes at
                 ' offsets 3 and 65, so v4 and v5 files are recognised by it alone.
-                If DataBuf(63) = 5 Then
+                If DataBuf(63) = PageFormat_V5 Then
                     attend_version.Text = "This file is v5.00～ format data."
                     Call refleshParams(DataBuf, freq_l, file_name, cpuname)
                     showParams(freq_l, file_name, cpuname)
-                ElseIf DataBuf(63) = 4 Then
+                ElseIf DataBuf(63) = PageFormat_V4 Then
                     attend_version.Text = "This file is v4.00～ format data."
                     Call refleshParams(DataBuf, freq_l, file_name, cpuname)
                     showParams(freq_l, file_name, cpuname)
