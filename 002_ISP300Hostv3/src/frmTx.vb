@@ -502,7 +502,7 @@ MONI_THRU_PROC:
         wk_i = DatCnt()
         While wk_i <= endblk
             System.Windows.Forms.Application.DoEvents()
-            ' When cancelled, a 4-byte packet starting with 208 is sent and message 34 shown,
+            ' When cancelled, a 4-byte packet starting with ABT is sent and message 34 shown,
             ' whether or not that send succeeds.
             If gshAbortFlg = 0 Then
                 gbTxbuf(0) = 96
@@ -536,7 +536,7 @@ MONI_THRU_PROC:
                 ' raises an exception, hence the test.
                 If wk_i <= ProgressBar1.Maximum Then ProgressBar1.Value = wk_i
             Else
-                gbTxbuf(0) = 208
+                gbTxbuf(0) = ABT
                 gbTxbuf(1) = 0
                 gbTxbuf(2) = 0
                 gbTxbuf(3) = 1
@@ -625,7 +625,7 @@ MONI_THRU_PROC:
                 GoTo End_
             End If
 		Else
-			gbTxbuf(0) = 208
+			gbTxbuf(0) = ABT
 			gbTxbuf(1) = 0
 			gbTxbuf(2) = 0
 			gbTxbuf(3) = 1
@@ -945,7 +945,7 @@ MONI_THRU_PROC:
                 wk_i = wk_i + 1
             Next
             ' After each round one byte tells the device whether more follows (79) or reading is
-            ' done (69). Cancel sends 208 instead.
+            ' done (69). Cancel sends ABT instead.
             If gshAbortFlg = 0 Then
                 If (VerifySendByteNum > 0) Then
                     gbTxbuf(0) = 79
@@ -954,7 +954,7 @@ MONI_THRU_PROC:
                 End If
 
             Else
-                gbTxbuf(0) = 208
+                gbTxbuf(0) = ABT
                 Usb_tx_cmd_WinUSB(USB_Device(currentDevIndex).USB_DevInfo, gbTxbuf, 1)
                 MsgDisplay(25, MsgBoxStyle.OkOnly)
                 GoTo End_
@@ -1027,9 +1027,9 @@ MONI_THRU_PROC:
                     ProgressBar1.Value = wk_i
                 End If
             Else
-                ' The command in-pipe is cleared before the 208 packet is sent on cancel.
+                ' The command in-pipe is cleared before the ABT packet is sent on cancel.
                 ClearPipe_WinUSB(USB_Device(currentDevIndex).USB_DevInfo.winUsbHandle, USB_Device(currentDevIndex).USB_DevInfo.cmd_InPipe)
-                gbTxbuf(0) = 208
+                gbTxbuf(0) = ABT
                 gbTxbuf(1) = 0
                 gbTxbuf(2) = 0
                 gbTxbuf(3) = 1
