@@ -1107,7 +1107,7 @@ MONI_THRU_PROC:
             Dim errstr As String = ""
             Dim idx As Integer
             Dim i As Short
-            Dim fileSmall As Boolean
+            Dim verifyFailed As Boolean
             Command1.Enabled = True
             Label2.Text = "Verify"
 
@@ -1131,7 +1131,7 @@ MONI_THRU_PROC:
             idx = DatCnt()
             ProgressBar1.Value = 0
             System.Windows.Forms.Application.DoEvents()
-            fileSmall = False
+            verifyFailed = False
             While True
                 If idx < endblk Then
                     ProgressBar1.Value = idx
@@ -1156,21 +1156,21 @@ MONI_THRU_PROC:
                                 If RespSend(enResp.ACK) <> 0 Then
                                     gshSerialErr = 1
                                 End If
-                                If fileSmall Then
+                                If verifyFailed Then
                                     Exit While
                                 End If
                                 If idx > endblk Then
                                     Exit While
                                 End If
                                 errstr = "Large file"
-                                fileSmall = True
+                                verifyFailed = True
                                 Exit While
                             Else
                                 If RespSend(enResp.ACK) <> 0 Then
                                     gshSerialErr = 1
                                 End If
                                 errstr = "Can not verify data"
-                                fileSmall = True
+                                verifyFailed = True
                                 ProgressBar1.Value = endadr
                                 CloseHandles_WinUSB()
                                 System.Windows.Forms.Application.DoEvents()
@@ -1186,22 +1186,22 @@ MONI_THRU_PROC:
                 End If
                 For i = 0 To usb_data_count - 1
                     System.Windows.Forms.Application.DoEvents()
-                    ' fileSmall is set for any failure, a byte mismatch as well as a size
+                    ' verifyFailed is set for any failure, a byte mismatch as well as a size
                     ' difference. Once it is set, later checks do not overwrite errstr.
-                    If Not fileSmall Then
+                    If Not verifyFailed Then
                         If idx <= endblk Then
                             If (gbRxbuf(i) <> gbDataBuf(idx)) Then
                                 errstr = "Verify Error"
-                                fileSmall = True
+                                verifyFailed = True
                                 ' After the first mismatch the rest of the packet is skipped and
                                 ' idx stops advancing. The loop keeps draining packets until the
                                 ' device sends &HE0, and only the first error text is kept.
                                 Continue While  ' ブレークしない
                             End If
                         Else
-                            If Not fileSmall Then
+                            If Not verifyFailed Then
                                 errstr = "Small file"
-                                fileSmall = True
+                                verifyFailed = True
                             End If
                         End If
                     End If
@@ -1219,7 +1219,7 @@ MONI_THRU_PROC:
             Loop
             System.Windows.Forms.Application.DoEvents()
 
-            If fileSmall Then
+            If verifyFailed Then
                 RespSend(enResp.CAN)
                 MsgBox(errstr, MsgBoxStyle.OkOnly Or MsgBoxStyle.ApplicationModal, "VERIFY ERR")
                 Return ComparePC_ISP_t.Mismatch
