@@ -105,8 +105,8 @@ Friend Class frmTx
         Dim maxregs As Integer
         Dim blkcnt As Integer
         Dim ignore_addr As Integer
-        Dim VerifySendByteNum_SHIFT1 As Integer
-        Dim VerifySendByteNum_FLG1 As Boolean
+        Dim disp_adr_shift As Integer
+        Dim verify_err As Boolean
 
         ' Activated fires again whenever the form regains focus, for example after a message box
         ' or during DoEvents. DoFlg is never reset in this form, so the sequence runs once until
@@ -836,22 +836,22 @@ MONI_THRU_PROC:
                 Next
             End If
 
-            ' SHIFT1 only changes the address shown in the error message. wk_i &H1100 with shift
+            ' The shift only changes the address shown in the error message. wk_i &H1100 with shift
             ' &H100 is shown as 001000h.
-            VerifySendByteNum_SHIFT1 = 0
+            disp_adr_shift = 0
             Select Case CpuSeries
                 Case CPU_SERIES_ST
-                    VerifySendByteNum_SHIFT1 = &H100
+                    disp_adr_shift = &H100
                 Case CPU_SERIES_uPD
                     If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_nec_FlowE Then
-                        VerifySendByteNum_SHIFT1 = &H100
+                        disp_adr_shift = &H100
                     End If
                 Case CPU_SERIES_Nuvoton
                     If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_NV_M4xx Then
-                        VerifySendByteNum_SHIFT1 = &H100
+                        disp_adr_shift = &H100
                     End If
                 Case CPU_SERIES_RA
-                    VerifySendByteNum_SHIFT1 = &H100
+                    disp_adr_shift = &H100
             End Select
 
             ' Both blocks are compared over usb_data_count bytes, the count from the second read.
@@ -860,24 +860,24 @@ MONI_THRU_PROC:
                 System.Windows.Forms.Application.DoEvents()
                 If gTVFlg <> 1 Then
                     If gbRxbuf1(iTT) <> gbDataBuf(wk_i) Then
-                        VerifySendByteNum_FLG1 = True
+                        verify_err = True
 
                         If (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_New8FX) Then
 
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= ignore_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= ignore_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
 
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_Lps_ML610Q) Then
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_STM_SWD And isSTM_LOCK_BYTE()) Then
                             If (wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RXv2) Then
                             If (DAT(infoCPU.IndexCPU).Type = 194) Then
@@ -885,14 +885,14 @@ MONI_THRU_PROC:
                                 ' (1048575 is &HFFFFF), so comparison wraps within that span.
                                 If (OptionBytes = 0 AndAlso (wk_i And 1048575) >= (DAT(infoCPU.IndexCPU).Pgmadr And 1048575)) And _
                                    (wk_i And 1048575) <= ((DAT(infoCPU.IndexCPU).Pgmadr + DAT(infoCPU.IndexCPU).PgmLen - 1 + 256) And 1048575) Then
-                                    VerifySendByteNum_FLG1 = False
+                                    verify_err = False
                                 End If
                             End If
                         End If
 
-                        If (VerifySendByteNum_FLG1) Then
+                        If (verify_err) Then
                             RespSend(enResp.CAN)
-                            MsgBox("Verify Error  ADR:" + ((wk_i - VerifySendByteNum_SHIFT1)).ToString("X6") + _
+                            MsgBox("Verify Error  ADR:" + ((wk_i - disp_adr_shift)).ToString("X6") + _
                                    "h" + " FILE=" + gbDataBuf(wk_i).ToString("X2") + _
                                    "h" + ",ROM=" + gbRxbuf1(iTT).ToString("X2") + "h", MsgBoxStyle.OkOnly Or MsgBoxStyle.ApplicationModal, "VERIFY ERR")
                             GoTo End_
@@ -906,36 +906,36 @@ MONI_THRU_PROC:
                 System.Windows.Forms.Application.DoEvents()
                 If gTVFlg <> 1 Then
                     If gbRxbuf2(iTT) <> gbDataBuf(wk_i) Then
-                        VerifySendByteNum_FLG1 = True
+                        verify_err = True
 
                         If (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_New8FX) Then
 
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= ignore_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= ignore_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
 
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_Lps_ML610Q) Then
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_STM_SWD And isSTM_LOCK_BYTE()) Then
                             If (wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RXv2) Then
                             If (DAT(infoCPU.IndexCPU).Type = 194) Then
                                 If (OptionBytes = 0 AndAlso (wk_i And 1048575) >= (DAT(infoCPU.IndexCPU).Pgmadr And 1048575)) And _
                                    (wk_i And 1048575) <= ((DAT(infoCPU.IndexCPU).Pgmadr + DAT(infoCPU.IndexCPU).PgmLen - 1 + 256) And 1048575) Then
-                                    VerifySendByteNum_FLG1 = False
+                                    verify_err = False
                                 End If
                             End If
                         End If
-                        If (VerifySendByteNum_FLG1) Then
+                        If (verify_err) Then
                             RespSend(enResp.CAN)
-                            MsgBox("Verify Error  ADR:" + ((wk_i - VerifySendByteNum_SHIFT1)).ToString("X6") + _
+                            MsgBox("Verify Error  ADR:" + ((wk_i - disp_adr_shift)).ToString("X6") + _
                                    "h" + " FILE=" + gbDataBuf(wk_i).ToString("X2") + _
                                    "h" + ",ROM=" + gbRxbuf2(iTT).ToString("X2") + "h", MsgBoxStyle.OkOnly Or MsgBoxStyle.ApplicationModal, "VERIFY ERR")
                             GoTo End_
