@@ -442,9 +442,7 @@ Public Class Form4
     ''' two digits, as the Leave handler and Load do.
     ''' </summary>
     Private Sub _Text_ID01_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID01.TextChanged
-        Dim c As Integer = _Text_ID01.TextLength
-
-        If c = _Text_ID01.MaxLength Then
+        If _Text_ID01.TextLength = _Text_ID01.MaxLength Then
             _Text_ID02.Focus()
         End If
     End Sub
@@ -501,9 +499,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID02_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID02.TextChanged
-        Dim c As Integer = _Text_ID02.TextLength
-
-        If c = _Text_ID02.MaxLength Then
+        If _Text_ID02.TextLength = _Text_ID02.MaxLength Then
             _Text_ID03.Focus()
         End If
     End Sub
@@ -548,9 +544,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID03_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID03.TextChanged
-        Dim c As Integer = _Text_ID03.TextLength
-
-        If c = _Text_ID03.MaxLength Then
+        If _Text_ID03.TextLength = _Text_ID03.MaxLength Then
             _Text_ID04.Focus()
         End If
     End Sub
@@ -595,9 +589,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID04_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID04.TextChanged
-        Dim c As Integer = _Text_ID04.TextLength
-
-        If c = _Text_ID04.MaxLength Then
+        If _Text_ID04.TextLength = _Text_ID04.MaxLength Then
             _Text_ID05.Focus()
         End If
     End Sub
@@ -642,9 +634,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID05_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID05.TextChanged
-        Dim c As Integer = _Text_ID05.TextLength
-
-        If c = _Text_ID05.MaxLength Then
+        If _Text_ID05.TextLength = _Text_ID05.MaxLength Then
             _Text_ID06.Focus()
         End If
     End Sub
@@ -689,9 +679,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID06_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID06.TextChanged
-        Dim c As Integer = _Text_ID06.TextLength
-
-        If c = _Text_ID06.MaxLength Then
+        If _Text_ID06.TextLength = _Text_ID06.MaxLength Then
             _Text_ID07.Focus()
         End If
     End Sub
@@ -736,9 +724,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID07_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID07.TextChanged
-        Dim c As Integer = _Text_ID07.TextLength
-
-        If c = _Text_ID07.MaxLength Then
+        If _Text_ID07.TextLength = _Text_ID07.MaxLength Then
             ' Unlike the other boxes, this one focuses the next box only when _Text_ID08 is
             ' visible.
             If _Text_ID08.Visible = True Then
@@ -787,9 +773,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID08_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID08.TextChanged
-        Dim c As Integer = _Text_ID08.TextLength
-
-        If c = _Text_ID08.MaxLength Then
+        If _Text_ID08.TextLength = _Text_ID08.MaxLength Then
             _Text_ID09.Focus()
         End If
     End Sub
@@ -834,9 +818,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID09_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID09.TextChanged
-        Dim c As Integer = _Text_ID09.TextLength
-
-        If c = _Text_ID09.MaxLength Then
+        If _Text_ID09.TextLength = _Text_ID09.MaxLength Then
             _Text_ID10.Focus()
         End If
     End Sub
@@ -881,9 +863,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID10.TextChanged
-        Dim c As Integer = _Text_ID10.TextLength
-
-        If c = _Text_ID10.MaxLength Then
+        If _Text_ID10.TextLength = _Text_ID10.MaxLength Then
             _Text_ID11.Focus()
         End If
     End Sub
@@ -928,9 +908,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID11_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID11.TextChanged
-        Dim c As Integer = _Text_ID11.TextLength
-
-        If c = _Text_ID11.MaxLength Then
+        If _Text_ID11.TextLength = _Text_ID11.MaxLength Then
             _Text_ID12.Focus()
         End If
     End Sub
@@ -975,9 +953,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID12_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID12.TextChanged
-        Dim c As Integer = _Text_ID12.TextLength
-
-        If c = _Text_ID12.MaxLength Then
+        If _Text_ID12.TextLength = _Text_ID12.MaxLength Then
             _Text_ID13.Focus()
         End If
     End Sub
@@ -1022,9 +998,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID13_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID13.TextChanged
-        Dim c As Integer = _Text_ID13.TextLength
-
-        If c = _Text_ID13.MaxLength Then
+        If _Text_ID13.TextLength = _Text_ID13.MaxLength Then
             _Text_ID14.Focus()
         End If
     End Sub
@@ -1069,9 +1043,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID14_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID14.TextChanged
-        Dim c As Integer = _Text_ID14.TextLength
-
-        If c = _Text_ID14.MaxLength Then
+        If _Text_ID14.TextLength = _Text_ID14.MaxLength Then
             _Text_ID15.Focus()
         End If
     End Sub
@@ -1116,9 +1088,7 @@ Public Class Form4
     End Sub
 
     Private Sub _Text_ID15_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID15.TextChanged
-        Dim c As Integer = _Text_ID15.TextLength
-
-        If c = _Text_ID15.MaxLength Then
+        If _Text_ID15.TextLength = _Text_ID15.MaxLength Then
             _Text_ID16.Focus()
         End If
     End Sub
@@ -1165,9 +1135,7 @@ Public Class Form4
 
 
     Private Sub _Text_ID16_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Text_ID16.TextChanged
-        Dim c As Integer = _Text_ID16.TextLength
-
-        If c = _Text_ID16.MaxLength Then
+        If _Text_ID16.TextLength = _Text_ID16.MaxLength Then
             ' A full last byte moves focus to Set rather than to another box.
             Button3.Focus()
         End If
