@@ -105,8 +105,8 @@ Friend Class frmTx
         Dim maxregs As Integer
         Dim blkcnt As Integer
         Dim ignore_addr As Integer
-        Dim VerifySendByteNum_SHIFT1 As Integer
-        Dim VerifySendByteNum_FLG1 As Boolean
+        Dim disp_adr_shift As Integer
+        Dim verify_err As Boolean
 
         ' Activated fires again whenever the form regains focus, for example after a message box
         ' or during DoEvents. DoFlg is never reset in this form, so the sequence runs once until
@@ -502,7 +502,7 @@ MONI_THRU_PROC:
         wk_i = DatCnt()
         While wk_i <= endblk
             System.Windows.Forms.Application.DoEvents()
-            ' When cancelled, a 4-byte packet starting with 208 is sent and message 34 shown,
+            ' When cancelled, a 4-byte packet starting with ABT is sent and message 34 shown,
             ' whether or not that send succeeds.
             If gshAbortFlg = 0 Then
                 gbTxbuf(0) = 96
@@ -536,7 +536,7 @@ MONI_THRU_PROC:
                 ' raises an exception, hence the test.
                 If wk_i <= ProgressBar1.Maximum Then ProgressBar1.Value = wk_i
             Else
-                gbTxbuf(0) = 208
+                gbTxbuf(0) = ABT
                 gbTxbuf(1) = 0
                 gbTxbuf(2) = 0
                 gbTxbuf(3) = 1
@@ -625,7 +625,7 @@ MONI_THRU_PROC:
                 GoTo End_
             End If
 		Else
-			gbTxbuf(0) = 208
+			gbTxbuf(0) = ABT
 			gbTxbuf(1) = 0
 			gbTxbuf(2) = 0
 			gbTxbuf(3) = 1
@@ -836,22 +836,22 @@ MONI_THRU_PROC:
                 Next
             End If
 
-            ' SHIFT1 only changes the address shown in the error message. wk_i &H1100 with shift
+            ' The shift only changes the address shown in the error message. wk_i &H1100 with shift
             ' &H100 is shown as 001000h.
-            VerifySendByteNum_SHIFT1 = 0
+            disp_adr_shift = 0
             Select Case CpuSeries
                 Case CPU_SERIES_ST
-                    VerifySendByteNum_SHIFT1 = &H100
+                    disp_adr_shift = &H100
                 Case CPU_SERIES_uPD
                     If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_nec_FlowE Then
-                        VerifySendByteNum_SHIFT1 = &H100
+                        disp_adr_shift = &H100
                     End If
                 Case CPU_SERIES_Nuvoton
                     If DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_NV_M4xx Then
-                        VerifySendByteNum_SHIFT1 = &H100
+                        disp_adr_shift = &H100
                     End If
                 Case CPU_SERIES_RA
-                    VerifySendByteNum_SHIFT1 = &H100
+                    disp_adr_shift = &H100
             End Select
 
             ' Both blocks are compared over usb_data_count bytes, the count from the second read.
@@ -860,24 +860,24 @@ MONI_THRU_PROC:
                 System.Windows.Forms.Application.DoEvents()
                 If gTVFlg <> 1 Then
                     If gbRxbuf1(iTT) <> gbDataBuf(wk_i) Then
-                        VerifySendByteNum_FLG1 = True
+                        verify_err = True
 
                         If (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_New8FX) Then
 
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= ignore_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= ignore_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
 
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_Lps_ML610Q) Then
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_STM_SWD And isSTM_LOCK_BYTE()) Then
                             If (wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RXv2) Then
                             If (DAT(infoCPU.IndexCPU).Type = 194) Then
@@ -885,14 +885,14 @@ MONI_THRU_PROC:
                                 ' (1048575 is &HFFFFF), so comparison wraps within that span.
                                 If (OptionBytes = 0 AndAlso (wk_i And 1048575) >= (DAT(infoCPU.IndexCPU).Pgmadr And 1048575)) And _
                                    (wk_i And 1048575) <= ((DAT(infoCPU.IndexCPU).Pgmadr + DAT(infoCPU.IndexCPU).PgmLen - 1 + 256) And 1048575) Then
-                                    VerifySendByteNum_FLG1 = False
+                                    verify_err = False
                                 End If
                             End If
                         End If
 
-                        If (VerifySendByteNum_FLG1) Then
+                        If (verify_err) Then
                             RespSend(enResp.CAN)
-                            MsgBox("Verify Error  ADR:" + ((wk_i - VerifySendByteNum_SHIFT1)).ToString("X6") + _
+                            MsgBox("Verify Error  ADR:" + ((wk_i - disp_adr_shift)).ToString("X6") + _
                                    "h" + " FILE=" + gbDataBuf(wk_i).ToString("X2") + _
                                    "h" + ",ROM=" + gbRxbuf1(iTT).ToString("X2") + "h", MsgBoxStyle.OkOnly Or MsgBoxStyle.ApplicationModal, "VERIFY ERR")
                             GoTo End_
@@ -906,36 +906,36 @@ MONI_THRU_PROC:
                 System.Windows.Forms.Application.DoEvents()
                 If gTVFlg <> 1 Then
                     If gbRxbuf2(iTT) <> gbDataBuf(wk_i) Then
-                        VerifySendByteNum_FLG1 = True
+                        verify_err = True
 
                         If (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_New8FX) Then
 
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= ignore_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= ignore_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
 
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_Lps_ML610Q) Then
                             If ((wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr And (wk_i + DAT(infoCPU.IndexCPU).offsetROM) <= end_addr) Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_STM_SWD And isSTM_LOCK_BYTE()) Then
                             If (wk_i + DAT(infoCPU.IndexCPU).offsetROM) >= start_addr Then
-                                VerifySendByteNum_FLG1 = False
+                                verify_err = False
                             End If
                         ElseIf (DAT(infoCPU.IndexCPU).Ispkind = CPU_KIND_RXv2) Then
                             If (DAT(infoCPU.IndexCPU).Type = 194) Then
                                 If (OptionBytes = 0 AndAlso (wk_i And 1048575) >= (DAT(infoCPU.IndexCPU).Pgmadr And 1048575)) And _
                                    (wk_i And 1048575) <= ((DAT(infoCPU.IndexCPU).Pgmadr + DAT(infoCPU.IndexCPU).PgmLen - 1 + 256) And 1048575) Then
-                                    VerifySendByteNum_FLG1 = False
+                                    verify_err = False
                                 End If
                             End If
                         End If
-                        If (VerifySendByteNum_FLG1) Then
+                        If (verify_err) Then
                             RespSend(enResp.CAN)
-                            MsgBox("Verify Error  ADR:" + ((wk_i - VerifySendByteNum_SHIFT1)).ToString("X6") + _
+                            MsgBox("Verify Error  ADR:" + ((wk_i - disp_adr_shift)).ToString("X6") + _
                                    "h" + " FILE=" + gbDataBuf(wk_i).ToString("X2") + _
                                    "h" + ",ROM=" + gbRxbuf2(iTT).ToString("X2") + "h", MsgBoxStyle.OkOnly Or MsgBoxStyle.ApplicationModal, "VERIFY ERR")
                             GoTo End_
@@ -945,7 +945,7 @@ MONI_THRU_PROC:
                 wk_i = wk_i + 1
             Next
             ' After each round one byte tells the device whether more follows (79) or reading is
-            ' done (69). Cancel sends 208 instead.
+            ' done (69). Cancel sends ABT instead.
             If gshAbortFlg = 0 Then
                 If (VerifySendByteNum > 0) Then
                     gbTxbuf(0) = 79
@@ -954,7 +954,7 @@ MONI_THRU_PROC:
                 End If
 
             Else
-                gbTxbuf(0) = 208
+                gbTxbuf(0) = ABT
                 Usb_tx_cmd_WinUSB(USB_Device(currentDevIndex).USB_DevInfo, gbTxbuf, 1)
                 MsgDisplay(25, MsgBoxStyle.OkOnly)
                 GoTo End_
@@ -1027,9 +1027,9 @@ MONI_THRU_PROC:
                     ProgressBar1.Value = wk_i
                 End If
             Else
-                ' The command in-pipe is cleared before the 208 packet is sent on cancel.
+                ' The command in-pipe is cleared before the ABT packet is sent on cancel.
                 ClearPipe_WinUSB(USB_Device(currentDevIndex).USB_DevInfo.winUsbHandle, USB_Device(currentDevIndex).USB_DevInfo.cmd_InPipe)
-                gbTxbuf(0) = 208
+                gbTxbuf(0) = ABT
                 gbTxbuf(1) = 0
                 gbTxbuf(2) = 0
                 gbTxbuf(3) = 1
@@ -1107,7 +1107,7 @@ MONI_THRU_PROC:
             Dim errstr As String = ""
             Dim idx As Integer
             Dim i As Short
-            Dim fileSmall As Boolean
+            Dim verifyFailed As Boolean
             Command1.Enabled = True
             Label2.Text = "Verify"
 
@@ -1131,7 +1131,7 @@ MONI_THRU_PROC:
             idx = DatCnt()
             ProgressBar1.Value = 0
             System.Windows.Forms.Application.DoEvents()
-            fileSmall = False
+            verifyFailed = False
             While True
                 If idx < endblk Then
                     ProgressBar1.Value = idx
@@ -1156,21 +1156,21 @@ MONI_THRU_PROC:
                                 If RespSend(enResp.ACK) <> 0 Then
                                     gshSerialErr = 1
                                 End If
-                                If fileSmall Then
+                                If verifyFailed Then
                                     Exit While
                                 End If
                                 If idx > endblk Then
                                     Exit While
                                 End If
                                 errstr = "Large file"
-                                fileSmall = True
+                                verifyFailed = True
                                 Exit While
                             Else
                                 If RespSend(enResp.ACK) <> 0 Then
                                     gshSerialErr = 1
                                 End If
                                 errstr = "Can not verify data"
-                                fileSmall = True
+                                verifyFailed = True
                                 ProgressBar1.Value = endadr
                                 CloseHandles_WinUSB()
                                 System.Windows.Forms.Application.DoEvents()
@@ -1186,22 +1186,22 @@ MONI_THRU_PROC:
                 End If
                 For i = 0 To usb_data_count - 1
                     System.Windows.Forms.Application.DoEvents()
-                    ' fileSmall is set for any failure, a byte mismatch as well as a size
+                    ' verifyFailed is set for any failure, a byte mismatch as well as a size
                     ' difference. Once it is set, later checks do not overwrite errstr.
-                    If Not fileSmall Then
+                    If Not verifyFailed Then
                         If idx <= endblk Then
                             If (gbRxbuf(i) <> gbDataBuf(idx)) Then
                                 errstr = "Verify Error"
-                                fileSmall = True
+                                verifyFailed = True
                                 ' After the first mismatch the rest of the packet is skipped and
                                 ' idx stops advancing. The loop keeps draining packets until the
                                 ' device sends &HE0, and only the first error text is kept.
                                 Continue While  ' ブレークしない
                             End If
                         Else
-                            If Not fileSmall Then
+                            If Not verifyFailed Then
                                 errstr = "Small file"
-                                fileSmall = True
+                                verifyFailed = True
                             End If
                         End If
                     End If
@@ -1219,7 +1219,7 @@ MONI_THRU_PROC:
             Loop
             System.Windows.Forms.Application.DoEvents()
 
-            If fileSmall Then
+            If verifyFailed Then
                 RespSend(enResp.CAN)
                 MsgBox(errstr, MsgBoxStyle.OkOnly Or MsgBoxStyle.ApplicationModal, "VERIFY ERR")
                 Return ComparePC_ISP_t.Mismatch
