@@ -600,8 +600,8 @@ L0:
             '          	2017.08.01  Removed check for all zeros/ zeros returned.
             ' ----------------------------------------------------------------------------
             On Error GoTo L0:
-            Dim bytes_read As UInt32
-            If Not WinUsb_WritePipe(dev_info.winUsbHandle, pipeID, buffer, bytesToWrite, bytes_read, IntPtr.Zero) Then
+            Dim bytes_written As UInt32
+            If Not WinUsb_WritePipe(dev_info.winUsbHandle, pipeID, buffer, bytesToWrite, bytes_written, IntPtr.Zero) Then
                 ' failure
                 ' close the device handle
                 CloseDeviceHandle_64(dev_info)
