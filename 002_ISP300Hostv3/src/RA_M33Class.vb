@@ -98,7 +98,6 @@ Public Class RA_M33Class
               Array.Copy(nrkey.IVEC, 0, data, ConfigAreaEnum.NONSECDBG_IVEC, 16)
               Array.Copy(nrkey.EOKY, 0, data, ConfigAreaEnum.NONSECDBG_EOKY, 32)
 
-              Dim bufCFG_SEC(2) As Byte
               ' Boundary sizes are in KB, written as two bytes, most significant first on a
               ' little-endian host.
               Dim CFG_SEC() As Byte = BitConverter.GetBytes(boundary.CODE_SEC)
