@@ -245,8 +245,8 @@ Public Class RA_M33Class
                   ' Fixed offsets: ESKY is taken from byte 24, IVEC from 56 and EOKY from 72, so
                   ' decoded data shorter than 104 bytes fails.
                   Array.Copy(decode, 24, Me.ESKY, 0, 32)
-                  Array.Copy(decode, 56, Me.IVEC, 0, 16)
-                  Array.Copy(decode, 72, Me.EOKY, 0, 32)
+                  Array.Copy(decode, index.InitialVector, Me.IVEC, 0, 16)
+                  Array.Copy(decode, index.EncryptedKey, Me.EOKY, 0, 32)
                   End Using
               Catch ex As Exception
                   Throw New Exception("Decode of rkey-file failed.")
