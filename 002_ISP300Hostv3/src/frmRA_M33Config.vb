@@ -64,13 +64,13 @@ Public Class frmRA_M33Config
 
         ' The caution appears only for a user change after the form is shown, never for the value
         ' loaded from Param.
-        If Loaded = True AndAlso cmbDLM.SelectedItem = "LCK_DBG" Then
+        If Loaded = True AndAlso cmbDLM.SelectedItem = RA_M33ConfigParameterClass.DLM_NAME_LCK_DBG Then
 
             System.Windows.Forms.MessageBox.Show("Once you set this on your device, you can never unset it again.(LCK_DBG)", "Caution!", System.Windows.Forms.MessageBoxButtons.OK)
 
         End If
 
-        If Loaded = True AndAlso cmbDLM.SelectedItem = "LCK_BOOT" Then
+        If Loaded = True AndAlso cmbDLM.SelectedItem = RA_M33ConfigParameterClass.DLM_NAME_LCK_BOOT Then
 
             System.Windows.Forms.MessageBox.Show("Once you set this on your device, you can never unset it again.(LCK_BOOT)", "Caution!", System.Windows.Forms.MessageBoxButtons.OK)
 
