@@ -229,7 +229,7 @@ Friend Class frmRL78ProtocolC_Config
         Me.Param.SWPR = chkSWPR.Checked
     End Sub
 
-    Private Sub EnableSecurityCheckBox_CheckedChanged(sender As Object, e As EventArgs) Handles chkSecurity.CheckedChanged
+    Private Sub chkSecurity_CheckedChanged(sender As Object, e As EventArgs) Handles chkSecurity.CheckedChanged
         Me.Param.SCRFlg = chkSecurity.Checked
     End Sub
 
