@@ -35,13 +35,13 @@ Friend Class frmNuvotonM4xxConfig
     End Function
     Private Sub SetXOMStartAddr(ByVal index As Integer, ByVal value As UInt32)
         Try
-            Dim tmp As UInt32 = value
+            Dim addr As UInt32 = value
             ' Clamp first, then round down to a 0x1000 boundary; both bounds match the control's
             ' Minimum and Maximum, so the assignment below cannot fall outside its range. Keep
             ' them in step if the designer range changes.
-            tmp = ValidRange(&H3F000, &H1000, tmp)
-            tmp = ValidBaseAddr(tmp)
-            NumericUpdownStartAddrs(index).Value = tmp
+            addr = ValidRange(&H3F000, &H1000, addr)
+            addr = ValidBaseAddr(addr)
+            NumericUpdownStartAddrs(index).Value = addr
         Catch ex As Exception
             Throw ex
         End Try
