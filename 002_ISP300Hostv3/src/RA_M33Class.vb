@@ -98,7 +98,6 @@ Public Class RA_M33Class
               Array.Copy(nrkey.IVEC, 0, data, ConfigAreaEnum.NONSECDBG_IVEC, 16)
               Array.Copy(nrkey.EOKY, 0, data, ConfigAreaEnum.NONSECDBG_EOKY, 32)
 
-              Dim bufCFG_SEC(2) As Byte
               ' Boundary sizes are in KB, written as two bytes, most significant first on a
               ' little-endian host.
               Dim CFG_SEC() As Byte = BitConverter.GetBytes(boundary.CODE_SEC)
@@ -246,8 +245,8 @@ Public Class RA_M33Class
                   ' Fixed offsets: ESKY is taken from byte 24, IVEC from 56 and EOKY from 72, so
                   ' decoded data shorter than 104 bytes fails.
                   Array.Copy(decode, 24, Me.ESKY, 0, 32)
-                  Array.Copy(decode, 56, Me.IVEC, 0, 16)
-                  Array.Copy(decode, 72, Me.EOKY, 0, 32)
+                  Array.Copy(decode, index.InitialVector, Me.IVEC, 0, 16)
+                  Array.Copy(decode, index.EncryptedKey, Me.EOKY, 0, 32)
                   End Using
               Catch ex As Exception
                   Throw New Exception("Decode of rkey-file failed.")
