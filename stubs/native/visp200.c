@@ -10,7 +10,7 @@
 #include <time.h>
 #include <iconv.h>
 
-/* TestDLL: Form1_Load calls it to see the library load; answers 0. */
+/* TestDLL: frmUpDate_Load calls it to see the library load; answers 0. */
 int16_t TestDLL(void) { return 0; }
 
 void ClrBuf(uint8_t *buf, int32_t cnt, int32_t dat) { if (cnt > 0) memset(buf, dat, cnt); }
