@@ -499,10 +499,10 @@ ExitTx:
                 ByVal Pipe As Byte, _
                 ByVal buf() As Byte, _
                 ByVal cnt As Int32, _
-                ByRef getdata As Int32) As Int32
+                ByRef bytesRead As Int32) As Int32
         On Error GoTo ExitRx
 
-        Usb_RxBulk_WinUSB = myWinUSBDevice.ReadViaBulkTransfer(dev_info, Pipe, cnt, buf, getdata)
+        Usb_RxBulk_WinUSB = myWinUSBDevice.ReadViaBulkTransfer(dev_info, Pipe, cnt, buf, bytesRead)
         Exit Function
 
 ExitRx:
